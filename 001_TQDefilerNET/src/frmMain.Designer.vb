@@ -1,0 +1,56 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabMain As System.Windows.Forms.TabControl
+    Friend WithEvents Main As System.Windows.Forms.TabPage
+    Friend WithEvents Character As System.Windows.Forms.TabPage
+    Friend WithEvents About As System.Windows.Forms.TabPage
+    Friend WithEvents MenuStripMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuMain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainRunTQ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainRunTQPVP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainRunIT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainGameOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuMainSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuMainExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharacter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuModsBy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLinks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDownload As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainDisableIntroVideos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainDisableITIntroVideo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainChangeCDKey As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainChangeITCDKey As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMainGameSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharacterExpandCaravan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharacterExpandSS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharacterAdvancedCaravanOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCharacterViewHistory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCharacterCopyToMainQuest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharacterMakeACopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCharacterRestoreORIG As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharacterResetUniqueID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCharacterDeleteCharacter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharacterDeleteORIGBackup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLinksMyTQWebsite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLinksMyWebsiteForums As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuLinksWordsFromTheSoul As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuLinksTitanQuestNet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLinksTQITWiki As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLinksRavensModsDownloads As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDownloadLite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDownloadFull As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDownloadOriginalGameFiles As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuDownloadTQLoot As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDownloadITLoot As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,196 @@
+Module modOther
+
+    Public Const strAppTitle As String = "BelsaRia's TQ Defiler.NET"
+
+    Public Sub ErrorEvent(ByVal intNum As Integer, ByVal strDesc As String, ByVal strSource As String, ByVal strTitleBar As String)
+        If intNum <> 13 And intNum <> 5 Then MsgBox("Error #" & intNum & ": " & strDesc & vbCrLf & Err.Source, MsgBoxStyle.Exclamation, strAppTitle & " " & strTitleBar)
+    End Sub
+
+    Public Sub ErrorEvent2(ByVal ex As Exception, ByVal strMessage As String, ByVal strTitleBar As String)
+        MsgBox(strMessage & vbCrLf & vbCrLf & "Exception Description:" & vbCrLf & ex.Message & vbCrLf & vbCrLf & "Exception Method:" & vbCrLf & ex.TargetSite.ToString, MsgBoxStyle.Exclamation, strAppTitle & " " & strTitleBar)
+    End Sub
+
+    Public Function GetData(ByVal strURL As String) As String
+        Dim strReturn As String = ""
+        Dim intFF As Integer = FreeFile()
+
+        If Exists("tmp.tmp") Then FileIO.FileSystem.DeleteFile("tmp.tmp")
+        Try
+            My.Computer.Network.DownloadFile(strURL, "tmp.tmp")
+        Catch ex As Exception
+            Return strReturn
+        End Try
+
+        Dim strCurLine As String = ""
+        FileOpen(intFF, "tmp.tmp", OpenMode.Input)
+        Do Until EOF(intFF)
+            If strCurLine = "" Then
+                strCurLine = LineInput(intFF)
+            Else
+                strCurLine = strCurLine & vbCrLf & LineInput(intFF)
+            End If
+        Loop
+        FileClose(intFF)
+        FileIO.FileSystem.DeleteFile("tmp.tmp")
+
+        strReturn = strCurLine
+        Return strReturn
+    End Function
+
+    Public Sub DisplayIcon(ByVal strMessage As String, Optional ByVal strTitle As String = Nothing, Optional ByVal sysIcon As ToolTipIcon = ToolTipIcon.None, Optional ByVal intTimeOut As Integer = 2000)
+        If strTitle <> Nothing Then frmMain.sysIcon.BalloonTipTitle = strTitle
+        If sysIcon <> ToolTipIcon.None Then frmMain.sysIcon.BalloonTipIcon = sysIcon
+        frmMain.sysIcon.BalloonTipText = strMessage
+        frmMain.sysIcon.ShowBalloonTip(intTimeOut)
+    End Sub
+
+    Public Sub OpenWeb(ByVal strURL As String)
+        Dim lngRet As Long
+        lngRet = ShellExecute(frmMain.Handle, "open", strURL, CStr(0L), CStr(0L), 1)
+        If lngRet = 31 Then
+            MsgBox("Couldn't load the default web application!")
+            Shell("rundll32.exe shell32.dll,OpenAs_RunDLL " & strURL, vbNormalFocus)
+        End If
+    End Sub
+
+    Public Sub CheckIsRunning()
+        Dim intTitan As Integer = FindWindow("Titan Quest", "Titan Quest")
+        Dim intIT As Integer = FindWindow("Titan Quest: Immortal Throne", "Titan Quest: Immortal Throne")
+        If (intTitan <> 0 Or intIT <> 0) And frmSettings.chkDisableTQWarnings.Checked = False Then
+            MsgBox("Titan Quest is currently running, please make sure you do not edit a character that's currently in the game, this will have untested results!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Game Running!")
+        End If
+    End Sub
+
+    Public Function CleanStr(ByVal strString As String) As String
+        On Error GoTo Handler
+
+        If Right(strString, 1) = "\" Then
+            strString = Left(strString, Len(strString) - 1)
+        End If
+        Replace(Right(strString, 15), "//", "/")
+
+        Return strString
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(Clean String Error)")
+    End Function
+
+    Public Function Exists(ByVal strPath As String) As Boolean
+        On Error Resume Next
+        Exists = True
+        If FileIO.FileSystem.FileExists(strPath) = False And FileIO.FileSystem.DirectoryExists(strPath) = False Then Exists = False
+    End Function
+
+    Public Sub Rename(ByVal strOld As String, ByVal strNew As String)
+        On Error GoTo Handler
+        If Exists(strNew) = True Then
+            Kill(strNew)
+        End If
+        FileCopy(strOld, strNew)
+        Kill(strOld)
+        Exit Sub
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(Rename() Error)")
+    End Sub
+
+#Region "Registry"
+    Public Function ReadKey(ByVal strKeyName As String, ByVal strValueName As String, Optional ByVal strDefaultValue As String = "") As String
+        ' "HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\TQVault_is1", "InstallLocation"
+        On Error Resume Next
+        ReadKey = My.Computer.Registry.GetValue(strKeyName, strValueName, strDefaultValue)
+        If ReadKey = Nothing Then ReadKey = ""
+    End Function
+
+    Public Sub WriteKey(ByVal strKeyName As String, ByVal strValueName As String, ByVal Value As String)
+        On Error Resume Next
+        My.Computer.Registry.SetValue(strKeyName, strValueName, Value)
+    End Sub
+#End Region
+
+#Region "PATH FUNCTIONS"
+    Public Function VaultDirectory()
+        On Error GoTo Handler
+        Dim strData As String = ReadKey("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\TQVault_is1", "InstallLocation")
+        If strData = "" Then Return "N/A"
+        Return strData
+
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(VaultDirectory() Function Error)")
+        Exit Function
+    End Function
+
+    Public Function GameDirectory() As String
+        On Error GoTo Handler
+        GameDirectory = ReadKey("HKEY_LOCAL_MACHINE\SOFTWARE\Iron Lore\Titan Quest", "Install Location")
+        If GameDirectory = "" Then Return "N/A"
+
+        Exit Function
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(GameDirectory() Function Error)")
+        Exit Function
+    End Function
+
+    Public Function ITGameDirectory() As String
+        On Error GoTo Handler
+        ITGameDirectory = ReadKey("HKEY_LOCAL_MACHINE\SOFTWARE\Iron Lore\Titan Quest Immortal Throne", "Install Location")
+        If ITGameDirectory = "" Then Return "N/A"
+
+        Exit Function
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(ITGameDirectory() Function Error)")
+        Exit Function
+    End Function
+
+    Public Function MyDocuments() As String
+        On Error GoTo Handler
+
+        MyDocuments = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        If MyDocuments = "" Then Return "N/A"
+
+        Exit Function
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(MyDocuments() Function Error)")
+        Exit Function
+    End Function
+
+    Public Function SaveData() As String
+        On Error GoTo Handler
+
+        If MyDocuments() = "N/A" Then Return "N/A"
+        Return MyDocuments() & "\My Games\Titan Quest\SaveData"
+
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(SaveData() Function Error)")
+        Exit Function
+    End Function
+
+    Public Function ITSaveData() As String
+        On Error GoTo Handler
+
+        If MyDocuments() = "N/A" Then Return "N/A"
+        Return MyDocuments() & "\My Games\Titan Quest - Immortal Throne\SaveData"
+
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(ITSaveData() Function Error)")
+        Exit Function
+    End Function
+
+    Public Function GameCDKey() As String
+        On Error GoTo Handler
+        GameCDKey = ReadKey("HKEY_LOCAL_MACHINE\SOFTWARE\Iron Lore\Titan Quest", "CD Key")
+        Exit Function
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(GameCDKey() Function Error)")
+        Exit Function
+    End Function
+
+    Public Function ITGameCDKey() As String
+        On Error GoTo Handler
+        ITGameCDKey = ReadKey("HKEY_LOCAL_MACHINE\SOFTWARE\Iron Lore\Titan Quest Immortal Throne", "CD Key")
+        Exit Function
+Handler:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(ITGameCDKey() Function Error)")
+        Exit Function
+    End Function
+#End Region
+
+End Module
