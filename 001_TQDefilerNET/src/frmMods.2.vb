@@ -4,8 +4,6 @@ Imports System.Threading
 Partial Public Class frmMods
 	Inherits System.Windows.Forms.Form
 
-	Friend WithEvents lblITDortadorShowHidden As System.Windows.Forms.Label
-	Friend WithEvents chkITDortadorShowHidden As System.Windows.Forms.CheckBox
 
 	#Region "Handles"
 	Private Sub cmdClose_Click(
@@ -105,8 +103,8 @@ Partial Public Class frmMods
 		'Check for conflicting mods
 			
 			'Dortador NoArtifactIngredients + Dortador RemoveUncommonItems = crashes
-			If chkITDortadorNoArtifactIngredients.Checked _
-			 And chkITDortadorRemoveUncommonItems.Checked Then
+			If chkITBmanNoArtifactIngredients.Checked _
+			 And chkITBmanRemoveUncommonItems.Checked Then
 				MsgBox("Conflicting mods were found:" & vbNewLine & _
 				 "Dortador's 'No Artifact Ingredients'" & vbNewLine & _
 				 "Dortador's 'Remove UnCommon (Yellow) Items'" & vbNewLine & _
@@ -121,7 +119,7 @@ Partial Public Class frmMods
 				
 				' Only the artifact-ingredients mod is turned off. The uncommon-items mod stays
 				' active.
-				chkITDortadorNoArtifactIngredients.Checked = False
+				chkITBmanNoArtifactIngredients.Checked = False
 				
 				' The timer is turned back on only after the checkbox change has been made.
 				tmrRefresh.Enabled = True
@@ -257,10 +255,10 @@ Partial Public Class frmMods
 		 , vbInformation, "Mod Information")
 	End Sub
 
-	Private Sub lblITDortadorPotionStacking_Click(
+	Private Sub lblITBmanPotionStacking_Click(
 	 ByVal sender As System.Object, _
 	 ByVal e As System.EventArgs _
-	 ) Handles lblITDortadorPotionStacking.Click
+	 ) Handles lblITBmanPotionStacking.Click
 		MsgBox( _
 		 "Mod Type: DLL" & vbNewLine & _
 		 "Description: Allows you to stack your potions and scrolls infinitely in one stack for each potion or scroll type." & _
@@ -299,20 +297,20 @@ Partial Public Class frmMods
 		 , vbInformation, "Mod Information")
 	End Sub
 
-	Private Sub lblITDortadorRelicsInUniques_Click(
+	Private Sub lblITBmanRelicsInUniques_Click(
 	 ByVal sender As System.Object, _
 	 ByVal e As System.EventArgs _
-	 ) Handles lblITDortadorRelicsInUniques.Click
+	 ) Handles lblITBmanRelicsInUniques.Click
 		MsgBox( _
 		 "Mod Type: DLL" & vbNewLine & _
 		 "Description: Allows you to place relics/charms in epic (blue) and legendary (purple) items." _
 		 , vbInformation, "Mod Information")
 	End Sub
 
-	Private Sub lblITDortadorShowDamage_Click(
+	Private Sub lblITBmanShowDamage_Click(
 	 ByVal sender As System.Object, _
 	 ByVal e As System.EventArgs _
-	 ) Handles lblITDortadorShowDamage.Click
+	 ) Handles lblITBmanShowDamage.Click
 		MsgBox( _
 		 "Mod Type: DLL" & vbNewLine & _
 		 "Description: When 'Show Criticals' is checked within the game and this mod is active, all damage will be " & _
@@ -320,10 +318,10 @@ Partial Public Class frmMods
 		 , vbInformation, "Mod Information")
 	End Sub
 
-	Private Sub lblITDortadorFlyingBodies_Click(
+	Private Sub lblITBmanFlyingBodies_Click(
 	 ByVal sender As System.Object, _
 	 ByVal e As System.EventArgs _
-	 ) Handles lblITDortadorFlyingBodies.Click
+	 ) Handles lblITBmanFlyingBodies.Click
 		' This note only tells the user about the limit on these two mods. This handler does not
 		' enforce it.
 		MsgBox( _

@@ -41,10 +41,10 @@ Module modModsTQ
         ' A version of "N/A" means the version was not recognised. No offsets apply then, so all
         ' game.dll frames are disabled in the Else branch instead.
         If Exists(frmMain.strGameDir & "\game.dll") And Not frmMain.TQChar.Version = "N/A" Then
-            frmMods.fraBelsaRia.Enabled = True
-            frmMods.fraDortador.Enabled = True
+            frmMods.fraSoulSeekkor.Enabled = True
+            frmMods.fraBman.Enabled = True
             frmMods.fraRaven.Enabled = True
-            frmMods.fraSeldeVik.Enabled = True
+            frmMods.fraTeamAGRU.Enabled = True
 
             frmMain.TQChar.OpenFile(frmMain.strGameDir & "\game.dll", s)
 
@@ -414,40 +414,40 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &HB4265
-                frmMods.chkDortadorPotionStacking.Enabled = True
+                frmMods.chkBmanPotionStacking.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &HB4201
-                frmMods.chkDortadorPotionStacking.Enabled = True
+                frmMods.chkBmanPotionStacking.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &HB3B1C
-                frmMods.chkDortadorPotionStacking.Enabled = True
+                frmMods.chkBmanPotionStacking.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &HB4AC2
-                frmMods.chkDortadorPotionStacking.Enabled = True
+                frmMods.chkBmanPotionStacking.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &HB4E52
-                frmMods.chkDortadorPotionStacking.Enabled = True
+                frmMods.chkBmanPotionStacking.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &HB5063
-                frmMods.chkDortadorPotionStacking.Enabled = True
+                frmMods.chkBmanPotionStacking.Enabled = True
             Else
-                frmMods.chkDortadorPotionStacking.Enabled = False
+                frmMods.chkBmanPotionStacking.Enabled = False
             End If
 
             If iOffset <> 0 Then
                 Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
                 If iValue = &H90909090 Then
-                    frmMods.chkDortadorPotionStacking.Checked = True
-                    frmMods.chkDortadorPotionStacking.Enabled = True
-                    frmMods.chkDortadorPotionStacking.ForeColor = Color.Blue
+                    frmMods.chkBmanPotionStacking.Checked = True
+                    frmMods.chkBmanPotionStacking.Enabled = True
+                    frmMods.chkBmanPotionStacking.ForeColor = Color.Blue
                 ElseIf iValue = &H3788689 Then
-                    frmMods.chkDortadorPotionStacking.Checked = False
-                    frmMods.chkDortadorPotionStacking.Enabled = True
-                    frmMods.chkDortadorPotionStacking.ForeColor = Color.Black
+                    frmMods.chkBmanPotionStacking.Checked = False
+                    frmMods.chkBmanPotionStacking.Enabled = True
+                    frmMods.chkBmanPotionStacking.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorPotionStacking.Checked = False
-                    frmMods.chkDortadorPotionStacking.Enabled = False
-                    frmMods.chkDortadorPotionStacking.ForeColor = Color.Black
+                    frmMods.chkBmanPotionStacking.Checked = False
+                    frmMods.chkBmanPotionStacking.Enabled = False
+                    frmMods.chkBmanPotionStacking.ForeColor = Color.Black
                 End If
             End If
 
@@ -455,24 +455,24 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &H387CC
-                frmMods.chkDortadorFlyingBodies.Enabled = True
+                frmMods.chkBmanFlyingBodies.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &H387BE
-                frmMods.chkDortadorFlyingBodies.Enabled = True
+                frmMods.chkBmanFlyingBodies.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &H38727
-                frmMods.chkDortadorFlyingBodies.Enabled = True
+                frmMods.chkBmanFlyingBodies.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &H38324
-                frmMods.chkDortadorFlyingBodies.Enabled = True
+                frmMods.chkBmanFlyingBodies.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H383D7
-                frmMods.chkDortadorFlyingBodies.Enabled = True
+                frmMods.chkBmanFlyingBodies.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &H38544
-                frmMods.chkDortadorFlyingBodies.Enabled = True
+                frmMods.chkBmanFlyingBodies.Enabled = True
             Else
-                frmMods.chkDortadorFlyingBodies.Enabled = False
+                frmMods.chkBmanFlyingBodies.Enabled = False
             End If
 
             If iOffset <> 0 Then
@@ -482,17 +482,17 @@ Module modModsTQ
                 ' 1.08, 1.20 and 1.30 share the applied value, but all six versions have different
                 ' original values.
                 If (iValue = &H101729A0 And frmMain.TQChar.Version = "1.08") Or (iValue = &H10171AA0 And frmMain.TQChar.Version = "1.01") Or (iValue = &H10170B58 And frmMain.TQChar.Version = "1.11") Or (iValue = &H10173200 And frmMain.TQChar.Version = "1.15") Or (iValue = &H101729A0 And frmMain.TQChar.Version = "1.20") Or (iValue = &H101729A0 And frmMain.TQChar.Version = "1.30") Then
-                    frmMods.chkDortadorFlyingBodies.Checked = True
-                    frmMods.chkDortadorFlyingBodies.Enabled = True
-                    frmMods.chkDortadorFlyingBodies.ForeColor = Color.Blue
+                    frmMods.chkBmanFlyingBodies.Checked = True
+                    frmMods.chkBmanFlyingBodies.Enabled = True
+                    frmMods.chkBmanFlyingBodies.ForeColor = Color.Blue
                 ElseIf (iValue = &H10131B48 And frmMain.TQChar.Version = "1.08") Or (iValue = &H10130AB0 And frmMain.TQChar.Version = "1.01") Or (iValue = &H10131B70 And frmMain.TQChar.Version = "1.11") Or (iValue = &H10131C18 And frmMain.TQChar.Version = "1.15") Or (iValue = &H10132BB0 And frmMain.TQChar.Version = "1.20") Or (iValue = &H10132DB0 And frmMain.TQChar.Version = "1.30") Then
-                    frmMods.chkDortadorFlyingBodies.Checked = False
-                    frmMods.chkDortadorFlyingBodies.Enabled = True
-                    frmMods.chkDortadorFlyingBodies.ForeColor = Color.Black
+                    frmMods.chkBmanFlyingBodies.Checked = False
+                    frmMods.chkBmanFlyingBodies.Enabled = True
+                    frmMods.chkBmanFlyingBodies.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorFlyingBodies.Checked = False
-                    frmMods.chkDortadorFlyingBodies.Enabled = False
-                    frmMods.chkDortadorFlyingBodies.ForeColor = Color.Black
+                    frmMods.chkBmanFlyingBodies.Checked = False
+                    frmMods.chkBmanFlyingBodies.Enabled = False
+                    frmMods.chkBmanFlyingBodies.ForeColor = Color.Black
                 End If
             End If
 
@@ -500,40 +500,40 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &H38A35
-                frmMods.chkDortadorShowDamage.Enabled = True
+                frmMods.chkBmanShowDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &H38A27
-                frmMods.chkDortadorShowDamage.Enabled = True
+                frmMods.chkBmanShowDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &H38990
-                frmMods.chkDortadorShowDamage.Enabled = True
+                frmMods.chkBmanShowDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &H3858D
-                frmMods.chkDortadorShowDamage.Enabled = True
+                frmMods.chkBmanShowDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H38640
-                frmMods.chkDortadorShowDamage.Enabled = True
+                frmMods.chkBmanShowDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &H387AD
-                frmMods.chkDortadorShowDamage.Enabled = True
+                frmMods.chkBmanShowDamage.Enabled = True
             Else
-                frmMods.chkDortadorShowDamage.Enabled = False
+                frmMods.chkBmanShowDamage.Enabled = False
             End If
 
             If iOffset <> 0 Then
                 Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
                 If iValue = &H90909090 Then
-                    frmMods.chkDortadorShowDamage.Checked = True
-                    frmMods.chkDortadorShowDamage.Enabled = True
-                    frmMods.chkDortadorShowDamage.ForeColor = Color.Blue
+                    frmMods.chkBmanShowDamage.Checked = True
+                    frmMods.chkBmanShowDamage.Enabled = True
+                    frmMods.chkBmanShowDamage.ForeColor = Color.Blue
                 ElseIf iValue = &H1AD850F Then
-                    frmMods.chkDortadorShowDamage.Checked = False
-                    frmMods.chkDortadorShowDamage.Enabled = True
-                    frmMods.chkDortadorShowDamage.ForeColor = Color.Black
+                    frmMods.chkBmanShowDamage.Checked = False
+                    frmMods.chkBmanShowDamage.Enabled = True
+                    frmMods.chkBmanShowDamage.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorShowDamage.Checked = False
-                    frmMods.chkDortadorShowDamage.Enabled = False
-                    frmMods.chkDortadorShowDamage.ForeColor = Color.Black
+                    frmMods.chkBmanShowDamage.Checked = False
+                    frmMods.chkBmanShowDamage.Enabled = False
+                    frmMods.chkBmanShowDamage.ForeColor = Color.Black
                 End If
             End If
 
@@ -542,9 +542,9 @@ Module modModsTQ
             ' Only 1.08 has an offset for this mod.
             If frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H386B5
-                frmMods.chkDortadorRockinCriticals.Enabled = True
+                frmMods.chkBmanRockinCriticals.Enabled = True
             Else
-                frmMods.chkDortadorRockinCriticals.Enabled = False
+                frmMods.chkBmanRockinCriticals.Enabled = False
             End If
 
             If iOffset <> 0 Then
@@ -552,17 +552,17 @@ Module modModsTQ
                 ' Neither state here is the repeated filler word used by other features, so both
                 ' values must match exactly.
                 If iValue = &H11A1EE9 Then
-                    frmMods.chkDortadorRockinCriticals.Checked = True
-                    frmMods.chkDortadorRockinCriticals.Enabled = True
-                    frmMods.chkDortadorRockinCriticals.ForeColor = Color.Blue
+                    frmMods.chkBmanRockinCriticals.Checked = True
+                    frmMods.chkBmanRockinCriticals.Enabled = True
+                    frmMods.chkBmanRockinCriticals.ForeColor = Color.Blue
                 ElseIf iValue = &H516B4D8D Then
-                    frmMods.chkDortadorRockinCriticals.Checked = False
-                    frmMods.chkDortadorRockinCriticals.Enabled = True
-                    frmMods.chkDortadorRockinCriticals.ForeColor = Color.Black
+                    frmMods.chkBmanRockinCriticals.Checked = False
+                    frmMods.chkBmanRockinCriticals.Enabled = True
+                    frmMods.chkBmanRockinCriticals.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorRockinCriticals.Checked = False
-                    frmMods.chkDortadorRockinCriticals.Enabled = False
-                    frmMods.chkDortadorRockinCriticals.ForeColor = Color.Black
+                    frmMods.chkBmanRockinCriticals.Checked = False
+                    frmMods.chkBmanRockinCriticals.Enabled = False
+                    frmMods.chkBmanRockinCriticals.ForeColor = Color.Black
                 End If
             End If
 
@@ -570,24 +570,24 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &H9755B
-                frmMods.chkDortadorRelicsInUniques.Enabled = True
+                frmMods.chkBmanRelicsInUniques.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &H974F7
-                frmMods.chkDortadorRelicsInUniques.Enabled = True
+                frmMods.chkBmanRelicsInUniques.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &H96E19
-                frmMods.chkDortadorRelicsInUniques.Enabled = True
+                frmMods.chkBmanRelicsInUniques.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &H98114
-                frmMods.chkDortadorRelicsInUniques.Enabled = True
+                frmMods.chkBmanRelicsInUniques.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H983E6
-                frmMods.chkDortadorRelicsInUniques.Enabled = True
+                frmMods.chkBmanRelicsInUniques.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &H986F4
-                frmMods.chkDortadorRelicsInUniques.Enabled = True
+                frmMods.chkBmanRelicsInUniques.Enabled = True
             Else
-                frmMods.chkDortadorRelicsInUniques.Enabled = False
+                frmMods.chkBmanRelicsInUniques.Enabled = False
             End If
 
             If iOffset <> 0 Then
@@ -595,17 +595,17 @@ Module modModsTQ
                 ' The applied and original values differ only in their low 16 bits. Both checks
                 ' therefore also confirm that the neighbouring bytes are unchanged.
                 If iValue = &HF8839090 Then
-                    frmMods.chkDortadorRelicsInUniques.Checked = True
-                    frmMods.chkDortadorRelicsInUniques.Enabled = True
-                    frmMods.chkDortadorRelicsInUniques.ForeColor = Color.Blue
+                    frmMods.chkBmanRelicsInUniques.Checked = True
+                    frmMods.chkBmanRelicsInUniques.Enabled = True
+                    frmMods.chkBmanRelicsInUniques.ForeColor = Color.Blue
                 ElseIf iValue = &HF8831274 Then
-                    frmMods.chkDortadorRelicsInUniques.Checked = False
-                    frmMods.chkDortadorRelicsInUniques.Enabled = True
-                    frmMods.chkDortadorRelicsInUniques.ForeColor = Color.Black
+                    frmMods.chkBmanRelicsInUniques.Checked = False
+                    frmMods.chkBmanRelicsInUniques.Enabled = True
+                    frmMods.chkBmanRelicsInUniques.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorRelicsInUniques.Checked = False
-                    frmMods.chkDortadorRelicsInUniques.Enabled = False
-                    frmMods.chkDortadorRelicsInUniques.ForeColor = Color.Black
+                    frmMods.chkBmanRelicsInUniques.Checked = False
+                    frmMods.chkBmanRelicsInUniques.Enabled = False
+                    frmMods.chkBmanRelicsInUniques.ForeColor = Color.Black
                 End If
             End If
 
@@ -613,24 +613,24 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &H9726D
-                frmMods.chkDortadorRelicsInAll.Enabled = True
+                frmMods.chkBmanRelicsInAll.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &H97209
-                frmMods.chkDortadorRelicsInAll.Enabled = True
+                frmMods.chkBmanRelicsInAll.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &H96B2B
-                frmMods.chkDortadorRelicsInAll.Enabled = True
+                frmMods.chkBmanRelicsInAll.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &H97E26
-                frmMods.chkDortadorRelicsInAll.Enabled = True
+                frmMods.chkBmanRelicsInAll.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H980F8
-                frmMods.chkDortadorRelicsInAll.Enabled = True
+                frmMods.chkBmanRelicsInAll.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &H98412
-                frmMods.chkDortadorRelicsInAll.Enabled = True
+                frmMods.chkBmanRelicsInAll.Enabled = True
             Else
-                frmMods.chkDortadorRelicsInAll.Enabled = False
+                frmMods.chkBmanRelicsInAll.Enabled = False
             End If
 
             If iOffset <> 0 Then
@@ -638,17 +638,17 @@ Module modModsTQ
                 ' The applied and original values share only their top byte. The other three bytes
                 ' decide the state.
                 If iValue = &HEB9001B0 Then
-                    frmMods.chkDortadorRelicsInAll.Checked = True
-                    frmMods.chkDortadorRelicsInAll.Enabled = True
-                    frmMods.chkDortadorRelicsInAll.ForeColor = Color.Blue
+                    frmMods.chkBmanRelicsInAll.Checked = True
+                    frmMods.chkBmanRelicsInAll.Enabled = True
+                    frmMods.chkBmanRelicsInAll.ForeColor = Color.Blue
                 ElseIf iValue = &HEBC0950F Then
-                    frmMods.chkDortadorRelicsInAll.Checked = False
-                    frmMods.chkDortadorRelicsInAll.Enabled = True
-                    frmMods.chkDortadorRelicsInAll.ForeColor = Color.Black
+                    frmMods.chkBmanRelicsInAll.Checked = False
+                    frmMods.chkBmanRelicsInAll.Enabled = True
+                    frmMods.chkBmanRelicsInAll.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorRelicsInAll.Checked = False
-                    frmMods.chkDortadorRelicsInAll.Enabled = False
-                    frmMods.chkDortadorRelicsInAll.ForeColor = Color.Black
+                    frmMods.chkBmanRelicsInAll.Checked = False
+                    frmMods.chkBmanRelicsInAll.Enabled = False
+                    frmMods.chkBmanRelicsInAll.ForeColor = Color.Black
                 End If
             End If
 
@@ -656,41 +656,41 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &H9707D
-                frmMods.chkDortadorRelicsAreRelative.Enabled = True
+                frmMods.chkBmanRelicsAreRelative.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &H97019
-                frmMods.chkDortadorRelicsAreRelative.Enabled = True
+                frmMods.chkBmanRelicsAreRelative.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &H9693B
-                frmMods.chkDortadorRelicsAreRelative.Enabled = True
+                frmMods.chkBmanRelicsAreRelative.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &H97C36
-                frmMods.chkDortadorRelicsAreRelative.Enabled = True
+                frmMods.chkBmanRelicsAreRelative.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H97F08
-                frmMods.chkDortadorRelicsAreRelative.Enabled = True
+                frmMods.chkBmanRelicsAreRelative.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &H98222
-                frmMods.chkDortadorRelicsAreRelative.Enabled = True
+                frmMods.chkBmanRelicsAreRelative.Enabled = True
             Else
-                frmMods.chkDortadorRelicsAreRelative.Enabled = False
+                frmMods.chkBmanRelicsAreRelative.Enabled = False
             End If
 
             If iOffset <> 0 Then
                 bValue = frmMain.TQChar.GetByte(iOffset, s)
                 ' A single byte at this offset tells the two states apart.
                 If bValue = &HB3 Then
-                    frmMods.chkDortadorRelicsAreRelative.Checked = True
-                    frmMods.chkDortadorRelicsAreRelative.Enabled = True
-                    frmMods.chkDortadorRelicsAreRelative.ForeColor = Color.Blue
+                    frmMods.chkBmanRelicsAreRelative.Checked = True
+                    frmMods.chkBmanRelicsAreRelative.Enabled = True
+                    frmMods.chkBmanRelicsAreRelative.ForeColor = Color.Blue
                 ElseIf bValue = &H32 Then
-                    frmMods.chkDortadorRelicsAreRelative.Checked = False
-                    frmMods.chkDortadorRelicsAreRelative.Enabled = True
-                    frmMods.chkDortadorRelicsAreRelative.ForeColor = Color.Black
+                    frmMods.chkBmanRelicsAreRelative.Checked = False
+                    frmMods.chkBmanRelicsAreRelative.Enabled = True
+                    frmMods.chkBmanRelicsAreRelative.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorRelicsAreRelative.Checked = False
-                    frmMods.chkDortadorRelicsAreRelative.Enabled = False
-                    frmMods.chkDortadorRelicsAreRelative.ForeColor = Color.Black
+                    frmMods.chkBmanRelicsAreRelative.Checked = False
+                    frmMods.chkBmanRelicsAreRelative.Enabled = False
+                    frmMods.chkBmanRelicsAreRelative.ForeColor = Color.Black
                 End If
             End If
 
@@ -698,24 +698,24 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &H1A55F
-                frmMods.chkDortadorRemoveBrokenItems.Enabled = True
+                frmMods.chkBmanRemoveBrokenItems.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &H1A55F
-                frmMods.chkDortadorRemoveBrokenItems.Enabled = True
+                frmMods.chkBmanRemoveBrokenItems.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &H1A20B
-                frmMods.chkDortadorRemoveBrokenItems.Enabled = True
+                frmMods.chkBmanRemoveBrokenItems.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &H1A4DE
-                frmMods.chkDortadorRemoveBrokenItems.Enabled = True
+                frmMods.chkBmanRemoveBrokenItems.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H1A27D
-                frmMods.chkDortadorRemoveBrokenItems.Enabled = True
+                frmMods.chkBmanRemoveBrokenItems.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &H1A2AB
-                frmMods.chkDortadorRemoveBrokenItems.Enabled = True
+                frmMods.chkBmanRemoveBrokenItems.Enabled = True
             Else
-                frmMods.chkDortadorRemoveBrokenItems.Enabled = False
+                frmMods.chkBmanRemoveBrokenItems.Enabled = False
             End If
 
             If iOffset <> 0 Then
@@ -723,17 +723,17 @@ Module modModsTQ
                 ' As with the relic check, only the low 16 bits differ. The matching high half
                 ' confirms the surrounding code is as expected.
                 If iValue = &H4D8D9090 Then
-                    frmMods.chkDortadorRemoveBrokenItems.Checked = True
-                    frmMods.chkDortadorRemoveBrokenItems.Enabled = True
-                    frmMods.chkDortadorRemoveBrokenItems.ForeColor = Color.Blue
+                    frmMods.chkBmanRemoveBrokenItems.Checked = True
+                    frmMods.chkBmanRemoveBrokenItems.Enabled = True
+                    frmMods.chkBmanRemoveBrokenItems.ForeColor = Color.Blue
                 ElseIf iValue = &H4D8D0874 Then
-                    frmMods.chkDortadorRemoveBrokenItems.Checked = False
-                    frmMods.chkDortadorRemoveBrokenItems.Enabled = True
-                    frmMods.chkDortadorRemoveBrokenItems.ForeColor = Color.Black
+                    frmMods.chkBmanRemoveBrokenItems.Checked = False
+                    frmMods.chkBmanRemoveBrokenItems.Enabled = True
+                    frmMods.chkBmanRemoveBrokenItems.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorRemoveBrokenItems.Checked = False
-                    frmMods.chkDortadorRemoveBrokenItems.Enabled = False
-                    frmMods.chkDortadorRemoveBrokenItems.ForeColor = Color.Black
+                    frmMods.chkBmanRemoveBrokenItems.Checked = False
+                    frmMods.chkBmanRemoveBrokenItems.Enabled = False
+                    frmMods.chkBmanRemoveBrokenItems.ForeColor = Color.Black
                 End If
             End If
 
@@ -741,40 +741,40 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &H38B47
-                frmMods.chkDortadorShowPetDamage.Enabled = True
+                frmMods.chkBmanShowPetDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &H38B39
-                frmMods.chkDortadorShowPetDamage.Enabled = True
+                frmMods.chkBmanShowPetDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &H38AA2
-                frmMods.chkDortadorShowPetDamage.Enabled = True
+                frmMods.chkBmanShowPetDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &H3869F
-                frmMods.chkDortadorShowPetDamage.Enabled = True
+                frmMods.chkBmanShowPetDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H38752
-                frmMods.chkDortadorShowPetDamage.Enabled = True
+                frmMods.chkBmanShowPetDamage.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &H388BF
-                frmMods.chkDortadorShowPetDamage.Enabled = True
+                frmMods.chkBmanShowPetDamage.Enabled = True
             Else
-                frmMods.chkDortadorShowPetDamage.Enabled = False
+                frmMods.chkBmanShowPetDamage.Enabled = False
             End If
 
             If iOffset <> 0 Then
                 Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
                 If iValue = &H90909090 Then
-                    frmMods.chkDortadorShowPetDamage.Checked = True
-                    frmMods.chkDortadorShowPetDamage.Enabled = True
-                    frmMods.chkDortadorShowPetDamage.ForeColor = Color.Blue
+                    frmMods.chkBmanShowPetDamage.Checked = True
+                    frmMods.chkBmanShowPetDamage.Enabled = True
+                    frmMods.chkBmanShowPetDamage.ForeColor = Color.Blue
                 ElseIf iValue = &H92850F Then
-                    frmMods.chkDortadorShowPetDamage.Checked = False
-                    frmMods.chkDortadorShowPetDamage.Enabled = True
-                    frmMods.chkDortadorShowPetDamage.ForeColor = Color.Black
+                    frmMods.chkBmanShowPetDamage.Checked = False
+                    frmMods.chkBmanShowPetDamage.Enabled = True
+                    frmMods.chkBmanShowPetDamage.ForeColor = Color.Black
                 Else
-                    frmMods.chkDortadorShowPetDamage.Checked = False
-                    frmMods.chkDortadorShowPetDamage.Enabled = False
-                    frmMods.chkDortadorShowPetDamage.ForeColor = Color.Black
+                    frmMods.chkBmanShowPetDamage.Checked = False
+                    frmMods.chkBmanShowPetDamage.Enabled = False
+                    frmMods.chkBmanShowPetDamage.ForeColor = Color.Black
                 End If
             End If
 
@@ -1012,16 +1012,16 @@ Module modModsTQ
         Else
             ' Reached when game.dll is missing or the version is "N/A". The whole group of
             ' game.dll frames is disabled rather than each checkbox.
-            frmMods.fraBelsaRia.Enabled = False
-            frmMods.fraDortador.Enabled = False
+            frmMods.fraSoulSeekkor.Enabled = False
+            frmMods.fraBman.Enabled = False
             frmMods.fraRaven.Enabled = False
-            frmMods.fraSeldeVik.Enabled = False
+            frmMods.fraTeamAGRU.Enabled = False
         End If
 
         ' engine.dll has only the time-of-day mod. Its frame is handled separately, so a missing
         ' engine.dll does not affect the game.dll frames.
         If Exists(frmMain.strGameDir & "\engine.dll") And Not frmMain.TQChar.Version = "N/A" Then
-            frmMods.fraPelvaZo.Enabled = True
+            frmMods.fraMaxSound.Enabled = True
 
             frmMain.TQChar.OpenFile(frmMain.strGameDir & "\engine.dll", s)
 
@@ -1029,24 +1029,24 @@ Module modModsTQ
 
             If frmMain.TQChar.Version = "1.30" Then
                 iOffset = &H1E434
-                frmMods.chkPelvaZoFreezeTime.Enabled = True
+                frmMods.chkMaxSoundFreezeTime.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.20" Then
                 iOffset = &H1E3E4
-                frmMods.chkPelvaZoFreezeTime.Enabled = True
+                frmMods.chkMaxSoundFreezeTime.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.15" Then
                 iOffset = &H1E584
-                frmMods.chkPelvaZoFreezeTime.Enabled = True
+                frmMods.chkMaxSoundFreezeTime.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.11" Then
                 iOffset = &H1D6E4
-                frmMods.chkPelvaZoFreezeTime.Enabled = True
+                frmMods.chkMaxSoundFreezeTime.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.08" Then
                 iOffset = &H1D4B4
-                frmMods.chkPelvaZoFreezeTime.Enabled = True
+                frmMods.chkMaxSoundFreezeTime.Enabled = True
             ElseIf frmMain.TQChar.Version = "1.01" Then
                 iOffset = &H1DDF4
-                frmMods.chkPelvaZoFreezeTime.Enabled = True
+                frmMods.chkMaxSoundFreezeTime.Enabled = True
             Else
-                frmMods.chkPelvaZoFreezeTime.Enabled = False
+                frmMods.chkMaxSoundFreezeTime.Enabled = False
             End If
 
             If iOffset <> 0 Then
@@ -1054,9 +1054,9 @@ Module modModsTQ
                 ' When this byte shows the mod is applied, the value stored right after it is read
                 ' for display.
                 If bValue = &HB8 Then
-                    frmMods.chkPelvaZoFreezeTime.Checked = True
-                    frmMods.chkPelvaZoFreezeTime.Enabled = True
-                    frmMods.chkPelvaZoFreezeTime.ForeColor = Color.Blue
+                    frmMods.chkMaxSoundFreezeTime.Checked = True
+                    frmMods.chkMaxSoundFreezeTime.Enabled = True
+                    frmMods.chkMaxSoundFreezeTime.ForeColor = Color.Blue
                     ' For every version, n is iOffset + 1. For example, 1.30 uses &H1E434 for the
                     ' marker byte and &H1E435 for the stored Single.
                     Dim n As Integer = 0
@@ -1080,24 +1080,24 @@ Module modModsTQ
                     If n > 0 Then
                         Dim sVal As Single = frmMain.TQChar.GetSingle(n, s)
                         ' The label shows the frozen time value read from the file.
-                        frmMods.chkPelvaZoFreezeTime.Text = "Freeze Time Of Day <" & sVal & "> (v1.01 to v1.30)"
+                        frmMods.chkMaxSoundFreezeTime.Text = "Freeze Time Of Day <" & sVal & "> (v1.01 to v1.30)"
                     End If
                 ElseIf bValue = &H8B Then
-                    frmMods.chkPelvaZoFreezeTime.Checked = False
-                    frmMods.chkPelvaZoFreezeTime.Enabled = True
-                    frmMods.chkPelvaZoFreezeTime.ForeColor = Color.Black
-                    frmMods.chkPelvaZoFreezeTime.Text = "Остановить время суток (v1.01 до v1.30)"
+                    frmMods.chkMaxSoundFreezeTime.Checked = False
+                    frmMods.chkMaxSoundFreezeTime.Enabled = True
+                    frmMods.chkMaxSoundFreezeTime.ForeColor = Color.Black
+                    frmMods.chkMaxSoundFreezeTime.Text = "Остановить время суток (v1.01 до v1.30)"
                 Else
-                    frmMods.chkPelvaZoFreezeTime.Checked = False
-                    frmMods.chkPelvaZoFreezeTime.Enabled = False
-                    frmMods.chkPelvaZoFreezeTime.ForeColor = Color.Black
-                    frmMods.chkPelvaZoFreezeTime.Text = "Остановить время суток (v1.01 до v1.30)"
+                    frmMods.chkMaxSoundFreezeTime.Checked = False
+                    frmMods.chkMaxSoundFreezeTime.Enabled = False
+                    frmMods.chkMaxSoundFreezeTime.ForeColor = Color.Black
+                    frmMods.chkMaxSoundFreezeTime.Text = "Остановить время суток (v1.01 до v1.30)"
                 End If
             End If
 
             s.Close()
         Else
-            frmMods.fraPelvaZo.Enabled = False
+            frmMods.fraMaxSound.Enabled = False
         End If
 
         ' The executable holds two mods, both known only for 1.20 and 1.30. Other recognised
