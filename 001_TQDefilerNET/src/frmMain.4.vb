@@ -217,6 +217,21 @@ Err:
 ' text.
 Err:
     End Sub
+    ''' <summary>
+    ''' The quote of the day from the update site: its first line is the quote, shown in lblQOTD
+    ''' and left in tmrQOTD.Tag for the scroller; its second line, when there is one, is the quote's
+    ''' link, kept in lblQuoteLink.Tag.
+    ''' </summary>
+    Private Sub GetQuote()
+        On Error GoTo Err
+        Dim strQuote() As String = Split(GetData("http://www.defiler-updates.example/apps/tqdefiler/netquoteoftheday.txt"), vbCrLf)
+        tmrQOTD.Tag = strQuote(0)
+        lblQOTD.Text = strQuote(0)
+        If UBound(strQuote) > 0 Then lblQuoteLink.Tag = strQuote(1)
+        Exit Sub
+Err:
+        ErrorEvent(Err.Number, Err.Description, Err.Source, "(Get Quote Error)")
+    End Sub
 
     Private Sub cmdGetNews_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetNews.Click
         On Error GoTo Err

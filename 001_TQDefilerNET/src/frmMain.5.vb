@@ -32,6 +32,18 @@ Partial Public Class frmMain
             optWPsLegendary.Text = "Легенда (" & .NumWaypointsLegendary & ")"
         End With
     End Sub
+    ''' <summary>
+    ''' MouseUp of each chkCity box (wired in InitializeCityCollection): sets that one city's
+    ''' waypoint for the difficulty in fraSelectDifficulty.Tag; the box number is its index.
+    ''' </summary>
+    Private Sub colCityMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        TQChar.SetWaypoint(fraSelectDifficulty.Tag, CInt(Mid(sender.Name, Len("chkCity") + 1)), sender.Checked)
+        With TQChar
+            optWPsNormal.Text = "Норма (" & .NumWaypointsNormal & ")"
+            optWPsEpic.Text = "Эпос (" & .NumWaypointsEpic & ")"
+            optWPsLegendary.Text = "Легенда (" & .NumWaypointsLegendary & ")"
+        End With
+    End Sub
 #End Region
 
 #Region "Buttons and Controls"

@@ -193,4 +193,64 @@ Handler:
     End Function
 #End Region
 
+#Region "CHARACTER LISTS"
+    ''' <summary>
+    ''' Lists the characters of both save folders (strMain and strUser) of Titan Quest and of Immortal
+    ''' Throne: lstList gets the name with its tag from Settings, lstFiles the full path of its
+    ''' player.chr at the same index.
+    ''' </summary>
+    Public Sub ScanDirs(ByVal strPath As String, ByVal strITPath As String, ByVal strMain As String, ByVal strUser As String, ByVal lstList As ListBox, ByVal lstFiles As ListBox)
+        Dim strFiles As New List(Of String)
+        Dim strNames As List(Of String) = ListCharacters(strPath, strITPath, strMain, strUser, strFiles)
+        lstList.Items.Clear()
+        lstFiles.Items.Clear()
+        lstList.Items.AddRange(strNames.ToArray())
+        lstFiles.Items.AddRange(strFiles.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' True when the characters on disk no longer match what lstList shows.
+    ''' </summary>
+    Public Function CheckDirsChanged(ByVal strPath As String, ByVal strITPath As String, ByVal strMain As String, ByVal strUser As String, ByVal lstList As ListBox) As Boolean
+        Dim strNames As List(Of String) = ListCharacters(strPath, strITPath, strMain, strUser, New List(Of String))
+        If strNames.Count <> lstList.Items.Count Then Return True
+        For i As Integer = 0 To strNames.Count - 1
+            If strNames(i) <> CStr(lstList.Items(i)) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The characters are the "_name" folders holding a player.chr; the show settings and the four
+    ''' tags of Settings decide which are listed and how.
+    ''' </summary>
+    Private Function ListCharacters(ByVal strPath As String, ByVal strITPath As String, ByVal strMain As String, ByVal strUser As String, ByVal strFiles As List(Of String)) As List(Of String)
+        Dim strNames As New List(Of String)
+        With frmSettings
+            If Not .chkShowITOnly.Checked Then
+                If .chkTQMain.Checked Then AddCharacters(strPath & "\" & strMain, .txtMainTag.Text, strNames, strFiles)
+                If .chkTQCustom.Checked Then AddCharacters(strPath & "\" & strUser, .txtCustomTag.Text, strNames, strFiles)
+            End If
+            If .chkITMain.Checked Then AddCharacters(strITPath & "\" & strMain, .txtMainITTag.Text, strNames, strFiles)
+            If .chkITCustom.Checked Then AddCharacters(strITPath & "\" & strUser, .txtCustomITTag.Text, strNames, strFiles)
+        End With
+        Return strNames
+    End Function
+
+    Private Sub AddCharacters(ByVal strFolder As String, ByVal strTag As String, ByVal strNames As List(Of String), ByVal strFiles As List(Of String))
+        If Not FileIO.FileSystem.DirectoryExists(strFolder) Then Exit Sub
+        Dim strDirs As New List(Of String)
+        For Each strDir As String In IO.Directory.GetDirectories(strFolder)
+            strDirs.Add(IO.Path.GetFileName(strDir))
+        Next
+        strDirs.Sort(StringComparer.OrdinalIgnoreCase)
+        For Each strDir As String In strDirs
+            If Left(strDir, 1) = "_" And Exists(strFolder & "\" & strDir & "\player.chr") Then
+                strNames.Add(Mid(strDir, 2) & " " & strTag)
+                strFiles.Add(strFolder & "\" & strDir & "\player.chr")
+            End If
+        Next
+    End Sub
+#End Region
+
 End Module
