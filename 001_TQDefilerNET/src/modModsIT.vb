@@ -13,10 +13,10 @@ Module modModsIT
         Dim lWindow As Long = FindWindow("Titan Quest: Immortal Throne", "Titan Quest: Immortal Throne")
         If Not lWindow = 0 Then
             MsgBox("Titan Quest: Immortal Throne must not be loaded before you try to mod it!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "BelsaRia's TQ Defiler")
-            frmMods.tabMain.TabPages(1).Enabled = False
+            frmMods.IT.Enabled = False
             Exit Sub
         Else
-            frmMods.tabMain.TabPages(1).Enabled = True
+            frmMods.IT.Enabled = True
         End If
 
         If Not Exists(frmMain.strITGameDir & "\Game.bak") And Exists(frmMain.strITGameDir & "\Game.dll") Then FileCopy(CleanStr(frmMain.strITGameDir & "\Game.dll"), CleanStr(frmMain.strITGameDir & "\Game.bak")) : MsgBox("Резервный файл Game.dll (IT) успешно создан! Если у вас возникнут проблемы, то просто восстановить резервную копию файла (Game.bak).", vbOKOnly, "File Backup")
@@ -31,7 +31,7 @@ Module modModsIT
         frmMods.fraITTeamAGRU.Enabled = blnGame
         frmMods.fraITMaxSound.Enabled = blnKnown And Exists(frmMain.strITGameDir & "\Engine.dll")
 
-        For Each fraGroup As Control In frmMods.tabMain.TabPages(1).Controls
+        For Each fraGroup As Control In frmMods.IT.Controls
             For Each chkMod As Control In fraGroup.Controls
                 If TypeOf chkMod Is CheckBox Then
                     CType(chkMod, CheckBox).Checked = False
