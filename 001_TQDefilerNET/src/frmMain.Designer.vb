@@ -79,6 +79,7 @@ Partial Class frmMain
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuDownloadLite = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuDownloadFull = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuDownloadCBFP = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuDownloadOriginalGameFiles = New System.Windows.Forms.ToolStripMenuItem()
@@ -102,7 +103,6 @@ Partial Class frmMain
         Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuDownloadAllSkinsIT = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuDownloadAllSkinsTQ = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
         Me.tabMain = New System.Windows.Forms.TabControl()
         Me.Main = New System.Windows.Forms.TabPage()
         Me.lblCharacters = New System.Windows.Forms.Label()
@@ -615,7 +615,7 @@ Partial Class frmMain
         '
         'mnuDownload
         '
-        Me.mnuDownload.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuDownloadUpdateNow, Me.ToolStripSeparator8, Me.mnuDownloadLite, Me.mnuDownloadFull, Me.mnuDownloadCBFP, Me.ToolStripSeparator5, Me.mnuDownloadOriginalGameFiles, Me.ToolStripMenuItem9, Me.mnuDownloadTQLoot, Me.mnuDownloadITLoot, Me.ToolStripMenuItem10, Me.mnuDownloadBmansTQVault, Me.mnuDownloadBmansTQVaultNI, Me.mnuDownloadBmansTQVaultS, Me.ToolStripSeparator3, Me.mnuDownloadRavensTQMercury, Me.mnuDownloadDeighvydsITCameraMod, Me.mnuDownloadDeighvydsTQCameraMod, Me.ToolStripMenuItem11, Me.mnuDownloadMaxMcGuiresTextureViewer, Me.mnuDownloadBenjaminHaischArcExplorer, Me.ToolStripSeparator4, Me.mnuDownloadPreedsGetItAllModule, Me.mnuDownloadItemusModule, Me.ToolStripSeparator6, Me.mnuDownloadAllSkinsIT, Me.mnuDownloadAllSkinsTQ, Me.ToolStripSeparator7})
+        Me.mnuDownload.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuDownloadUpdateNow, Me.ToolStripSeparator8, Me.mnuDownloadLite, Me.mnuDownloadFull, Me.ToolStripSeparator7, Me.mnuDownloadCBFP, Me.ToolStripSeparator5, Me.mnuDownloadOriginalGameFiles, Me.ToolStripMenuItem9, Me.mnuDownloadTQLoot, Me.mnuDownloadITLoot, Me.ToolStripMenuItem10, Me.mnuDownloadBmansTQVault, Me.mnuDownloadBmansTQVaultNI, Me.mnuDownloadBmansTQVaultS, Me.ToolStripSeparator3, Me.mnuDownloadRavensTQMercury, Me.mnuDownloadDeighvydsITCameraMod, Me.mnuDownloadDeighvydsTQCameraMod, Me.ToolStripMenuItem11, Me.mnuDownloadMaxMcGuiresTextureViewer, Me.mnuDownloadBenjaminHaischArcExplorer, Me.ToolStripSeparator4, Me.mnuDownloadPreedsGetItAllModule, Me.mnuDownloadItemusModule, Me.ToolStripSeparator6, Me.mnuDownloadAllSkinsIT, Me.mnuDownloadAllSkinsTQ})
         Me.mnuDownload.Name = "mnuDownload"
         Me.mnuDownload.Text = "&Download"
         '
@@ -637,6 +637,10 @@ Partial Class frmMain
         '
         Me.mnuDownloadFull.Name = "mnuDownloadFull"
         Me.mnuDownloadFull.Text = "Defiler.NET (Full)"
+        '
+        'ToolStripSeparator7
+        '
+        Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
         '
         'mnuDownloadCBFP
         '
@@ -746,10 +750,6 @@ Partial Class frmMain
         Me.mnuDownloadAllSkinsTQ.Name = "mnuDownloadAllSkinsTQ"
         Me.mnuDownloadAllSkinsTQ.Text = "All Skins (TQ)"
         '
-        'ToolStripSeparator7
-        '
-        Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
-        '
         'tabMain
         '
         Me.tabMain.Controls.AddRange(New System.Windows.Forms.Control() {Me.Main, Me.Character, Me.About})
@@ -781,7 +781,6 @@ Partial Class frmMain
         Me.lblCharTotal.AutoSize = True
         Me.lblCharTotal.Location = New Point(150, 8)
         Me.lblCharTotal.Name = "lblCharTotal"
-        Me.lblCharTotal.Text = ""
         '
         'lstCharList
         '
@@ -872,7 +871,6 @@ Partial Class frmMain
         Me.rtfLatestNews.ReadOnly = True
         Me.rtfLatestNews.Size = New Size(376, 220)
         Me.rtfLatestNews.TabIndex = 7
-        Me.rtfLatestNews.Text = ""
         '
         'lblQuoteOfTheDay
         '
@@ -895,7 +893,6 @@ Partial Class frmMain
         Me.lblQOTD.Location = New Point(240, 344)
         Me.lblQOTD.Name = "lblQOTD"
         Me.lblQOTD.Size = New Size(376, 56)
-        Me.lblQOTD.Text = ""
         '
         'Character
         '
@@ -939,7 +936,6 @@ Partial Class frmMain
         Me.lblName.Location = New Point(170, 14)
         Me.lblName.Name = "lblName"
         Me.lblName.Size = New Size(140, 20)
-        Me.lblName.Text = ""
         '
         'cmdChangeCharacterName
         '
@@ -962,7 +958,6 @@ Partial Class frmMain
         Me.lblLevel.Location = New Point(170, 46)
         Me.lblLevel.Name = "lblLevel"
         Me.lblLevel.Size = New Size(140, 20)
-        Me.lblLevel.Text = ""
         '
         'cmdChangeLevel
         '
@@ -985,7 +980,6 @@ Partial Class frmMain
         Me.lblExperience.Location = New Point(170, 78)
         Me.lblExperience.Name = "lblExperience"
         Me.lblExperience.Size = New Size(140, 20)
-        Me.lblExperience.Text = ""
         '
         'cmdChangeExperience
         '
@@ -1008,7 +1002,6 @@ Partial Class frmMain
         Me.lblGold.Location = New Point(170, 110)
         Me.lblGold.Name = "lblGold"
         Me.lblGold.Size = New Size(140, 20)
-        Me.lblGold.Text = ""
         '
         'cmdChangeGold
         '
@@ -1105,7 +1098,6 @@ Partial Class frmMain
         Me.lblStrength.Location = New Point(170, 36)
         Me.lblStrength.Name = "lblStrength"
         Me.lblStrength.Size = New Size(140, 20)
-        Me.lblStrength.Text = ""
         '
         'cmdChangeStrength
         '
@@ -1128,7 +1120,6 @@ Partial Class frmMain
         Me.lblDexterity.Location = New Point(170, 68)
         Me.lblDexterity.Name = "lblDexterity"
         Me.lblDexterity.Size = New Size(140, 20)
-        Me.lblDexterity.Text = ""
         '
         'cmdChangeDexterity
         '
@@ -1151,7 +1142,6 @@ Partial Class frmMain
         Me.lblIntelligence.Location = New Point(170, 100)
         Me.lblIntelligence.Name = "lblIntelligence"
         Me.lblIntelligence.Size = New Size(140, 20)
-        Me.lblIntelligence.Text = ""
         '
         'cmdChangeIntelligence
         '
@@ -1174,7 +1164,6 @@ Partial Class frmMain
         Me.lblHealth.Location = New Point(170, 132)
         Me.lblHealth.Name = "lblHealth"
         Me.lblHealth.Size = New Size(140, 20)
-        Me.lblHealth.Text = ""
         '
         'cmdChangeHealth
         '
@@ -1197,7 +1186,6 @@ Partial Class frmMain
         Me.lblEnergy.Location = New Point(170, 164)
         Me.lblEnergy.Name = "lblEnergy"
         Me.lblEnergy.Size = New Size(140, 20)
-        Me.lblEnergy.Text = ""
         '
         'cmdChangeEnergy
         '
@@ -1220,7 +1208,6 @@ Partial Class frmMain
         Me.lblStatPoints.Location = New Point(170, 196)
         Me.lblStatPoints.Name = "lblStatPoints"
         Me.lblStatPoints.Size = New Size(140, 20)
-        Me.lblStatPoints.Text = ""
         '
         'cmdChangeStatPoints
         '
@@ -1270,7 +1257,6 @@ Partial Class frmMain
         Me.lblSkillPoints.Location = New Point(170, 22)
         Me.lblSkillPoints.Name = "lblSkillPoints"
         Me.lblSkillPoints.Size = New Size(140, 20)
-        Me.lblSkillPoints.Text = ""
         '
         'cmdChangeSkillPoints
         '
@@ -1293,7 +1279,6 @@ Partial Class frmMain
         Me.lblReclamationPoints.Location = New Point(170, 52)
         Me.lblReclamationPoints.Name = "lblReclamationPoints"
         Me.lblReclamationPoints.Size = New Size(140, 20)
-        Me.lblReclamationPoints.Text = ""
         '
         'cmdChangeReclamationPoints
         '
@@ -1460,7 +1445,6 @@ Partial Class frmMain
         Me.lblSkillRecord.Location = New Point(270, 44)
         Me.lblSkillRecord.Name = "lblSkillRecord"
         Me.lblSkillRecord.Size = New Size(330, 36)
-        Me.lblSkillRecord.Text = ""
         '
         'lblDisplaySkillLevel
         '
@@ -1475,7 +1459,6 @@ Partial Class frmMain
         Me.lblSkillLevel.Location = New Point(360, 90)
         Me.lblSkillLevel.Name = "lblSkillLevel"
         Me.lblSkillLevel.Size = New Size(80, 20)
-        Me.lblSkillLevel.Text = ""
         '
         'cmdChangeSkillLevel
         '
@@ -2130,7 +2113,6 @@ Partial Class frmMain
         Me.lblNumberOfDeaths.Location = New Point(160, 10)
         Me.lblNumberOfDeaths.Name = "lblNumberOfDeaths"
         Me.lblNumberOfDeaths.Size = New Size(130, 20)
-        Me.lblNumberOfDeaths.Text = ""
         '
         'lblDisplayNumberOfKills
         '
@@ -2145,7 +2127,6 @@ Partial Class frmMain
         Me.lblNumberOfKills.Location = New Point(160, 36)
         Me.lblNumberOfKills.Name = "lblNumberOfKills"
         Me.lblNumberOfKills.Size = New Size(130, 20)
-        Me.lblNumberOfKills.Text = ""
         '
         'lblDisplayKillToDeathRatio
         '
@@ -2160,7 +2141,6 @@ Partial Class frmMain
         Me.lblKillToDeathRatio.Location = New Point(160, 62)
         Me.lblKillToDeathRatio.Name = "lblKillToDeathRatio"
         Me.lblKillToDeathRatio.Size = New Size(130, 20)
-        Me.lblKillToDeathRatio.Text = ""
         '
         'lblDisplayKillToLevelRatio
         '
@@ -2175,7 +2155,6 @@ Partial Class frmMain
         Me.lblKillToLevelRatio.Location = New Point(160, 88)
         Me.lblKillToLevelRatio.Name = "lblKillToLevelRatio"
         Me.lblKillToLevelRatio.Size = New Size(130, 20)
-        Me.lblKillToLevelRatio.Text = ""
         '
         'lblDisplayXPToLevelRatio
         '
@@ -2190,7 +2169,6 @@ Partial Class frmMain
         Me.lblXPToLevelRatio.Location = New Point(160, 114)
         Me.lblXPToLevelRatio.Name = "lblXPToLevelRatio"
         Me.lblXPToLevelRatio.Size = New Size(130, 20)
-        Me.lblXPToLevelRatio.Text = ""
         '
         'lblDisplayExperienceFromKills
         '
@@ -2205,7 +2183,6 @@ Partial Class frmMain
         Me.lblExperienceFromKills.Location = New Point(160, 140)
         Me.lblExperienceFromKills.Name = "lblExperienceFromKills"
         Me.lblExperienceFromKills.Size = New Size(130, 20)
-        Me.lblExperienceFromKills.Text = ""
         '
         'lblDisplayPlayerScore
         '
@@ -2220,7 +2197,6 @@ Partial Class frmMain
         Me.lblPlayerScore.Location = New Point(160, 166)
         Me.lblPlayerScore.Name = "lblPlayerScore"
         Me.lblPlayerScore.Size = New Size(130, 20)
-        Me.lblPlayerScore.Text = ""
         '
         'lblDisplayHitsReceived
         '
@@ -2235,7 +2211,6 @@ Partial Class frmMain
         Me.lblHitsReceived.Location = New Point(160, 192)
         Me.lblHitsReceived.Name = "lblHitsReceived"
         Me.lblHitsReceived.Size = New Size(130, 20)
-        Me.lblHitsReceived.Text = ""
         '
         'lblDisplayHitsInflicted
         '
@@ -2250,7 +2225,6 @@ Partial Class frmMain
         Me.lblHitsInflicted.Location = New Point(160, 218)
         Me.lblHitsInflicted.Name = "lblHitsInflicted"
         Me.lblHitsInflicted.Size = New Size(130, 20)
-        Me.lblHitsInflicted.Text = ""
         '
         'lblDisplayCriticalHitsReceived
         '
@@ -2265,7 +2239,6 @@ Partial Class frmMain
         Me.lblCriticalHitsReceived.Location = New Point(160, 244)
         Me.lblCriticalHitsReceived.Name = "lblCriticalHitsReceived"
         Me.lblCriticalHitsReceived.Size = New Size(130, 20)
-        Me.lblCriticalHitsReceived.Text = ""
         '
         'lblDisplayCriticalHitsInflicted
         '
@@ -2280,7 +2253,6 @@ Partial Class frmMain
         Me.lblCriticalHitsInflicted.Location = New Point(160, 270)
         Me.lblCriticalHitsInflicted.Name = "lblCriticalHitsInflicted"
         Me.lblCriticalHitsInflicted.Size = New Size(130, 20)
-        Me.lblCriticalHitsInflicted.Text = ""
         '
         'lblGreatestDamageDealt
         '
@@ -2295,7 +2267,6 @@ Partial Class frmMain
         Me.lblGreatestDamage.Location = New Point(160, 296)
         Me.lblGreatestDamage.Name = "lblGreatestDamage"
         Me.lblGreatestDamage.Size = New Size(130, 20)
-        Me.lblGreatestDamage.Text = ""
         '
         'cmdResetDamageDealt
         '
@@ -2318,7 +2289,6 @@ Partial Class frmMain
         Me.lblDeathPenalty.Location = New Point(380, 28)
         Me.lblDeathPenalty.Name = "lblDeathPenalty"
         Me.lblDeathPenalty.Size = New Size(222, 100)
-        Me.lblDeathPenalty.Text = ""
         '
         'lblMonsterKilledNormal
         '
@@ -2335,7 +2305,6 @@ Partial Class frmMain
         Me.lblMonsterNormal.Location = New Point(380, 158)
         Me.lblMonsterNormal.Name = "lblMonsterNormal"
         Me.lblMonsterNormal.Size = New Size(222, 20)
-        Me.lblMonsterNormal.Text = ""
         '
         'lblMonsterKilledEpic
         '
@@ -2352,7 +2321,6 @@ Partial Class frmMain
         Me.lblMonsterEpic.Location = New Point(380, 204)
         Me.lblMonsterEpic.Name = "lblMonsterEpic"
         Me.lblMonsterEpic.Size = New Size(222, 20)
-        Me.lblMonsterEpic.Text = ""
         '
         'lblMonsterKilledLegendary
         '
@@ -2369,7 +2337,6 @@ Partial Class frmMain
         Me.lblMonsterLegendary.Location = New Point(380, 250)
         Me.lblMonsterLegendary.Name = "lblMonsterLegendary"
         Me.lblMonsterLegendary.Size = New Size(222, 20)
-        Me.lblMonsterLegendary.Text = ""
         '
         'Misc
         '
@@ -2394,7 +2361,6 @@ Partial Class frmMain
         Me.lblPlayTimeInSeconds.Location = New Point(180, 10)
         Me.lblPlayTimeInSeconds.Name = "lblPlayTimeInSeconds"
         Me.lblPlayTimeInSeconds.Size = New Size(110, 20)
-        Me.lblPlayTimeInSeconds.Text = ""
         '
         'lblPotionsUsed
         '
@@ -2416,7 +2382,6 @@ Partial Class frmMain
         Me.lblHealthPotions.Location = New Point(180, 64)
         Me.lblHealthPotions.Name = "lblHealthPotions"
         Me.lblHealthPotions.Size = New Size(110, 20)
-        Me.lblHealthPotions.Text = ""
         '
         'lblDisplayManaPotions
         '
@@ -2431,7 +2396,6 @@ Partial Class frmMain
         Me.lblManaPotions.Location = New Point(180, 90)
         Me.lblManaPotions.Name = "lblManaPotions"
         Me.lblManaPotions.Size = New Size(110, 20)
-        Me.lblManaPotions.Text = ""
         '
         'lblDisplayHeaderVersion
         '
@@ -2446,7 +2410,6 @@ Partial Class frmMain
         Me.lblHeaderVersion.Location = New Point(180, 130)
         Me.lblHeaderVersion.Name = "lblHeaderVersion"
         Me.lblHeaderVersion.Size = New Size(110, 20)
-        Me.lblHeaderVersion.Text = ""
         '
         'lblDisplayPlayerVersion
         '
@@ -2461,7 +2424,6 @@ Partial Class frmMain
         Me.lblPlayerVersion.Location = New Point(180, 156)
         Me.lblPlayerVersion.Name = "lblPlayerVersion"
         Me.lblPlayerVersion.Size = New Size(110, 20)
-        Me.lblPlayerVersion.Text = ""
         '
         'lblDisplayTeleportDataVersion
         '
@@ -2476,7 +2438,6 @@ Partial Class frmMain
         Me.lblTeleportDataVersion.Location = New Point(180, 182)
         Me.lblTeleportDataVersion.Name = "lblTeleportDataVersion"
         Me.lblTeleportDataVersion.Size = New Size(110, 20)
-        Me.lblTeleportDataVersion.Text = ""
         '
         'lblDisplayRebirthDataVersion
         '
@@ -2491,7 +2452,6 @@ Partial Class frmMain
         Me.lblRebirthDataVersion.Location = New Point(180, 208)
         Me.lblRebirthDataVersion.Name = "lblRebirthDataVersion"
         Me.lblRebirthDataVersion.Size = New Size(110, 20)
-        Me.lblRebirthDataVersion.Text = ""
         '
         'lblDisplayRespawnDataVersion
         '
@@ -2506,7 +2466,6 @@ Partial Class frmMain
         Me.lblRespawnDataVersion.Location = New Point(180, 234)
         Me.lblRespawnDataVersion.Name = "lblRespawnDataVersion"
         Me.lblRespawnDataVersion.Size = New Size(110, 20)
-        Me.lblRespawnDataVersion.Text = ""
         '
         'cmdByteTest
         '
@@ -2628,7 +2587,6 @@ Partial Class frmMain
         Me.lblCharacterName.AutoSize = True
         Me.lblCharacterName.Location = New Point(8, 472)
         Me.lblCharacterName.Name = "lblCharacterName"
-        Me.lblCharacterName.Text = ""
         '
         'cmdExit
         '
@@ -2641,6 +2599,7 @@ Partial Class frmMain
         'mnuSysIcon
         '
         Me.mnuSysIcon.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSysIconQuit, Me.ToolStripMenuItem13, Me.QuitToolStripMenuItem})
+        Me.mnuSysIcon.Name = "mnuSysIcon"
         Me.mnuSysIcon.Size = New Size(120, 54)
         '
         'mnuSysIconQuit
