@@ -10,6 +10,16 @@ Partial Public Class frmMain
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    ''' <summary>
+    ''' Creates the designer controls, then the character and the city collection that the code
+    ''' reads (InitializeCityCollection fills colCity in frmMain_Load).
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        TQChar = New clsCharacter()
+        colCity = New Collection()
+    End Sub
+
     Friend WithEvents lblGreatestDamageDealt As System.Windows.Forms.Label
     Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents QuitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -150,13 +150,13 @@ Public Class CharFile
             Loc(CStr(f(0))) = r + CInt(f(1))
             PutSingle(r + CInt(f(1)), CSng(f(2)))
         Next
-        Dim monster As Integer = r + 1023
-        Dim length As Integer = (Monster.Length * 2 + 6) \ 2
-        PutByte(monster, CByte(length))
-        PutByte(monster + 8, 121)
-        PutBytes(monster + 11, Text.Encoding.Unicode.GetBytes(Monster))
-        PutByte(monster + 46 + Monster.Length * 2, MonsterLevel)
-        Dim epic As Integer = monster + length * 2 + 125
+        Dim monsterAt As Integer = r + 1023
+        Dim nameLength As Integer = (Monster.Length * 2 + 6) \ 2
+        PutByte(monsterAt, CByte(nameLength))
+        PutByte(monsterAt + 8, 121)
+        PutBytes(monsterAt + 11, Text.Encoding.Unicode.GetBytes(Monster))
+        PutByte(monsterAt + 46 + Monster.Length * 2, MonsterLevel)
+        Dim epic As Integer = monsterAt + nameLength * 2 + 125
         Dim legendary As Integer = epic + 125
         Dim critical As Integer = legendary + 115
         PutInt(critical, CriticalHitsInflicted)
