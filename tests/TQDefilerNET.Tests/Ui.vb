@@ -30,20 +30,20 @@ Public Module Ui
         work.Add(Sub()
                      Try
                          action()
-                         Application.DoEvents()
                      Catch ex As Exception
                          failure = ex
                      Finally
                          done.Set()
                      End Try
                  End Sub)
-        If Not done.Wait(90000) Then
-            Dim open As String = Xdo("search --onlyvisible --name .")
-            For Each w As String In open.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        If Not done.Wait(60000) Then
+            Dim names As String = Xdo("search --onlyvisible --name . getwindowname %@").Replace(vbLf, " | ")
+            Process.Start("import", "-window root " & Path.Combine(Path.GetTempPath(), "tqd-timeout.png")).WaitForExit()
+            For Each w As String In Xdo("search --onlyvisible --name .").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
                 Xdo("key --window " & w & " Escape")
             Next
             done.Wait(10000)
-            Throw New TimeoutException("The UI thread did not finish; a dialog nobody answered was open.")
+            Throw New TimeoutException("The UI thread did not finish; open windows: " & names)
         End If
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
@@ -72,6 +72,24 @@ Public Module Ui
                             Next
                         End Sub)
     End Function
+
+    ''' <summary>
+    ''' From now on, presses Return on every dialog whose title matches, whenever it shows (for the
+    ''' dialogs a timer of the program may raise at any time).
+    ''' </summary>
+    Public Sub Dismiss(ByVal title As String)
+        Dim t As New Thread(Sub()
+                                While True
+                                    For Each w As String In Xdo("search --onlyvisible --name " & Quote(title)).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                                        Thread.Sleep(300)
+                                        Xdo("key --window " & w & " Return")
+                                    Next
+                                    Thread.Sleep(250)
+                                End While
+                            End Sub)
+        t.IsBackground = True
+        t.Start()
+    End Sub
 
     Private Function WaitForWindow(ByVal title As String) As String
         Dim t As Date = Now.AddSeconds(30)
