@@ -637,6 +637,7 @@ Partial Class frmSettings
         Me.lstBackupFiles2.Location = New System.Drawing.Point(141, 122)
         Me.lstBackupFiles2.Name = "lstBackupFiles2"
         Me.lstBackupFiles2.Size = New System.Drawing.Size(99, 17)
+        Me.lstBackupFiles2.Sorted = True
         Me.lstBackupFiles2.TabIndex = 15
         Me.lstBackupFiles2.Visible = False
         '
@@ -646,6 +647,7 @@ Partial Class frmSettings
         Me.lstBackupFiles.Location = New System.Drawing.Point(141, 136)
         Me.lstBackupFiles.Name = "lstBackupFiles"
         Me.lstBackupFiles.Size = New System.Drawing.Size(99, 17)
+        Me.lstBackupFiles.Sorted = True
         Me.lstBackupFiles.TabIndex = 14
         Me.lstBackupFiles.Visible = False
         '
@@ -664,6 +666,7 @@ Partial Class frmSettings
         Me.lstBackups.Location = New System.Drawing.Point(141, 169)
         Me.lstBackups.Name = "lstBackups"
         Me.lstBackups.Size = New System.Drawing.Size(101, 108)
+        Me.lstBackups.Sorted = True
         Me.lstBackups.TabIndex = 12
         '
         'lblBackups

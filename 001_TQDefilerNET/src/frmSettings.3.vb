@@ -153,6 +153,8 @@ Partial Public Class frmSettings
 
         Exit Sub
 LocalError:
+        ' The file is closed here too, or the Kill in SaveSettings would fail on it later.
+        FileClose(intFile)
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(Settings Initialization Error)")
     End Sub
 

@@ -111,16 +111,16 @@ Partial Public Class frmSettings
                     End If
                     ''''''''''''''''''''' Copy Files '''''''''''''''''''''''''''
                     FileCopy(frmMain.lstCharFiles.Items(Y), frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
-                    ' The path is lowercased so "Player.chr" matches in any case. The lowercased
-                    ' source still opens because Windows paths ignore case.
-                    If Exists(Replace(LCase(frmMain.lstCharFiles.Items(Y)), "player.chr", "winsys.dxb")) Then
+                    ' The name is matched in any case, so "Player.chr" maps too; the rest of the
+                    ' path keeps its case.
+                    If Exists(Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxb", , , CompareMethod.Text)) Then
                         Dim X2 As String
-                        X2 = Replace(LCase(frmMain.lstCharFiles.Items(Y)), "player.chr", "winsys.dxb")
+                        X2 = Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxb", , , CompareMethod.Text)
                         FileCopy(X2, frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxb")
                     End If
-                    If Exists(Replace(LCase(frmMain.lstCharFiles.Items(Y)), "player.chr", "winsys.dxg")) Then
+                    If Exists(Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxg", , , CompareMethod.Text)) Then
                         Dim X2 As String
-                        X2 = Replace(LCase(frmMain.lstCharFiles.Items(Y)), "player.chr", "winsys.dxg")
+                        X2 = Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxg", , , CompareMethod.Text)
                         FileCopy(X2, frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxg")
                     End If
                     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -140,20 +140,20 @@ Partial Public Class frmSettings
             Next
             ' After a run the countdown restarts at the full interval.
             lblCountDownAll.Text = cboABMinutes.Text & " min"
+            tabSettings.TabPages.Add(AutoBackup)
         Else
             ' Minutes left equal the chosen interval minus the time since the last stamp. For
             ' example, 15 chosen and 4 elapsed shows "11 min".
             lblCountDownAll.Text = CInt(cboABMinutes.Text) - (CInt(ArmyTime("")) - CInt(tmrAB.Tag)) & " min"
         End If
-        tabSettings.TabPages.Add(AutoBackup)
         '''''''''''''''''''''''''''''''''''''''
-        Me.Text = "Jon Sample's TQ Defiler.NET Settings"
+        Me.Text = "BelsaRia's TQ Defiler.NET Settings"
         Exit Sub
 err_Renamed:
         ' The tab and title are restored here as well, because the error jump skips the normal
         ' exit.
         tabSettings.TabPages.Add(AutoBackup)
-        Me.Text = "Jon Sample's TQ Defiler.NET Settings"
+        Me.Text = "BelsaRia's TQ Defiler.NET Settings"
         Call ErrorEvent(Err.Number, Err.Description, Err.Source, "(Auto-Backup Error)")
     End Sub
 

@@ -68,14 +68,14 @@ ErrorHandler:  'ErrorHandler
 		Dim shtNumberBackups As Short
 		
 		lstBackups.Items.Clear()
+		lstBackupFiles.Items.Clear()
 		shtNumberBackups = 0
 		For i = 0 To rocItem.Count - 1
-			array = Split(rocItem.Item(i).ToString, "\")
 			' Only paths containing "player" count. The shown name drops "player " and ".chr",
 			' leaving the date and time text that cmdRestore_Click reads back from its first 10
 			' and last 4 characters.
 			If InStr(rocItem.Item(i).ToString, "player") > 0 Then
-				lstBackups.Items.Add(Replace(Replace(array(UBound(array)), "player ", ""), ".chr", ""))
+				lstBackups.Items.Add(Replace(Replace(IO.Path.GetFileName(rocItem.Item(i).ToString), "player ", ""), ".chr", ""))
 				lstBackupFiles.Items.Add(rocItem.Item(i).ToString)
 				shtNumberBackups = shtNumberBackups + 1
 			End If
@@ -88,6 +88,7 @@ ErrorHandler:  'ErrorHandler
             For i = 1 To shtNumberBackups - CShort(cboNumberBackups.Text)
                 If Exists(lstBackupFiles.Items.Item(0)) Then Kill(lstBackupFiles.Items.Item(0))
                 lstBackupFiles.Items.RemoveAt(0)
+                lstBackups.Items.RemoveAt(0)
             Next i
         End If
 		

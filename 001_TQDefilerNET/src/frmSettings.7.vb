@@ -67,17 +67,17 @@ Partial Public Class frmSettings
                 "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
 
                 'winsys.dxb
-                If Exists(Replace(LCase(frmMain.lstCharFiles.Items(Z)), "player.chr", "winsys.dxb")) Then
-                    ' The source path is lowercased so that "Player.chr" in any casing still maps
-                    ' to its winsys file.
-                    Dim strWinSys As String = Replace(LCase(frmMain.lstCharFiles.Items(Z)), "player.chr", "winsys.dxb")
+                If Exists(Replace(frmMain.lstCharFiles.Items(Z), "player.chr", "winsys.dxb", , , CompareMethod.Text)) Then
+                    ' The name is matched in any case, so "Player.chr" in any casing still maps
+                    ' to its winsys file; the rest of the path keeps its case.
+                    Dim strWinSys As String = Replace(frmMain.lstCharFiles.Items(Z), "player.chr", "winsys.dxb", , , CompareMethod.Text)
                     FileCopy(strWinSys, frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & _
                     "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxb")
                 End If
 
                 'winsys.dxg
-                If Exists(Replace(LCase(frmMain.lstCharFiles.Items(Z)), "player.chr", "winsys.dxg")) Then
-                    Dim strWinSys As String = Replace(LCase(frmMain.lstCharFiles.Items(Z)), "player.chr", "winsys.dxg")
+                If Exists(Replace(frmMain.lstCharFiles.Items(Z), "player.chr", "winsys.dxg", , , CompareMethod.Text)) Then
+                    Dim strWinSys As String = Replace(frmMain.lstCharFiles.Items(Z), "player.chr", "winsys.dxg", , , CompareMethod.Text)
                     FileCopy(strWinSys, frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & _
                     "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxg")
                 End If
@@ -125,8 +125,9 @@ Partial Public Class frmSettings
         Next Z
 
         MsgBox("Backup(s) created with no errors!  A total of " & lngTQCount & " Titan Quest characters were backed up and " & lngITCount & " Immortal Throne characters!", MsgBoxStyle.Information, "Success!")
-        ' Automatic backups resume only after every character has been copied without error.
-        tmrAB.Enabled = True
+        ' Automatic backups, when turned on, resume only after every character has been copied
+        ' without error.
+        tmrAB.Enabled = chkAutoBackup.Checked
         Exit Sub
 ErrHandler:
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(Create Backup Error)")

@@ -206,6 +206,17 @@ Handler:
         lstFiles.Items.Clear()
         lstList.Items.AddRange(strNames.ToArray())
         lstFiles.Items.AddRange(strFiles.ToArray())
+        ' Settings' Auto-Backup tab lists the same characters, tagged [TQ] or [IT] as its backups
+        ' are kept (an "Immortal Throne" path is IT, as Create Backup(s) counts it); the backups
+        ' listed for the character chosen before are cleared with them.
+        frmSettings.lstABCharacters.Items.Clear()
+        frmSettings.lstABCharacterFiles.Items.Clear()
+        frmSettings.lstBackups.Items.Clear()
+        For Each strFile As String In strFiles
+            Dim strParts() As String = Split(strFile, "\")
+            frmSettings.lstABCharacters.Items.Add(Mid(strParts(UBound(strParts) - 1), 2) & IIf(InStr(strFile, "Immortal Throne") > 0, " [IT]", " [TQ]"))
+            frmSettings.lstABCharacterFiles.Items.Add(strFile)
+        Next
     End Sub
 
     ''' <summary>
