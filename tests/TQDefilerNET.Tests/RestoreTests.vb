@@ -7,12 +7,12 @@ Public Class RestoreTests
                                           "Titan Quest Immortal Throne|Game.dll", "Titan Quest Immortal Throne|Engine.dll", "Titan Quest Immortal Throne|Tqit.exe"}
 
     ''' <summary>A game file's text, as long as the mods window reads into the files.</summary>
-    Private Shared Function Content(ByVal label As String) As String
+    Private Shared Function Content(label As String) As String
         Return label.PadRight(1 << 20)
     End Function
 
     ''' <summary>The game file and its .bak, under Program.Root.</summary>
-    Private Function GameFile(ByVal entry As String, Optional ByVal bak As Boolean = False) As String
+    Private Function GameFile(entry As String, Optional ByVal bak As Boolean = False) As String
         Dim f As String = Path.Combine(Root, Split(entry, "|")(0), Split(entry, "|")(1))
         Return If(bak, Path.ChangeExtension(f, ".bak"), f)
     End Function
@@ -52,26 +52,26 @@ Public Class RestoreTests
             OpenMods()
             Dim notice As Task = Ui.Answer(New Reply("^Advanced Restoration$"))
             Ui.Run(Sub()
-                       Mods.mnuMainRestoreAdvanced.PerformClick()
-                       r = Global.TQDefilerNET.My.MyProject.Forms.frmRestore
-                   End Sub)
+                Mods.mnuMainRestoreAdvanced.PerformClick()
+                r = Global.TQDefilerNET.My.MyProject.Forms.frmRestore
+            End Sub)
             notice.Wait()
             Dim opened() As String = WebAddresses.Opened(
                 Sub() Ui.Run(Sub()
-                                 Assert.Equal({"v1.30 D2D", "v1.30", "v1.20", "v1.15", "v1.11", "v1.08", "v1.01"}, r.tvTQ.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-                                 Assert.Equal({"v1.10 D2D", "v1.10"}, r.tvIT.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-                                 For Each t In {New With {.Tree = r.tvTQ, .Download = r.cmdTQDownload}, New With {.Tree = r.tvIT, .Download = r.cmdITDownload}}
-                                     For Each version As TreeNode In t.Tree.Nodes
-                                         ' A version line itself has nothing to download.
-                                         t.Tree.SelectedNode = version
-                                         Assert.False(t.Download.Enabled)
-                                         For Each original As TreeNode In version.Nodes
-                                             t.Tree.SelectedNode = original
-                                             t.Download.PerformClick()
-                                         Next
-                                     Next
-                                 Next
-                             End Sub))
+                    Assert.Equal({"v1.30 D2D", "v1.30", "v1.20", "v1.15", "v1.11", "v1.08", "v1.01"}, r.tvTQ.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                    Assert.Equal({"v1.10 D2D", "v1.10"}, r.tvIT.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                    For Each t In {New With {.Tree = r.tvTQ, .Download = r.cmdTQDownload}, New With {.Tree = r.tvIT, .Download = r.cmdITDownload}}
+                        For Each version As TreeNode In t.Tree.Nodes
+                            ' A version line itself has nothing to download.
+                            t.Tree.SelectedNode = version
+                            Assert.False(t.Download.Enabled)
+                            For Each original As TreeNode In version.Nodes
+                                t.Tree.SelectedNode = original
+                                t.Download.PerformClick()
+                            Next
+                        Next
+                    Next
+                End Sub))
             Const site As String = "http://www.downloads.example/apps/tqdefiler/backups/"
             Assert.Equal(48 + 10, opened.Length)
             Assert.Equal({site & "Game130D2D.zip", site & "TitanQuestD130D2D.zip", site & "PatchStandalone_130.exe", site & "Dialog130.zip", site & "PatchStandalone_101_to_120.exe"},
@@ -95,7 +95,7 @@ Public Class RestoreTests
         Ui.Run(Sub() If Mods.Visible Then Mods.cmdClose.PerformClick())
     End Sub
 
-    Private Sub Restore(ByVal answers As Task)
+    Private Sub Restore(answers As Task)
         Ui.Run(Sub() Mods.mnuMainRestoreFiles.PerformClick())
         answers.Wait()
     End Sub
