@@ -45,8 +45,7 @@ Public Class frmMain
             Dispose()
             End
         End If
-        strSplit = Split(strSplit(UBound(strSplit)), "\")
-        strProgramExe = strSplit(UBound(strSplit))
+        strProgramExe = IO.Path.GetFileName(strSplit(UBound(strSplit)))
         'First download any updates for this program
         CheckForUpdates()
         'Check for script file

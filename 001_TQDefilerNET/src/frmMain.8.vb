@@ -1,0 +1,17 @@
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Scrolls the quote of the day (tmrQOTD.Tag) through lblQOTD, one character a tick; once it has
+    ''' gone through, it starts over.
+    ''' </summary>
+    Private Sub tmrQOTD_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrQOTD.Tick
+        intTime += 1
+        If intTime > Len(tmrQOTD.Tag) Then intTime = 0
+        lblQOTD.Text = Mid(tmrQOTD.Tag, intTime + 1)
+    End Sub
+
+    Private Sub lblQuoteLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblQuoteLink.LinkClicked
+        OpenWeb(lblQuoteLink.Tag)
+    End Sub
+End Class
