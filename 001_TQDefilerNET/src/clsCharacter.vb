@@ -750,7 +750,7 @@ ErrHandler:
                 ' The stored path may use forward slashes, so it is normalised before the
                 ' comparison.
                 strPlayerPath = Replace(strPlayerPath, "/", "\")
-                If LCase(strPlayerPath) <> LCase(strPath & strCaravanFile) Then 'If the paths are case-insensitively different (this also makes the path use backslashes for folder separations :- )
+                If LCase(strPlayerPath) <> LCase(IIf(blnSpecialSlashes, Replace(strPath & strCaravanFile, "SaveData\Sys", "\SaveData\Sys\"), strPath & strCaravanFile)) Then 'If the paths are case-insensitively different (this also makes the path use backslashes for folder separations :- )
                     If blnCreateBackup Then
                         ' The .fixbak copy is replaced on every rewrite, so it holds only the
                         ' state before the latest fix.

@@ -74,14 +74,18 @@ int ShellExecuteA(int hWnd, const char *lpOperation, const char *lpFile, const c
 {
     struct stat st;
     if (!lpFile || !*lpFile) return SE_ERR_NOASSOC;
-    if (stat(lpFile, &st) == 0 && S_ISREG(st.st_mode) && access(lpFile, X_OK) == 0) {
+    /* The program names files and folders the Windows way (backslashes), as MONO_IOMAP allows. */
+    char *file = strdup(lpFile), *dir = lpDirectory ? strdup(lpDirectory) : NULL, *p;
+    for (p = file; *p; p++) if (*p == '\\') *p = '/';
+    for (p = dir; p && *p; p++) if (*p == '\\') *p = '/';
+    if (stat(file, &st) == 0 && S_ISREG(st.st_mode) && access(file, X_OK) == 0) {
         /* The parameters are one command line, split by the shell; the program runs detached. */
         char *command = malloc(strlen(lpParameters ? lpParameters : "") + 16);
         if (!command) return SE_ERR_NOASSOC;
         strcpy(command, "exec \"$0\" ");
         if (lpParameters) strcat(command, lpParameters);
-        char *argv[] = {"/bin/sh", "-c", command, (char *)lpFile, NULL};
-        int rc = run(argv, lpDirectory, 0);
+        char *argv[] = {"/bin/sh", "-c", command, file, NULL};
+        int rc = run(argv, dir, 0);
         free(command);
         return rc == 0 ? 42 : SE_ERR_NOASSOC;
     }
