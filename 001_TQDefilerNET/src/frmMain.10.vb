@@ -11,7 +11,7 @@ Partial Public Class frmMain
         If Not Exists(TQChar.File) Then Exit Sub
         CheckIsRunning()
         Dim strCharacterName As String
-        strCharacterName = InputBox("Please enter the name of the copy below, no more than 14 characters made of letters, numbers, spaces and the following characters (-_').  Other values may have bad effects in the game." & vbNewLine & vbNewLine & "NOTE: Leave the box empty to cancel.", "Make A Copy", TQChar.Name)
+        strCharacterName = InputBox("Please enter the name of the copy below (no more than 14 characters), leave blank to cancel:", "Make A Copy", TQChar.Name)
         'same rules as renaming: at most 14 characters, empty cancels
         If Len(strCharacterName) > 14 Then
             MsgBox("Character name is too long, it must not exceed 14 characters!", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Name Error")
@@ -234,7 +234,8 @@ errHandler:
         intResult = TQChar.FixCaravanFiles(CleanStr(TQChar.ITPath & "\Sys"), True, "", True)
         If intResult = 1 Then intPaths += 1
         If intResult = 1 Or intResult = 2 Then intChecksums += 1
-        MsgBox("All caravan files were checked." & vbNewLine & vbNewLine & "Paths fixed: " & intPaths & vbNewLine & "Checksums fixed: " & intChecksums, MsgBoxStyle.Information, "Fix All Caravan Files")
+        ' Each character's caravan (winsys.dxb and winsys.dxg) and the shared storage count once.
+        MsgBox("All caravan files were checked." & vbNewLine & vbNewLine & "Caravans with their paths fixed: " & intPaths & vbNewLine & "Caravans with their checksums fixed: " & intChecksums, MsgBoxStyle.Information, "Fix All Caravan Files")
 
         Exit Sub
 

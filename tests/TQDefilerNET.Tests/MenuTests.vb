@@ -176,7 +176,7 @@ Public Class MenuTests
             Ui.Run(Sub() Main.tabMain.SelectedIndex = 0)
             Dim report = Said("Fix All Caravan Files")
             Ui.Run(Sub() Main.cmdFixCaravanFiles.PerformClick())
-            Assert.Equal("Paths fixed: 2" & vbNewLine & "Checksums fixed: 2", report.Result.Split({vbNewLine & vbNewLine}, StringSplitOptions.None)(1))
+            Assert.EndsWith("paths fixed: 2" & vbNewLine & "Caravans with their checksums fixed: 2", report.Result)
             Dim fixedFiles = caravans.Select(Function(f) IO.File.ReadAllBytes(f)).ToArray()
             For i As Integer = 0 To 2
                 Assert.Equal(expected(i), Text.Encoding.Default.GetString(fixedFiles(i), 56, fixedFiles(i)(52)))
@@ -187,7 +187,7 @@ Public Class MenuTests
             ' On the tree that is now right nothing is fixed.
             report = Said("Fix All Caravan Files")
             Ui.Run(Sub() Main.cmdFixCaravanFiles.PerformClick())
-            Assert.EndsWith("Paths fixed: 0" & vbNewLine & "Checksums fixed: 0", report.Result)
+            Assert.EndsWith("paths fixed: 0" & vbNewLine & "Caravans with their checksums fixed: 0", report.Result)
             Assert.Equal(fixedFiles, caravans.Select(Function(f) IO.File.ReadAllBytes(f)).ToArray())
         Finally
             Program.UseFolders(SaveData, ITSaveData)
