@@ -33,20 +33,20 @@ Module modModsTQ
         ' Each backup is made only when no .bak exists yet, so the first copy is never overwritten
         ' by a later, possibly patched, file. The backups run before the outdated-patch removal
         ' below writes to game.dll.
-        If Not Exists(frmMain.strGameDir & "\game.bak") And Exists(frmMain.strGameDir & "\game.dll") Then FileCopy(CleanStr(frmMain.strGameDir & "\game.dll"), CleanStr(frmMain.strGameDir & "\game.bak")) : MsgBox("Резервный файл game.dll успешно создан! Если у вас возникнут проблемы, то просто восстановить резервную копию файла (game.bak).", vbOKOnly, "File Backup")
-        If Not Exists(frmMain.strGameDir & "\engine.bak") And Exists(frmMain.strGameDir & "\engine.dll") Then FileCopy(CleanStr(frmMain.strGameDir & "\engine.dll"), CleanStr(frmMain.strGameDir & "\engine.bak")) : MsgBox("Резервный файл Engine.dll успешно создан! Если у вас возникнут проблемы, то просто восстановить резервную копию файла (Engine.bak).", vbOKOnly, "File Backup")
+        If Not Exists(frmMain.strGameDir & "\Game.bak") And Exists(frmMain.strGameDir & "\Game.dll") Then FileCopy(CleanStr(frmMain.strGameDir & "\Game.dll"), CleanStr(frmMain.strGameDir & "\Game.bak")) : MsgBox("Резервный файл game.dll успешно создан! Если у вас возникнут проблемы, то просто восстановить резервную копию файла (game.bak).", vbOKOnly, "File Backup")
+        If Not Exists(frmMain.strGameDir & "\Engine.bak") And Exists(frmMain.strGameDir & "\Engine.dll") Then FileCopy(CleanStr(frmMain.strGameDir & "\Engine.dll"), CleanStr(frmMain.strGameDir & "\Engine.bak")) : MsgBox("Резервный файл Engine.dll успешно создан! Если у вас возникнут проблемы, то просто восстановить резервную копию файла (Engine.bak).", vbOKOnly, "File Backup")
         If Not Exists(frmMain.strGameDir & "\Titan Quest.bak") And Exists(frmMain.strGameDir & "\Titan Quest.exe") Then FileCopy(CleanStr(frmMain.strGameDir & "\Titan Quest.exe"), CleanStr(frmMain.strGameDir & "\Titan Quest.bak")) : MsgBox("Резервный файл Titan Quest.exe успешно создан! Если у вас возникнут проблемы, то просто восстановить резервную копию файла (Titan Quest.bak).", vbOKOnly, "File Backup")
         If Not Exists(frmMain.strGameDir & "\Titan QuestD.bak") And Exists(frmMain.strGameDir & "\Titan QuestD.exe") Then FileCopy(CleanStr(frmMain.strGameDir & "\Titan QuestD.exe"), CleanStr(frmMain.strGameDir & "\Titan QuestD.bak")) : MsgBox("Резервный файл Titan QuestD.exe успешно создан! Если у вас возникнут проблемы, то просто восстановить резервную копию файла (Titan QuestD.bak).", vbOKOnly, "File Backup")
 
         ' A version of "N/A" means the version was not recognised. No offsets apply then, so all
         ' game.dll frames are disabled in the Else branch instead.
-        If Exists(frmMain.strGameDir & "\game.dll") And Not frmMain.TQChar.Version = "N/A" Then
+        If Exists(frmMain.strGameDir & "\Game.dll") And Not frmMain.TQChar.Version = "N/A" Then
             frmMods.fraSoulSeekkor.Enabled = True
             frmMods.fraBman.Enabled = True
             frmMods.fraRaven.Enabled = True
             frmMods.fraTeamAGRU.Enabled = True
 
-            frmMain.TQChar.OpenFile(frmMain.strGameDir & "\game.dll", s)
+            frmMain.TQChar.OpenFile(frmMain.strGameDir & "\Game.dll", s)
 
             ' Only 1.30 and 1.20 have the outdated item-requirements patch. The byte checked is
             ' the same position that the two FilePut calls below restore.
@@ -54,7 +54,7 @@ Module modModsTQ
                 bValue = frmMain.TQChar.GetByte(485220, s)
                 If bValue = &HEB Then
                     Dim FileNumber As Integer = FreeFile()
-                    FileOpen(FileNumber, frmMain.strGameDir & "\game.dll", OpenMode.Binary)
+                    FileOpen(FileNumber, frmMain.strGameDir & "\Game.dll", OpenMode.Binary)
                     MsgBox("An outdated version of the 'Ignore Item Requirements' mod was found, removing!", MsgBoxStyle.Exclamation, "Outdated Mod!")
                     ' Two bytes are written back at consecutive positions. The file is opened only
                     ' after the byte check matched, so an unpatched file is never opened for
@@ -68,7 +68,7 @@ Module modModsTQ
                 If bValue = &HEB Then
                     ' Same removal as for 1.30, at the 1.20 position.
                     Dim FileNumber As Integer = FreeFile()
-                    FileOpen(FileNumber, frmMain.strGameDir & "\game.dll", OpenMode.Binary)
+                    FileOpen(FileNumber, frmMain.strGameDir & "\Game.dll", OpenMode.Binary)
                     MsgBox("An outdated version of the 'Ignore Item Requirements' mod was found, removing!", MsgBoxStyle.Exclamation, "Outdated Mod!")
                     FilePut(FileNumber, CByte(&H74), 485136)
                     FilePut(FileNumber, CByte(&H4), 485137)
@@ -1020,10 +1020,10 @@ Module modModsTQ
 
         ' engine.dll has only the time-of-day mod. Its frame is handled separately, so a missing
         ' engine.dll does not affect the game.dll frames.
-        If Exists(frmMain.strGameDir & "\engine.dll") And Not frmMain.TQChar.Version = "N/A" Then
+        If Exists(frmMain.strGameDir & "\Engine.dll") And Not frmMain.TQChar.Version = "N/A" Then
             frmMods.fraMaxSound.Enabled = True
 
-            frmMain.TQChar.OpenFile(frmMain.strGameDir & "\engine.dll", s)
+            frmMain.TQChar.OpenFile(frmMain.strGameDir & "\Engine.dll", s)
 
             Dim iOffset As Integer = 0
 
