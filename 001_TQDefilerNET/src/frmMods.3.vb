@@ -322,8 +322,7 @@ ErrHandler:
             MsgBox("No mods checked, cannot create profile!", MsgBoxStyle.Exclamation, "No Mods Selected!")
             Exit Sub
         End If
-        ' An empty first slot is filled before the array grows. Removed profiles leave Nothing in
-        ' place, so a cleared slot 0 is reused while other cleared slots stay empty.
+        ' An empty first slot (no profiles yet) is filled before the array grows.
         If strModProfiles(0) = Nothing Then
             strModProfiles(0) = strProfile
         Else
@@ -338,10 +337,13 @@ ErrHandler:
 
     Private Sub RefreshProfiles()
         Dim intIndex As Int16, intSplit
+        ' Empty slots (a removed profile, the empty last line of ModProfiles.dat) are dropped, so
+        ' each combo index is the index of its profile in the array.
+        strModProfiles = Array.FindAll(strModProfiles, Function(strSlot) strSlot <> Nothing)
+        If strModProfiles.Length = 0 Then ReDim strModProfiles(0)
         mnuProfile.ComboBox.Items.Clear()
         For intIndex = 0 To strModProfiles.Length - 1
-            ' Slots cleared by removal hold Nothing and are skipped. The combo list therefore has
-            ' no entry for them.
+            ' Only the one empty slot of an empty list is left here; it gets no entry.
             If strModProfiles(intIndex) = Nothing Then
                 Continue For
             End If
@@ -362,8 +364,8 @@ ErrHandler:
             MsgBox("You must select a profile to remove first!", MsgBoxStyle.Exclamation, "No Profile Selected!")
             Exit Sub
         End If
-        ' The combo box index is used directly as the array index. The slot is set to Nothing
-        ' instead of shrinking the array.
+        ' The combo box index is used directly as the array index. The slot is set to Nothing and
+        ' RefreshProfiles drops it.
         strModProfiles(mnuProfile.ComboBox.SelectedIndex) = Nothing
         RefreshProfiles()
     End Sub
