@@ -1419,7 +1419,7 @@ Partial Class frmMods
         Me.lblAllBagsDirections.Name = "lblAllBagsDirections"
         Me.lblAllBagsDirections.Size = New System.Drawing.Size(254, 28)
         Me.lblAllBagsDirections.TabIndex = 28
-        Me.lblAllBagsDirections.Text = "All Bags directions: (not written yet)"
+        Me.lblAllBagsDirections.Text = "All Bags: directions [?]"
         '
         'fraITTeamAGRU
         '
