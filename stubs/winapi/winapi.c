@@ -7,9 +7,11 @@
  * The game is a host program that can't run here, so there is never a game window or process:
  * FindWindowA gives 0 and the process functions report failure. ShellExecuteA does real work:
  * an executable file is started with its parameters in the given folder, anything else (a web
- * address, a document) is handed to xdg-open.
+ * address, a document) is handed to xdg-open. The program names the file and the folder as
+ * Windows paths, so their backslashes are read as slashes (as MONO_IOMAP does for Mono).
  */
 #define _GNU_SOURCE
+#include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
 #include <sys/stat.h>
@@ -69,19 +71,30 @@ static int run(char *const argv[], const char *lpDirectory, int wait)
     return WEXITSTATUS(status);
 }
 
+/* Copies a Windows path with its backslashes turned into slashes. */
+static void slashes(char *to, const char *from)
+{
+    snprintf(to, 4096, "%s", from ? from : "");
+    for (; *to; to++)
+        if (*to == '\\') *to = '/';
+}
+
 int ShellExecuteA(int hWnd, const char *lpOperation, const char *lpFile, const char *lpParameters,
                   const char *lpDirectory, int nShowCmd)
 {
     struct stat st;
+    char file[4096], folder[4096];
     if (!lpFile || !*lpFile) return SE_ERR_NOASSOC;
-    if (stat(lpFile, &st) == 0 && S_ISREG(st.st_mode) && access(lpFile, X_OK) == 0) {
+    slashes(file, lpFile);
+    slashes(folder, lpDirectory);
+    if (stat(file, &st) == 0 && S_ISREG(st.st_mode) && access(file, X_OK) == 0) {
         /* The parameters are one command line, split by the shell; the program runs detached. */
         char *command = malloc(strlen(lpParameters ? lpParameters : "") + 16);
         if (!command) return SE_ERR_NOASSOC;
         strcpy(command, "exec \"$0\" ");
         if (lpParameters) strcat(command, lpParameters);
-        char *argv[] = {"/bin/sh", "-c", command, (char *)lpFile, NULL};
-        int rc = run(argv, lpDirectory, 0);
+        char *argv[] = {"/bin/sh", "-c", command, file, NULL};
+        int rc = run(argv, folder, 0);
         free(command);
         return rc == 0 ? 42 : SE_ERR_NOASSOC;
     }

@@ -1,0 +1,180 @@
+Imports TQDefilerNET
+Imports Microsoft.Win32
+
+''' <summary>The Changes, Character and Main menus, as a user runs them.</summary>
+Public Class ExistingMenuTests
+
+    ''' <summary>
+    ''' What opening a menu of the main window does: its DropDownOpened handler. (A drop-down shown
+    ''' on this thread keeps the keyboard, so the dialogs after it could not be answered.)
+    ''' </summary>
+    Private Shared Sub OpenMenu(ByVal menu As ToolStripMenuItem)
+        Main.GetType().GetMethod(menu.Name & "_DropDownOpened", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {menu, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a menu item (named on the UI thread, where the forms live), then lets the events
+    ''' through so the last dialog leaves the screen.
+    ''' </summary>
+    Private Shared Sub Click(ByVal item As Func(Of ToolStripMenuItem))
+        Ui.Run(Sub()
+                   item().PerformClick()
+                   Application.DoEvents()
+               End Sub)
+    End Sub
+
+    Private Shared Function Ru(ByVal title As String) As String
+        Return ExistingCharacterTests.Ru(title)
+    End Function
+
+    Private Shared Sub SaveAsYouChange(ByVal value As Boolean)
+        Ui.Run(Sub()
+                   Settings.chkSaveAsYouChange.Checked = value
+                   Settings.GetType().GetMethod("chkSaveAsYouChange_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Settings, {Settings.chkSaveAsYouChange, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WithSaveAsYouChangeOffEditsWaitForSaveAndSaveAs()
+        Dim file As String = Program.Load(New CharFile With {.Name = "Memo"})
+        Dim before() As Byte = IO.File.ReadAllBytes(file)
+        Dim copy As String = Path.Combine(Files.NewFolder(), "copy.chr")
+        Dim answered = Ui.Answer(New Reply("^Are You Sure\?$", "y"))
+        SaveAsYouChange(False)
+        answered.Wait()
+        Try
+            answered = Ui.Answer(New Reply(Ru("Золотой"), text:="777"))
+            ExistingCharacterTests.Press("Basic", "cmdChangeGold")
+            answered.Wait()
+            Assert.Equal(before, IO.File.ReadAllBytes(file))
+            Assert.False(IO.File.Exists(Path.ChangeExtension(file, "goldbak")))
+
+            answered = Ui.Answer(New Reply("^Not Functional$"), New Reply("^Not Functional$"), New Reply(Ru("Точно\?"), "y"), New Reply(Ru("Сохранение выполнено")),
+                                 New Reply(Ru("Сохранить персонажа как"), text:=copy), New Reply(Ru("Сохранение выполнено!")))
+            Ui.Run(Sub()
+                       OpenMenu(Main.mnuChanges)
+                       Assert.True(Main.mnuChangesSave.Enabled And Main.mnuChangesSaveAs.Enabled And Main.mnuChangesUndo.Enabled)
+                       Main.mnuChangesUndo.PerformClick()
+                       Main.mnuChangesUndoAll.PerformClick()
+                       Main.mnuChangesSave.PerformClick()
+                       Main.mnuChangesSaveAs.PerformClick()
+                       Application.DoEvents()
+                   End Sub)
+            answered.Wait()
+            Assert.Equal(before, IO.File.ReadAllBytes(file & "old"))
+            Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(copy))
+            ExistingCharacterTests.Reload()
+            Ui.Run(Sub() Assert.Equal("777", Main.lblGold.Text))
+        Finally
+            answered = Ui.Answer()
+            SaveAsYouChange(True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeletesTheOrigBackupsThenTheCharacter()
+        Dim file As String = Program.Load(New CharFile With {.Name = "Dele"})
+        Dim folder As String = Path.GetDirectoryName(file)
+        Directory.CreateDirectory(Path.Combine(folder, "Levels_World_World01.map"))
+        Directory.CreateDirectory(Path.Combine(folder, "Backup"))
+        ' The first edit makes the ORIG backups.
+        Dim answered = Ui.Answer(New Reply(Ru("Золотой"), text:="1"))
+        ExistingCharacterTests.Press("Basic", "cmdChangeGold")
+        answered.Wait()
+        Assert.True(IO.File.Exists(Path.ChangeExtension(file, "ORIG")) And Directory.Exists(Path.Combine(folder, "Backup-ORIG")) And Directory.Exists(Path.Combine(folder, "Levels_World_World01.map-ORIG")))
+        answered = Ui.Answer(New Reply("^Delete ORIG Backups$", "y"), New Reply("^Delete ORIG Backups$", "y"), New Reply("^Success!$"), New Reply("^No ORIG Backup Found$"),
+                             New Reply("^Delete Character\?$", "y"))
+        Ui.Run(Sub()
+                   Main.mnuCharacterDeleteORIGBackup.PerformClick()
+                   Main.mnuCharacterDeleteORIGBackup.PerformClick()
+                   Main.mnuCharacterDeleteCharacter.PerformClick()
+                   Application.DoEvents()
+               End Sub)
+        answered.Wait()
+        Assert.False(Directory.Exists(folder))
+        Program.Tick()
+        Ui.Run(Sub()
+                   Assert.DoesNotContain(Files.Win(file), Main.lstCharFiles.Items.Cast(Of String))
+                   Assert.Equal("", Main.TQChar.File)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteCharacterSaysWhenItsFolderIsGone()
+        Dim file As String = Program.Load(New CharFile With {.Name = "Gone"})
+        Directory.Delete(Path.GetDirectoryName(file), True)
+        Dim answered = Ui.Answer(New Reply("^Character Not Found!$"))
+        Click(Function() Main.mnuCharacterDeleteCharacter)
+        answered.Wait()
+        Program.Tick()
+    End Sub
+
+    <Fact>
+    Public Sub ExpandsTheCaravanToEachSizeWithItsChecksum()
+        Dim file As String = Program.Load(New CharFile With {.Name = "Cara"})
+        Dim folder As String = Path.GetDirectoryName(file)
+        Dim answered = Ui.Answer(New Reply(Ru("Отсутствуют файлы каравана!")))
+        Click(Function() Main.mnuCharacterExpandCaravan)
+        answered.Wait()
+        For Each f In {"winsys.dxb", "winsys.dxg"}
+            IO.File.WriteAllBytes(Path.Combine(folder, f), Files.Caravan(Files.Win(folder) & "\" & f))
+        Next
+        ' Per size: the answers to First, Second, Max and Starting size, and the size that results.
+        For Each size In {New Object() {"y", 8, 10}, New Object() {"ny", 8, 15}, New Object() {"nny", 10, 15}, New Object() {"nnny", 8, 5}}
+            Dim replies As New List(Of Reply) From {New Reply("^Expand Caravan Feature$", "y")}
+            Dim titles() As String = {"^First Expansion$", "^Second Expansion$", "^Max Size$", "^Starting Size$"}
+            For i As Integer = 0 To CStr(size(0)).Length - 1
+                replies.Add(New Reply(titles(i), CStr(size(0))(i)))
+            Next
+            replies.Add(New Reply("^Success!$"))
+            answered = Ui.Answer(replies.ToArray())
+            Click(Function() Main.mnuCharacterExpandCaravan)
+            answered.Wait()
+            For Each f In {"winsys.dxb", "winsys.dxg"}
+                Dim data() As Byte = IO.File.ReadAllBytes(Path.Combine(folder, f))
+                Assert.Equal({CByte(size(1)), CByte(size(2))}, {data(data(52) + 69), data(data(52) + 87)})
+                Assert.Equal(modCaravanCheck.CreateCaravanCheck(Path.Combine(folder, f)), BitConverter.ToInt32(data, 0))
+            Next
+        Next
+        Dim last() As Byte = IO.File.ReadAllBytes(Path.Combine(folder, "winsys.dxb"))
+        answered = Ui.Answer(New Reply("^Expand Caravan Feature$", "y"), New Reply("^First Expansion$", "n"), New Reply("^Second Expansion$", "n"),
+                             New Reply("^Max Size$", "n"), New Reply("^Starting Size$", "n"), New Reply("^Cancelled!$"))
+        Click(Function() Main.mnuCharacterExpandCaravan)
+        answered.Wait()
+        Assert.Equal(last, IO.File.ReadAllBytes(Path.Combine(folder, "winsys.dxb")))
+    End Sub
+
+    <Fact>
+    Public Sub ExpandsTheSharedStorageAndBack()
+        Program.Start()
+        Dim sys As String = Path.Combine(ITSaveData, "Sys")
+        Dim answered = Ui.Answer(New Reply("^Expand Shared Storage Feature$", "y"), New Reply("^Max Size$", "y"), New Reply("^Files Not Found!$"))
+        Click(Function() Main.mnuCharacterExpandSS)
+        answered.Wait()
+        Directory.CreateDirectory(sys)
+        Try
+            For Each f In {"winsys.dxb", "winsys.dxg"}
+                IO.File.WriteAllBytes(Path.Combine(sys, f), Files.Caravan(Files.Win(sys) & "\" & f))
+            Next
+            Dim check = Sub(col As Byte, row As Byte)
+                            For Each f In {"winsys.dxb", "winsys.dxg"}
+                                Dim data() As Byte = IO.File.ReadAllBytes(Path.Combine(sys, f))
+                                ' The shared files keep their path with doubled backslashes around Sys.
+                                Assert.Equal(Files.Win(ITSaveData) & "\Sys\" & f, Text.Encoding.Default.GetString(data, 56, data(52)))
+                                Assert.Equal({col, row}, {data(data(52) + 69), data(data(52) + 87)})
+                                Assert.Equal(modCaravanCheck.CreateCaravanCheck(Path.Combine(sys, f)), BitConverter.ToInt32(data, 0))
+                            Next
+                        End Sub
+            answered = Ui.Answer(New Reply("^Expand Shared Storage Feature$", "y"), New Reply("^Max Size$", "y"), New Reply("^Success!$"))
+            Click(Function() Main.mnuCharacterExpandSS)
+            answered.Wait()
+            check(9, 15)
+            answered = Ui.Answer(New Reply("^Expand Shared Storage Feature$", "y"), New Reply("^Max Size$", "n"), New Reply("^Starting Size$", "y"), New Reply("^Success!$"))
+            Click(Function() Main.mnuCharacterExpandSS)
+            answered.Wait()
+            check(6, 12)
+        Finally
+            Directory.Delete(sys, True)
+        End Try
+    End Sub
+End Class
