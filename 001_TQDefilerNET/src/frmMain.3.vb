@@ -458,9 +458,9 @@ errHandler:
         ' The intro videos are toggled by renaming the folder: "Videos" becomes "VideosDis",
         ' and a second click renames it back.
         If Exists(strGameDir & "\Videos") = True Then
-            FileIO.FileSystem.RenameDirectory(strGameDir & "\Videos", strGameDir & "\VideosDis")
+            FileIO.FileSystem.RenameDirectory(strGameDir & "\Videos", "VideosDis")
         ElseIf Exists(strGameDir & "\VideosDis") = True Then
-            FileIO.FileSystem.RenameDirectory(strGameDir & "\VideosDis", strGameDir & "\Videos")
+            FileIO.FileSystem.RenameDirectory(strGameDir & "\VideosDis", "Videos")
         Else
             MsgBox("Videos directory does not exist or was already renamed/deleted by something else!", vbInformation, "Error!")
         End If
@@ -488,9 +488,9 @@ errHandler:
         End If
 
         If Exists(strITGameDir & "\Videos") = True Then
-            FileIO.FileSystem.RenameDirectory(strITGameDir & "\Videos", strITGameDir & "\VideosDis")
+            FileIO.FileSystem.RenameDirectory(strITGameDir & "\Videos", "VideosDis")
         ElseIf Exists(strITGameDir & "\VideosDis") = True Then
-            FileIO.FileSystem.RenameDirectory(strITGameDir & "\VideosDis", strITGameDir & "\Videos")
+            FileIO.FileSystem.RenameDirectory(strITGameDir & "\VideosDis", "Videos")
         Else
             MsgBox("Videos directory does not exist or was already renamed/deleted by something else!", vbInformation, "Error!")
         End If

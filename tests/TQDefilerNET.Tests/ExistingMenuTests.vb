@@ -177,4 +177,96 @@ Public Class ExistingMenuTests
             Directory.Delete(sys, True)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub RunsTitanQuestWithPvPAndImmortalThrone()
+        Program.Start()
+        Dim ran As String = Path.Combine(Files.NewFolder(), "ran.txt")
+        Dim games = {Path.Combine(GameDir, "Titan Quest.exe"), Path.Combine(ITGameDir, "Tqit.exe")}
+        For Each exe In games
+            IO.File.WriteAllText(exe, "#!/bin/sh" & vbLf & "echo ""$(pwd)|$(basename ""$0"")|$*"" >> '" & ran & "'" & vbLf)
+            Process.Start("chmod", "+x '" & exe & "'").WaitForExit()
+        Next
+        Dim items = {Function() Main.mnuMainRunTQ, Function() Main.mnuMainRunTQPVP, Function() Main.mnuMainRunIT}
+        Try
+            For i As Integer = 1 To 3
+                ' At start-up the game folders held no game, so the items were greyed out.
+                Ui.Run(Sub() items(i - 1)().Enabled = True)
+                Click(items(i - 1))
+                Dim t As Date = Now.AddSeconds(10)
+                While Now < t AndAlso (Not IO.File.Exists(ran) OrElse IO.File.ReadAllLines(ran).Length < i)
+                    Threading.Thread.Sleep(100)
+                End While
+            Next
+            ' Without PvP the program passes 0 as the parameters.
+            Assert.Equal({GameDir & "|Titan Quest.exe|0", GameDir & "|Titan Quest.exe|/pvp", ITGameDir & "|Tqit.exe|0"}, IO.File.ReadAllLines(ran))
+        Finally
+            For Each exe In games
+                IO.File.Delete(exe)
+            Next
+            Ui.Run(Sub() Array.ForEach(items, Sub(item) item().Enabled = False))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TurnsTheIntroVideosOffAndOnForBothGames()
+        Program.Start()
+        For Each game In {New With {.Dir = GameDir, .Item = Function() Main.mnuMainDisableIntroVideos},
+                          New With {.Dir = ITGameDir, .Item = Function() Main.mnuMainDisableITIntroVideo}}
+            Dim videos As String = Path.Combine(game.Dir, "Videos"), off As String = Path.Combine(game.Dir, "VideosDis")
+            Directory.CreateDirectory(videos)
+            Dim shown = Function()
+                            Dim state As Boolean()
+                            Ui.Run(Sub()
+                                       OpenMenu(Main.mnuMain)
+                                       state = {game.Item.Invoke().Enabled, game.Item.Invoke().Checked}
+                                   End Sub)
+                            Return state
+                        End Function
+            Assert.Equal({True, False}, shown())
+            Click(game.Item)
+            Assert.True(Directory.Exists(off) And Not Directory.Exists(videos))
+            Assert.Equal({True, True}, shown())
+            Click(game.Item)
+            Assert.True(Directory.Exists(videos) And Not Directory.Exists(off))
+            Assert.Equal({True, False}, shown())
+            ' A reinstall left both folders: the disabled copy goes, then the videos are turned off.
+            Directory.CreateDirectory(off)
+            IO.File.WriteAllText(Path.Combine(off, "old.bik"), "")
+            Dim answered = Ui.Answer(New Reply("^Duplicate Videos$"))
+            Click(game.Item)
+            answered.Wait()
+            Assert.True(Directory.Exists(off) And Not Directory.Exists(videos) And Not IO.File.Exists(Path.Combine(off, "old.bik")))
+            Directory.Delete(off)
+            Assert.Equal({False}, shown().Take(1))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ChangesTheCDKeyAndRefusesWrongLengths()
+        Program.Start()
+        Const key As String = "HKEY_LOCAL_MACHINE\SOFTWARE\Iron Lore\Titan Quest"
+        Dim cdKey = Function() CStr(Registry.GetValue(key, "CD Key", ""))
+        Dim answered = Ui.Answer(New Reply("^Error!$"))
+        Click(Function() Main.mnuMainChangeCDKey)
+        answered.Wait()
+        Registry.SetValue(key, "CD Key", "aaaa-bbbb-cccc-dddd-eeee")
+        Try
+            answered = Ui.Answer(New Reply("^Change CD-Key$", text:="aaaa-bbbb-cccc-dddd-eeeee"), New Reply("^TQDefilerNET$"),
+                                 New Reply("^Change CD-Key$", text:="aaaa-bbbb-cccc-dddd-eee"), New Reply("^TQDefilerNET$"),
+                                 New Reply("^Change CD-Key$", text:=""),
+                                 New Reply("^Change CD-Key$", text:="1111-2222-3333-4444-5555"), New Reply("^Confirmation$", "n"))
+            For i As Integer = 1 To 4
+                Click(Function() Main.mnuMainChangeCDKey)
+            Next
+            answered.Wait()
+            Assert.Equal("aaaa-bbbb-cccc-dddd-eeee", cdKey())
+            answered = Ui.Answer(New Reply("^Change CD-Key$", text:="1111-2222-3333-4444-5555"), New Reply("^Confirmation$", "y"))
+            Click(Function() Main.mnuMainChangeCDKey)
+            answered.Wait()
+            Assert.Equal("1111-2222-3333-4444-5555", cdKey())
+        Finally
+            Registry.LocalMachine.OpenSubKey("SOFTWARE\Iron Lore\Titan Quest", True).DeleteValue("CD Key", False)
+        End Try
+    End Sub
 End Class
