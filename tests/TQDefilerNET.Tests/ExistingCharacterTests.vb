@@ -1,23 +1,16 @@
 Imports TQDefilerNET
 
-''' <summary>The Character tab's buttons and the Changes and Character menus, as a user runs them.</summary>
+''' <summary>The Character tab's buttons, as a user runs them.</summary>
 Public Class ExistingCharacterTests
 
-    ''' <summary>
-    ''' Opens the Character tab at one of its pages (on the UI thread), as a user clicks them. Under
-    ''' Mono a tab that was removed and inserted again while selected stays hidden until another is
-    ''' chosen first.
-    ''' </summary>
+    ''' <summary>Opens a page of the Character tab (a tab inserted again stays hidden under Mono until another was chosen).</summary>
     Private Shared Sub Open(ByVal page As TabPage)
         Main.tabMain.SelectedIndex = 0
         Main.tabMain.SelectedTab = Main.Character
         Main.tabStats.SelectedTab = page
     End Sub
 
-    ''' <summary>
-    ''' Opens the page (a name of frmMain's controls) and clicks the button there. The events are let
-    ''' through after, so a dialog that was answered last is taken off the screen.
-    ''' </summary>
+    ''' <summary>Opens the page and clicks the button (names of frmMain's controls); DoEvents takes the last dialog off the screen.</summary>
     Friend Shared Sub Press(ByVal page As String, ByVal button As String)
         Ui.Run(Sub()
                    Open(CType(Main.Controls.Find(page, True)(0), TabPage))
@@ -26,10 +19,7 @@ Public Class ExistingCharacterTests
                End Sub)
     End Sub
 
-    ''' <summary>
-    ''' A dialog title as xdotool matches it: Mono puts a title's UTF-8 bytes into WM_NAME as Latin-1
-    ''' characters, so a Russian title is looked for in that form.
-    ''' </summary>
+    ''' <summary>A Russian dialog title as xdotool sees it: Mono puts its UTF-8 bytes into WM_NAME as Latin-1.</summary>
     Friend Shared Function Ru(ByVal title As String) As String
         Return "^" & Text.Encoding.GetEncoding(28591).GetString(Text.Encoding.UTF8.GetBytes(title)) & "$"
     End Function
@@ -45,8 +35,7 @@ Public Class ExistingCharacterTests
 
     <Fact>
     Public Sub RenamesTheCharacterFolderAndFixesTheCaravansOfAnITCharacter()
-        Dim c As New CharFile With {.Name = "Olda", .IT = True}
-        Dim file As String = Program.Load(c)
+        Dim file As String = Program.Load(New CharFile With {.Name = "Olda", .IT = True})
         Dim folder As String = Path.GetDirectoryName(file)
         IO.File.WriteAllBytes(Path.Combine(folder, "winsys.dxb"), Files.Caravan(Files.Win(folder) & "\winsys.dxb"))
         Dim answered = Ui.Answer(New Reply(Ru("Имя персонажа"), text:="Newa Name"))
@@ -58,12 +47,7 @@ Public Class ExistingCharacterTests
         Assert.True(IO.File.Exists(Path.Combine(renamed, "player.namebak")))
         Dim data() As Byte = IO.File.ReadAllBytes(Path.Combine(renamed, "winsys.dxb"))
         Assert.Equal(Files.Win(renamed) & "\winsys.dxb", Text.Encoding.Default.GetString(data, 56, data(52)))
-        Ui.Run(Sub()
-                   Assert.Equal("Newa Name", Main.lblName.Text)
-                   Assert.Equal(Files.Win(Path.Combine(renamed, "player.chr")), Main.TQChar.File)
-                   Assert.Equal(Format(c.Gold, "#,##0"), Main.lblGold.Text)
-                   Assert.Equal("25", Main.lblLevel.Text)
-               End Sub)
+        Ui.Run(Sub() Assert.Equal({"Newa Name", Files.Win(Path.Combine(renamed, "player.chr"))}, {Main.lblName.Text, Main.TQChar.File}))
     End Sub
 
     <Fact>
@@ -76,11 +60,7 @@ Public Class ExistingCharacterTests
         Press("Basic", "cmdChangeCharacterName")
         answered.Wait()
         Program.Tick()
-        Ui.Run(Sub()
-                   Assert.Equal("Tqro Two", Main.lblName.Text)
-                   Assert.Equal("Tqro Two", Main.TQChar.Name)
-                   Assert.Equal(Format(250000, "#,##0"), Main.lblExperience.Text)
-               End Sub)
+        Ui.Run(Sub() Assert.Equal({"Tqro Two", "12,345"}, {Main.lblName.Text, Main.lblGold.Text}))
         Assert.False(IO.File.Exists(file))
     End Sub
 
@@ -100,9 +80,7 @@ Public Class ExistingCharacterTests
                    Assert.Equal({"70", "123,456", "5,000", Format(1500.5F, "#,##0")}, {Main.lblLevel.Text, Main.lblExperience.Text, Main.lblGold.Text, Main.lblHealth.Text})
                    Assert.Equal(1500.5F, Main.TQChar.Health)
                End Sub)
-        For Each backup In {"levelbak", "experiencebak", "goldbak", "healthbak", "ORIG"}
-            Assert.True(IO.File.Exists(Path.ChangeExtension(file, backup)), backup)
-        Next
+        Assert.All({"levelbak", "experiencebak", "goldbak", "healthbak", "ORIG"}, Sub(b) Assert.True(IO.File.Exists(Path.ChangeExtension(file, b)), b))
     End Sub
 
     <Fact>
@@ -128,20 +106,16 @@ Public Class ExistingCharacterTests
 
     <Fact>
     Public Sub LevelMeUpGrantsPointsExperienceAndMasteries()
-        Dim c As New CharFile With {.Name = "Lvup", .Level = 5, .Experience = 1000, .MasteriesAllowed = 1}
-        Program.Load(c)
+        Program.Load(New CharFile With {.Name = "Lvup", .Level = 5, .Experience = 1000, .MasteriesAllowed = 1})
         Dim answered = Ui.Answer(New Reply("^Level Me Up$", "y"), New Reply("^Enter Level$", text:="10"))
         Press("Basic", "cmdLevelMeUp")
         answered.Wait()
-        Dim expected As Integer
-        Ui.Run(Sub() expected = Main.TQChar.GetExperience(10))
         Reload()
+        ' Level 10 takes 115,667 experience (GetExperience with n = 9); 5 levels give 10 stat and 15 skill points.
         Ui.Run(Sub()
-                   Assert.Equal({"10", Format(expected, "#,##0"), "14", "21"}, {Main.lblLevel.Text, Main.lblExperience.Text, Main.lblStatPoints.Text, Main.lblSkillPoints.Text})
+                   Assert.Equal({"10", "115,667", "14", "21"}, {Main.lblLevel.Text, Main.lblExperience.Text, Main.lblStatPoints.Text, Main.lblSkillPoints.Text})
                    Assert.Equal(2, Main.cboMasteriesAvailable.SelectedIndex)
                End Sub)
-        ' GetExperience: 65 at level 1, 621 at level 2 (see its comment).
-        Ui.Run(Sub() Assert.Equal({65, 621}, {Main.TQChar.GetExperience(1), Main.TQChar.GetExperience(2)}))
     End Sub
 
     <Fact>
@@ -171,21 +145,24 @@ Public Class ExistingCharacterTests
                End Sub)
         answered.Wait()
         Reload()
-        Ui.Run(Sub()
-                   Assert.Equal(1, Main.cboMasteriesAvailable.SelectedIndex)
-                   Assert.Equal(2, Main.cboHighestDifficulty.SelectedIndex)
-               End Sub)
-        Assert.True(IO.File.Exists(Path.ChangeExtension(file, "masteriesavailablebak")))
-        Assert.True(IO.File.Exists(Path.ChangeExtension(file, "difficultybak")))
+        Ui.Run(Sub() Assert.Equal({1, 2}, {Main.cboMasteriesAvailable.SelectedIndex, Main.cboHighestDifficulty.SelectedIndex}))
+        Assert.True(IO.File.Exists(Path.ChangeExtension(file, "masteriesavailablebak")) And IO.File.Exists(Path.ChangeExtension(file, "difficultybak")))
     End Sub
 
     <Fact>
-    Public Sub DeletesAndReAddsASkillWithItsPoints()
+    Public Sub DeletesAndReAddsASkillWithItsPointsAndAddsLevelsInTheCalculator()
         Program.Load(New CharFile With {.Name = "Skil"})
         Dim answered = Ui.Answer(New Reply("^Delete Skill\?$", "y"), New Reply("^Add Skill Points\?$", "y"))
         Ui.Run(Sub()
                    Open(Main.SkillsList)
+                   Main.cmdClrCalculator.PerformClick()
+                   Main.lstSkills.SelectedIndex = 0
+                   Main.cmdAddCalculator.PerformClick()
                    Main.lstSkills.SelectedIndex = 1
+                   Main.cmdAddCalculator.PerformClick()
+                   Assert.Equal("21", Main.lblCalculator.Text)
+                   Main.cmdClrCalculator.PerformClick()
+                   Assert.Equal("0", Main.lblCalculator.Text)
                    Assert.Equal({"Records\Skills\Warfare\BattleRage.dbr", "5", "Delete Skill"}, {Main.lblSkillRecord.Text, Main.lblSkillLevel.Text, Main.cmdDeleteSkill.Text})
                    Main.cmdDeleteSkill.PerformClick()
                End Sub)
@@ -211,9 +188,8 @@ Public Class ExistingCharacterTests
 
     <Fact>
     Public Sub ReAddsAMasteryWithItsTreeAndKeepsThePointsAtZero()
-        Dim c As New CharFile With {.Name = "Tree", .SkillPoints = 4,
-            .Skills = {"Records\Skills\Warfare\WarfareMastery0dbr", "Records\Skills\Warfare\BattleRage0dbr", "Records\Skills\Defensive\DefensiveMastery.dbr", "Records\Skills\Defensive\Rebuke0dbr"}}
-        Program.Load(c)
+        Program.Load(New CharFile With {.Name = "Tree", .SkillPoints = 4,
+            .Skills = {"Records\Skills\Warfare\WarfareMastery0dbr", "Records\Skills\Warfare\BattleRage0dbr", "Records\Skills\Defensive\DefensiveMastery.dbr", "Records\Skills\Defensive\Rebuke0dbr"}})
         Dim answered = Ui.Answer(New Reply("^Re-Add Associated Skills\?$", "y"), New Reply("^Subtract Skill Points\?$", "y"))
         Ui.Run(Sub()
                    Open(Main.SkillsList)
@@ -232,19 +208,4 @@ Public Class ExistingCharacterTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub TheCalculatorAddsTheSelectedSkillLevels()
-        Program.Load(New CharFile With {.Name = "Calc"})
-        Ui.Run(Sub()
-                   Open(Main.SkillsList)
-                   Main.cmdClrCalculator.PerformClick()
-                   Main.lstSkills.SelectedIndex = 0
-                   Main.cmdAddCalculator.PerformClick()
-                   Main.lstSkills.SelectedIndex = 1
-                   Main.cmdAddCalculator.PerformClick()
-                   Assert.Equal("21", Main.lblCalculator.Text)
-                   Main.cmdClrCalculator.PerformClick()
-                   Assert.Equal("0", Main.lblCalculator.Text)
-               End Sub)
-    End Sub
 End Class

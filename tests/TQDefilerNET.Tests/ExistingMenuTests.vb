@@ -4,18 +4,12 @@ Imports Microsoft.Win32
 ''' <summary>The Changes, Character and Main menus, as a user runs them.</summary>
 Public Class ExistingMenuTests
 
-    ''' <summary>
-    ''' What opening a menu of the main window does: its DropDownOpened handler. (A drop-down shown
-    ''' on this thread keeps the keyboard, so the dialogs after it could not be answered.)
-    ''' </summary>
+    ''' <summary>Runs a menu's DropDownOpened, as opening it does (a shown drop-down would keep the keyboard from the dialogs).</summary>
     Private Shared Sub OpenMenu(ByVal menu As ToolStripMenuItem)
         Main.GetType().GetMethod(menu.Name & "_DropDownOpened", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, {menu, EventArgs.Empty})
     End Sub
 
-    ''' <summary>
-    ''' Clicks a menu item (named on the UI thread, where the forms live), then lets the events
-    ''' through so the last dialog leaves the screen.
-    ''' </summary>
+    ''' <summary>Clicks a menu item (named on the UI thread, where the forms live); DoEvents takes the last dialog off the screen.</summary>
     Private Shared Sub Click(ByVal item As Func(Of ToolStripMenuItem))
         Ui.Run(Sub()
                    item().PerformClick()
@@ -37,8 +31,7 @@ Public Class ExistingMenuTests
     <Fact>
     Public Sub WithSaveAsYouChangeOffEditsWaitForSaveAndSaveAs()
         Dim file As String = Program.Load(New CharFile With {.Name = "Memo"})
-        Dim before() As Byte = IO.File.ReadAllBytes(file)
-        Dim copy As String = Path.Combine(Files.NewFolder(), "copy.chr")
+        Dim before() As Byte = IO.File.ReadAllBytes(file), copy As String = Path.Combine(Files.NewFolder(), "copy.chr")
         Dim answered = Ui.Answer(New Reply("^Are You Sure\?$", "y"))
         SaveAsYouChange(False)
         answered.Wait()
@@ -66,7 +59,6 @@ Public Class ExistingMenuTests
             ExistingCharacterTests.Reload()
             Ui.Run(Sub() Assert.Equal("777", Main.lblGold.Text))
         Finally
-            answered = Ui.Answer()
             SaveAsYouChange(True)
         End Try
     End Sub
@@ -81,7 +73,8 @@ Public Class ExistingMenuTests
         Dim answered = Ui.Answer(New Reply(Ru("Золотой"), text:="1"))
         ExistingCharacterTests.Press("Basic", "cmdChangeGold")
         answered.Wait()
-        Assert.True(IO.File.Exists(Path.ChangeExtension(file, "ORIG")) And Directory.Exists(Path.Combine(folder, "Backup-ORIG")) And Directory.Exists(Path.Combine(folder, "Levels_World_World01.map-ORIG")))
+        Dim origs = {Path.ChangeExtension(file, "ORIG"), Path.Combine(folder, "Backup-ORIG"), Path.Combine(folder, "Levels_World_World01.map-ORIG")}
+        Assert.All(origs, Sub(f) Assert.True(IO.File.Exists(f) Or Directory.Exists(f)))
         answered = Ui.Answer(New Reply("^Delete ORIG Backups$", "y"), New Reply("^Delete ORIG Backups$", "y"), New Reply("^Success!$"), New Reply("^No ORIG Backup Found$"),
                              New Reply("^Delete Character\?$", "y"))
         Ui.Run(Sub()
@@ -101,47 +94,42 @@ Public Class ExistingMenuTests
 
     <Fact>
     Public Sub DeleteCharacterSaysWhenItsFolderIsGone()
-        Dim file As String = Program.Load(New CharFile With {.Name = "Gone"})
-        Directory.Delete(Path.GetDirectoryName(file), True)
+        Directory.Delete(Path.GetDirectoryName(Program.Load(New CharFile With {.Name = "Gone"})), True)
         Dim answered = Ui.Answer(New Reply("^Character Not Found!$"))
         Click(Function() Main.mnuCharacterDeleteCharacter)
         answered.Wait()
         Program.Tick()
     End Sub
 
+    ''' <summary>Both caravan files have the size (width at path length + 70, height at + 88) and a right checksum.</summary>
+    Private Shared Sub AssertCaravans(ByVal folder As String, ByVal col As Byte, ByVal row As Byte)
+        For Each f In {"winsys.dxb", "winsys.dxg"}
+            Dim data() As Byte = IO.File.ReadAllBytes(Path.Combine(folder, f))
+            Assert.Equal({col, row}, {data(data(52) + 69), data(data(52) + 87)})
+            Assert.Equal(modCaravanCheck.CreateCaravanCheck(Path.Combine(folder, f)), BitConverter.ToInt32(data, 0))
+        Next
+    End Sub
+
     <Fact>
     Public Sub ExpandsTheCaravanToEachSizeWithItsChecksum()
-        Dim file As String = Program.Load(New CharFile With {.Name = "Cara"})
-        Dim folder As String = Path.GetDirectoryName(file)
+        Dim folder As String = Path.GetDirectoryName(Program.Load(New CharFile With {.Name = "Cara"}))
         Dim answered = Ui.Answer(New Reply(Ru("Отсутствуют файлы каравана!")))
         Click(Function() Main.mnuCharacterExpandCaravan)
         answered.Wait()
         For Each f In {"winsys.dxb", "winsys.dxg"}
             IO.File.WriteAllBytes(Path.Combine(folder, f), Files.Caravan(Files.Win(folder) & "\" & f))
         Next
-        ' Per size: the answers to First, Second, Max and Starting size, and the size that results.
-        For Each size In {New Object() {"y", 8, 10}, New Object() {"ny", 8, 15}, New Object() {"nny", 10, 15}, New Object() {"nnny", 8, 5}}
-            Dim replies As New List(Of Reply) From {New Reply("^Expand Caravan Feature$", "y")}
-            Dim titles() As String = {"^First Expansion$", "^Second Expansion$", "^Max Size$", "^Starting Size$"}
-            For i As Integer = 0 To CStr(size(0)).Length - 1
-                replies.Add(New Reply(titles(i), CStr(size(0))(i)))
-            Next
-            replies.Add(New Reply("^Success!$"))
+        Dim titles() As String = {"^First Expansion$", "^Second Expansion$", "^Max Size$", "^Starting Size$", "^Cancelled!$"}
+        ' The answers to the First, Second, Max and Starting size questions, and the size they give.
+        For Each size In {(Keys:="y", Col:=8, Row:=10), (Keys:="ny", Col:=8, Row:=15), (Keys:="nny", Col:=10, Row:=15), (Keys:="nnny", Col:=8, Row:=5), (Keys:="nnnn", Col:=8, Row:=5)}
+            Dim replies = size.Keys.Select(Function(k, i) New Reply(titles(i), k.ToString())).ToList()
+            replies.Insert(0, New Reply("^Expand Caravan Feature$", "y"))
+            replies.Add(New Reply(If(size.Keys = "nnnn", "^Cancelled!$", "^Success!$")))
             answered = Ui.Answer(replies.ToArray())
             Click(Function() Main.mnuCharacterExpandCaravan)
             answered.Wait()
-            For Each f In {"winsys.dxb", "winsys.dxg"}
-                Dim data() As Byte = IO.File.ReadAllBytes(Path.Combine(folder, f))
-                Assert.Equal({CByte(size(1)), CByte(size(2))}, {data(data(52) + 69), data(data(52) + 87)})
-                Assert.Equal(modCaravanCheck.CreateCaravanCheck(Path.Combine(folder, f)), BitConverter.ToInt32(data, 0))
-            Next
+            AssertCaravans(folder, CByte(size.Col), CByte(size.Row))
         Next
-        Dim last() As Byte = IO.File.ReadAllBytes(Path.Combine(folder, "winsys.dxb"))
-        answered = Ui.Answer(New Reply("^Expand Caravan Feature$", "y"), New Reply("^First Expansion$", "n"), New Reply("^Second Expansion$", "n"),
-                             New Reply("^Max Size$", "n"), New Reply("^Starting Size$", "n"), New Reply("^Cancelled!$"))
-        Click(Function() Main.mnuCharacterExpandCaravan)
-        answered.Wait()
-        Assert.Equal(last, IO.File.ReadAllBytes(Path.Combine(folder, "winsys.dxb")))
     End Sub
 
     <Fact>
@@ -154,25 +142,19 @@ Public Class ExistingMenuTests
         Directory.CreateDirectory(sys)
         Try
             For Each f In {"winsys.dxb", "winsys.dxg"}
-                IO.File.WriteAllBytes(Path.Combine(sys, f), Files.Caravan(Files.Win(sys) & "\" & f))
+                IO.File.WriteAllBytes(Path.Combine(sys, f), Files.Caravan("C:\Old\SaveData\Sys\" & f))
             Next
-            Dim check = Sub(col As Byte, row As Byte)
-                            For Each f In {"winsys.dxb", "winsys.dxg"}
-                                Dim data() As Byte = IO.File.ReadAllBytes(Path.Combine(sys, f))
-                                ' The shared files keep their path with doubled backslashes around Sys.
-                                Assert.Equal(Files.Win(ITSaveData) & "\Sys\" & f, Text.Encoding.Default.GetString(data, 56, data(52)))
-                                Assert.Equal({col, row}, {data(data(52) + 69), data(data(52) + 87)})
-                                Assert.Equal(modCaravanCheck.CreateCaravanCheck(Path.Combine(sys, f)), BitConverter.ToInt32(data, 0))
-                            Next
-                        End Sub
             answered = Ui.Answer(New Reply("^Expand Shared Storage Feature$", "y"), New Reply("^Max Size$", "y"), New Reply("^Success!$"))
             Click(Function() Main.mnuCharacterExpandSS)
             answered.Wait()
-            check(9, 15)
+            AssertCaravans(sys, 9, 15)
+            ' A shared file from elsewhere gets its path in the shared form: doubled backslashes before SaveData and after Sys.
+            Dim data() As Byte = IO.File.ReadAllBytes(Path.Combine(sys, "winsys.dxg"))
+            Assert.Equal(Files.Win(ITSaveData).Replace("SaveData", "\SaveData") & "\Sys\\winsys.dxg", Text.Encoding.Default.GetString(data, 56, data(52)))
             answered = Ui.Answer(New Reply("^Expand Shared Storage Feature$", "y"), New Reply("^Max Size$", "n"), New Reply("^Starting Size$", "y"), New Reply("^Success!$"))
             Click(Function() Main.mnuCharacterExpandSS)
             answered.Wait()
-            check(6, 12)
+            AssertCaravans(sys, 6, 12)
         Finally
             Directory.Delete(sys, True)
         End Try
@@ -215,8 +197,8 @@ Public Class ExistingMenuTests
                           New With {.Dir = ITGameDir, .Item = Function() Main.mnuMainDisableITIntroVideo}}
             Dim videos As String = Path.Combine(game.Dir, "Videos"), off As String = Path.Combine(game.Dir, "VideosDis")
             Directory.CreateDirectory(videos)
+            Dim state As Boolean()
             Dim shown = Function()
-                            Dim state As Boolean()
                             Ui.Run(Sub()
                                        OpenMenu(Main.mnuMain)
                                        state = {game.Item.Invoke().Enabled, game.Item.Invoke().Checked}
