@@ -524,6 +524,7 @@ Partial Class frmMain
         '
         Me.mnuChanges.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuChangesUndo, Me.mnuChangesUndoAll, Me.ToolStripMenuItem12, Me.mnuChangesSave, Me.mnuChangesSaveAs})
         Me.mnuChanges.Name = "mnuChanges"
+        Me.mnuChanges.Enabled = False
         Me.mnuChanges.Text = "Ch&anges"
         '
         'mnuChangesUndo

@@ -32,6 +32,8 @@ Public Class ExistingMenuTests
     Public Sub WithSaveAsYouChangeOffEditsWaitForSaveAndSaveAs()
         Dim file As String = Program.Load(New CharFile With {.Name = "Memo"})
         Dim before() As Byte = IO.File.ReadAllBytes(file), copy As String = Path.Combine(Files.NewFolder(), "copy.chr")
+        ' While saving as you change (the default) the menu is off: its Save would put back the file as loaded.
+        Ui.Run(Sub() Assert.False(Main.mnuChanges.Enabled))
         Dim answered = Ui.Answer(New Reply("^Are You Sure\?$", "y"))
         SaveAsYouChange(False)
         answered.Wait()
