@@ -5,22 +5,12 @@ Imports TQDefilerNET
 ''' character; each result is read back from the file and from the tab after a reload.
 ''' </summary>
 Public Class CharacterEditTests
+    Private Shared ReadOnly Ru As Func(Of String, String) = AddressOf ExistingCharacterTests.Ru
 
-    ''' <summary>
-    ''' Shows the tab page (buttons on hidden pages don't click), clicks the button, answers the
-    ''' dialogs. Both are named: the form's default instance belongs to the UI thread.
-    ''' </summary>
+    ''' <summary>Clicks the button on its Character page, answering the dialogs as they show.</summary>
     Private Shared Sub Click(ByVal page As String, ByVal button As String, ByVal ParamArray replies() As Reply)
         Dim answered = Ui.Answer(replies)
-        Ui.Run(Sub()
-                   ' The list is on the Main tab: from there the user opens Character again.
-                   Main.tabMain.SelectedIndex = 0
-                   Main.tabMain.SelectedTab = Main.Character
-                   Main.tabStats.SelectedTab = Main.tabStats.TabPages(page)
-                   CType(Main.Controls.Find(button, True)(0), Button).PerformClick()
-                   ' A closed InputBox stays on screen until its messages are handled.
-                   Application.DoEvents()
-               End Sub)
+        ExistingCharacterTests.Press(page, button)
         answered.Wait()
     End Sub
 
@@ -47,11 +37,11 @@ Public Class CharacterEditTests
     Public Sub ChangesTheFiveStats()
         Dim c As New CharFile With {.Name = "Stats"}
         Dim file As String = Program.Load(c)
-        Click("Stats", "cmdChangeStrength", New Reply("Количество силы", text:="200"))
-        Click("Stats", "cmdChangeDexterity", New Reply("Количество ловкости", text:="210"))
-        Click("Stats", "cmdChangeIntelligence", New Reply("Количество интеллекта", text:="220"))
-        Click("Stats", "cmdChangeEnergy", New Reply("Количество энергии", text:="230"))
-        Click("Stats", "cmdChangeHealth", New Reply("Количество здоровья", text:="900"))
+        Click("Stats", "cmdChangeStrength", New Reply(Ru("Количество силы"), text:="200"))
+        Click("Stats", "cmdChangeDexterity", New Reply(Ru("Количество ловкости"), text:="210"))
+        Click("Stats", "cmdChangeIntelligence", New Reply(Ru("Количество интеллекта"), text:="220"))
+        Click("Stats", "cmdChangeEnergy", New Reply(Ru("Количество энергии"), text:="230"))
+        Click("Stats", "cmdChangeHealth", New Reply(Ru("Количество здоровья"), text:="900"))
         Ui.Run(Sub() Assert.Equal({"200", "210", "220", "900", "230"}, {Main.lblStrength.Text, Main.lblDexterity.Text, Main.lblIntelligence.Text, Main.lblHealth.Text, Main.lblEnergy.Text}))
         Reload(file)
         Dim data() As Byte = IO.File.ReadAllBytes(file)
@@ -68,8 +58,8 @@ Public Class CharacterEditTests
         Dim c As New CharFile With {.Name = "Refuse"}
         Dim file As String = Program.Load(c)
         Dim before() As Byte = IO.File.ReadAllBytes(file)
-        Click("Stats", "cmdChangeDexterity", New Reply("Количество ловкости", text:="200000000"), New Reply("^Максимум$"))
-        Click("Stats", "cmdChangeDexterity", New Reply("Количество ловкости", text:="-5"), New Reply("^Минимум$"))
+        Click("Stats", "cmdChangeDexterity", New Reply(Ru("Количество ловкости"), text:="200000000"), New Reply(Ru("Максимум")))
+        Click("Stats", "cmdChangeDexterity", New Reply(Ru("Количество ловкости"), text:="-5"), New Reply(Ru("Минимум")))
         Assert.Equal(before, IO.File.ReadAllBytes(file))
         Assert.False(IO.File.Exists(Path.ChangeExtension(file, "dexteritybak")))
         Ui.Run(Sub() Assert.Equal("120", Main.lblDexterity.Text))
@@ -79,9 +69,9 @@ Public Class CharacterEditTests
     Public Sub ChangesPointsAndSkillLevelAndTheOldButtonsStillWork()
         Dim c As New CharFile With {.Name = "Points"}
         Dim file As String = Program.Load(c)
-        Click("Stats", "cmdChangeStatPoints", New Reply("Очки характеристик", text:="10"))
-        Click("Masteries", "cmdChangeSkillPoints", New Reply("Очки навыков", text:="20"))
-        Click("Masteries", "cmdChangeReclamationPoints", New Reply("Очки возврата", text:="7"))
+        Click("Stats", "cmdChangeStatPoints", New Reply(Ru("Очки характеристик"), text:="10"))
+        Click("Masteries", "cmdChangeSkillPoints", New Reply(Ru("Очки навыков"), text:="20"))
+        Click("Masteries", "cmdChangeReclamationPoints", New Reply(Ru("Очки возврата"), text:="7"))
         Ui.Run(Sub() Main.lstSkills.SelectedIndex = 1)
         Click("SkillsList", "cmdChangeSkillLevel", New Reply("Skill Level", text:="9"))
         Ui.Run(Sub() Assert.Equal({"10", "20", "7", "9"}, {Main.lblStatPoints.Text, Main.lblSkillPoints.Text, Main.lblReclamationPoints.Text, Main.lblSkillLevel.Text}))
@@ -99,10 +89,10 @@ Public Class CharacterEditTests
                End Sub)
 
         ' The existing level, experience, gold and name buttons on the same file.
-        Click("Basic", "cmdChangeLevel", New Reply("Изменение уровня персонажа"), New Reply("^Уровень$", text:="31"))
-        Click("Basic", "cmdChangeExperience", New Reply("^Опыт$", text:="400000"))
-        Click("Basic", "cmdChangeGold", New Reply("^Золотой$", text:="777"))
-        Click("Basic", "cmdChangeCharacterName", New Reply("Имя персонажа", text:="Pointy"), New Reply("Последний шаг"))
+        Click("Basic", "cmdChangeLevel", New Reply(Ru("Изменение уровня персонажа")), New Reply(Ru("Уровень"), text:="31"))
+        Click("Basic", "cmdChangeExperience", New Reply(Ru("Опыт"), text:="400000"))
+        Click("Basic", "cmdChangeGold", New Reply(Ru("Золотой"), text:="777"))
+        Click("Basic", "cmdChangeCharacterName", New Reply(Ru("Имя персонажа"), text:="Pointy"), New Reply(Ru("Последний шаг!")))
         Dim renamed As String = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(file)), "_Pointy", "player.chr")
         Reload(renamed)
         Ui.Run(Sub()

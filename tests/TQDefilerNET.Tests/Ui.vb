@@ -66,7 +66,7 @@ Public Module Ui
                                     Xdo("key --window " & w & " " & r.Keys)
                                 End If
                                 Dim t As Date = Now.AddSeconds(10)
-                                While Now < t AndAlso Xdo("search --onlyvisible --name " & SearchName(r.Title)).Contains(w)
+                                While Now < t AndAlso Xdo("search --onlyvisible --name " & Quote(r.Title)).Contains(w)
                                     Thread.Sleep(100)
                                 End While
                             Next
@@ -80,7 +80,7 @@ Public Module Ui
     Public Sub Dismiss(ByVal title As String)
         Dim t As New Thread(Sub()
                                 While True
-                                    For Each w As String In Xdo("search --onlyvisible --name " & SearchName(title)).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                                    For Each w As String In Xdo("search --onlyvisible --name " & Quote(title)).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
                                         Thread.Sleep(300)
                                         Xdo("key --window " & w & " Return")
                                     Next
@@ -94,7 +94,7 @@ Public Module Ui
     Private Function WaitForWindow(ByVal title As String) As String
         Dim t As Date = Now.AddSeconds(30)
         While Now < t
-            Dim found As String = Xdo("search --onlyvisible --name " & SearchName(title)).Trim()
+            Dim found As String = Xdo("search --onlyvisible --name " & Quote(title)).Trim()
             If found <> "" Then
                 Thread.Sleep(300)
                 Return found.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)(0)
@@ -102,14 +102,6 @@ Public Module Ui
             Thread.Sleep(100)
         End While
         Throw New TimeoutException("No dialog titled " & title & " appeared.")
-    End Function
-
-    ''' <summary>
-    ''' The title as xdotool's search sees it: Mono puts a window's UTF-8 title in WM_NAME typed as
-    ''' Latin-1 text, so a title with non-ASCII letters (the Russian dialogs) is searched in that form.
-    ''' </summary>
-    Private Function SearchName(ByVal title As String) As String
-        Return Quote(Text.Encoding.GetEncoding("ISO-8859-1").GetString(Text.Encoding.UTF8.GetBytes(title)))
     End Function
 
     Private Function Quote(ByVal s As String) As String
