@@ -13,7 +13,7 @@ Public Class RestoreTests
 
     ''' <summary>The game file and its .bak, under Program.Root.</summary>
     Private Function GameFile(entry As String, Optional ByVal bak As Boolean = False) As String
-        Dim f As String = Path.Combine(Root, Split(entry, "|")(0), Split(entry, "|")(1))
+        Dim f As String = Path.Combine(Program.Root, Split(entry, "|")(0), Split(entry, "|")(1))
         Return If(bak, Path.ChangeExtension(f, ".bak"), f)
     End Function
 
