@@ -8,7 +8,7 @@ Public Class RestoreTests
 
     ''' <summary>A game file's text, as long as the mods window reads into the files.</summary>
     Private Shared Function Content(label As String) As String
-        Return label.PadRight(1 << 20)
+        Return label.PadRight(1250000)
     End Function
 
     ''' <summary>The game file and its .bak, under Program.Root.</summary>
