@@ -72,6 +72,11 @@ Public Class UpdateSiteTests
                        Assert.EndsWith(other.lblQOTD.Text, quote)
                        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(other.lblQuoteLink, {New LinkLabelLinkClickedEventArgs(other.lblQuoteLink.Links(0))})
                    End Sub)
+            ' xdg-open may hand the link on after it returns.
+            Dim until As Date = Now.AddSeconds(5)
+            While Not File.Exists(browser & ".url") And Now < until
+                Threading.Thread.Sleep(100)
+            End While
             Assert.Equal("https://example.org/know-thyself", File.ReadAllText(browser & ".url").Trim())
         Finally
             Environment.SetEnvironmentVariable("BROWSER", Nothing)
