@@ -135,7 +135,7 @@ ErrorHandler:
             End If
         End If
         ' Update the form and MDI caption
-        frmMain.Text = "Dustwalker's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
+        frmMain.Text = "BelsaRia's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
         Exit Sub
         'Error Handling
 ErrorHandler:
@@ -174,7 +174,7 @@ ErrorHandler:
             End If
         End If
         ' Update the form and MDI caption
-        frmMain.Text = "Dustwalker's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
+        frmMain.Text = "BelsaRia's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
         Exit Sub
         'Error Handling
 ErrorHandler:
