@@ -440,9 +440,14 @@ Public Module WebAddresses
             File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$1"" >> """ & Path.Combine(bin, "opened") & """" & vbLf)
             Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
         End If
-        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(bin & ":") Then Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
         File.WriteAllText(Path.Combine(bin, "opened"), "")
-        action()
+        Try
+            action()
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
         Return File.ReadAllLines(Path.Combine(bin, "opened"))
     End Function
 End Module
