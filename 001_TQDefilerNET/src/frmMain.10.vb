@@ -351,7 +351,7 @@ errHandler:
 
     End Sub
 
-    Private Sub QuitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles QuitToolStripMenuItem.Click
+    Private Sub QuitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles QuitToolStripMenuItem.Click, mnuSysIconQuit.Click
         ' The button may be hidden with the form, so its handler is called directly.
         cmdExit_Click(sender, e)
     End Sub

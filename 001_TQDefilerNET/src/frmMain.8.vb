@@ -12,6 +12,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub lblQuoteLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblQuoteLink.LinkClicked
-        OpenWeb(lblQuoteLink.Tag)
+        ' With no quote link loaded (site down, or a quote without one) there is nothing to open.
+        If lblQuoteLink.Tag IsNot Nothing Then OpenWeb(lblQuoteLink.Tag)
     End Sub
 End Class

@@ -282,7 +282,8 @@ ErrorHandler:
             Case "optRFLegendary"
                 intDifficulty = 2 : lblSLDifficulty.Text = "Legendary"
         End Select
-        cboStartingLocation.SelectedIndex = cboStartingLocation.Items.IndexOf(TQChar.GetStartingLocationName(intDifficulty))
+        ' A fountain not in the list (a custom map's) has no name: the blank entry at 0 shows.
+        cboStartingLocation.SelectedIndex = cboStartingLocation.Items.IndexOf(TQChar.GetStartingLocationName(intDifficulty) & "")
         Exit Sub
 ErrorHandler:
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(Rebirth Fountain Difficulty Error)")

@@ -2475,7 +2475,6 @@ Partial Class frmMain
         Me.cmdByteTest.Size = New Size(100, 23)
         Me.cmdByteTest.TabIndex = 0
         Me.cmdByteTest.Text = "Byte Test"
-        Me.cmdByteTest.Visible = False
         '
         'cmdCRCTest
         '
@@ -2484,7 +2483,6 @@ Partial Class frmMain
         Me.cmdCRCTest.Size = New Size(100, 23)
         Me.cmdCRCTest.TabIndex = 1
         Me.cmdCRCTest.Text = "CRC Test"
-        Me.cmdCRCTest.Visible = False
         '
         'About
         '

@@ -398,6 +398,7 @@ ErrHandler:
                 If tabMain.TabPages(intIndex2).Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
                     For i As Short = 0 To tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Count - 1
                         If tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
+                            Dim blnWasChecked As Boolean = CType(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked
                             ' Every checkbox in range is cleared first, so the result matches the
                             ' profile exactly rather than adding to the current choices.
                             CType(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = False
@@ -407,6 +408,8 @@ ErrHandler:
                             If InStr(strModProfiles(mnuProfile.ComboBox.SelectedIndex), tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i).Name) Then
                                 CType(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True
                             End If
+                            ' A box the profile turns on or off is then patched as a click on it patches it.
+                            If CType(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked <> blnWasChecked Then ModMouseUp(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i))
                         End If
                     Next
                 End If

@@ -662,7 +662,7 @@ Err:
 
     ''' <summary>
     ''' Each box that CheckMods shows checked is cleared, as a click clears it, and its own handler
-    ''' then writes the original bytes back. A box without a handler of its own is left as it is.
+    ''' (ModMouseUp) then writes the original bytes back.
     ''' </summary>
     Private Sub mnuMainClearTQMods_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMainClearTQMods.Click
         On Error GoTo Err
@@ -671,39 +671,47 @@ Err:
                 If TypeOf chkMod Is CheckBox Then
                     If CType(chkMod, CheckBox).Checked = True Then
                         CType(chkMod, CheckBox).Checked = False
-                        Select Case chkMod.Name
-                            Case "chkBmanPotionStacking" : chkBmanPotionStacking_MouseUp(Me, Nothing)
-                            Case "chkBmanRelicsInUniques" : chkBmanRelicsInUniques_MouseUp(Me, Nothing)
-                            Case "chkBmanRelicsInAll" : chkBmanRelicsInAll_MouseUp(Me, Nothing)
-                            Case "chkBmanRelicsAreRelative" : chkBmanRelicsAreRelative_MouseUp(Me, Nothing)
-                            Case "chkBmanRemoveBrokenItems" : chkBmanRemoveBrokenItems_MouseUp(Me, Nothing)
-                            Case "chkBmanShowDamage" : chkBmanShowDamage_MouseUp(Me, Nothing)
-                            Case "chkBmanShowPetDamage" : chkBmanShowPetDamage_MouseUp(Me, Nothing)
-                            Case "chkBmanFlyingBodies" : chkBmanFlyingBodies_MouseUp(Me, Nothing)
-                            Case "chkBmanRockinCriticals" : chkBmanRockinCriticals_MouseUp(Me, Nothing)
-                            Case "chkSSPermanentPatchGame" : chkSSPermanentPatchGame_MouseUp(Me, Nothing)
-                            Case "chkSSUndoMasteryAnytime" : chkSSUndoMasteryAnytime_MouseUp(Me, Nothing)
-                            Case "chkSSIgnoreItemRequirements" : chkSSIgnoreItemRequirements_MouseUp(Me, Nothing)
-                            Case "chkSSRemoveDeathPenalty" : chkSSRemoveDeathPenalty_MouseUp(Me, Nothing)
-                            Case "chkSSRemoveSkillCooldown" : chkSSRemoveSkillCooldown_MouseUp(Me, Nothing)
-                            Case "chkSSUnlimitedHealthPlayerMonsters" : chkSSUnlimitedHealthPlayerMonsters_MouseUp(Me, Nothing)
-                            Case "chkSSUnlimitedEnergyPlayerMonsters" : chkSSUnlimitedEnergyPlayerMonsters_MouseUp(Me, Nothing)
-                            Case "chkSSMoneyNeverGoesDown" : chkSSMoneyNeverGoesDown_MouseUp(Me, Nothing)
-                            Case "chkSSDisableZeusSpeech" : chkSSDisableZeusSpeech_MouseUp(Me, Nothing)
-                            Case "chkNoGoldDrops" : chkNoGoldDrops_MouseUp(Me, Nothing)
-                            Case "chkMaxSoundFreezeTime" : chkMaxSoundFreezeTime_MouseUp(Me, Nothing)
-                            Case "chkRavenExperienceMultiplier" : chkRavenExperienceMultiplier_MouseUp(Me, Nothing)
-                            Case "chkRavenStatsPerLevel" : chkRavenStatsPerLevel_MouseUp(Me, Nothing)
-                            Case "chkRavenSkillsPerLevel" : chkRavenSkillsPerLevel_MouseUp(Me, Nothing)
-                            Case "chkRavenChanceMultiplier" : chkRavenChanceMultiplier_MouseUp(Me, Nothing)
-                            Case "chkRavenChestItems" : chkRavenChestItems_MouseUp(Me, Nothing)
-                        End Select
+                        ModMouseUp(chkMod)
                     End If
                 End If
             Next
         Next
 Err:
         tmrRefresh_Tick(Me, e)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the MouseUp handler of a TQ mod box, as a click on it does, once its Checked is set.
+    ''' A box without a handler of its own is left as it is.
+    ''' </summary>
+    Private Sub ModMouseUp(ByVal chkMod As Control)
+        Select Case chkMod.Name
+            Case "chkBmanPotionStacking" : chkBmanPotionStacking_MouseUp(Me, Nothing)
+            Case "chkBmanRelicsInUniques" : chkBmanRelicsInUniques_MouseUp(Me, Nothing)
+            Case "chkBmanRelicsInAll" : chkBmanRelicsInAll_MouseUp(Me, Nothing)
+            Case "chkBmanRelicsAreRelative" : chkBmanRelicsAreRelative_MouseUp(Me, Nothing)
+            Case "chkBmanRemoveBrokenItems" : chkBmanRemoveBrokenItems_MouseUp(Me, Nothing)
+            Case "chkBmanShowDamage" : chkBmanShowDamage_MouseUp(Me, Nothing)
+            Case "chkBmanShowPetDamage" : chkBmanShowPetDamage_MouseUp(Me, Nothing)
+            Case "chkBmanFlyingBodies" : chkBmanFlyingBodies_MouseUp(Me, Nothing)
+            Case "chkBmanRockinCriticals" : chkBmanRockinCriticals_MouseUp(Me, Nothing)
+            Case "chkSSPermanentPatchGame" : chkSSPermanentPatchGame_MouseUp(Me, Nothing)
+            Case "chkSSUndoMasteryAnytime" : chkSSUndoMasteryAnytime_MouseUp(Me, Nothing)
+            Case "chkSSIgnoreItemRequirements" : chkSSIgnoreItemRequirements_MouseUp(Me, Nothing)
+            Case "chkSSRemoveDeathPenalty" : chkSSRemoveDeathPenalty_MouseUp(Me, Nothing)
+            Case "chkSSRemoveSkillCooldown" : chkSSRemoveSkillCooldown_MouseUp(Me, Nothing)
+            Case "chkSSUnlimitedHealthPlayerMonsters" : chkSSUnlimitedHealthPlayerMonsters_MouseUp(Me, Nothing)
+            Case "chkSSUnlimitedEnergyPlayerMonsters" : chkSSUnlimitedEnergyPlayerMonsters_MouseUp(Me, Nothing)
+            Case "chkSSMoneyNeverGoesDown" : chkSSMoneyNeverGoesDown_MouseUp(Me, Nothing)
+            Case "chkSSDisableZeusSpeech" : chkSSDisableZeusSpeech_MouseUp(Me, Nothing)
+            Case "chkNoGoldDrops" : chkNoGoldDrops_MouseUp(Me, Nothing)
+            Case "chkMaxSoundFreezeTime" : chkMaxSoundFreezeTime_MouseUp(Me, Nothing)
+            Case "chkRavenExperienceMultiplier" : chkRavenExperienceMultiplier_MouseUp(Me, Nothing)
+            Case "chkRavenStatsPerLevel" : chkRavenStatsPerLevel_MouseUp(Me, Nothing)
+            Case "chkRavenSkillsPerLevel" : chkRavenSkillsPerLevel_MouseUp(Me, Nothing)
+            Case "chkRavenChanceMultiplier" : chkRavenChanceMultiplier_MouseUp(Me, Nothing)
+            Case "chkRavenChestItems" : chkRavenChestItems_MouseUp(Me, Nothing)
+        End Select
     End Sub
 
     Private Sub mnuMainClearITMods_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMainClearITMods.Click

@@ -194,6 +194,9 @@ Handler:
 #End Region
 
 #Region "CHARACTER LISTS"
+    ' The character files on disk at the last ScanDirs, as CharacterFolders joins them.
+    Private strScannedFolders As String
+
     ''' <summary>
     ''' Lists the characters of both save folders (strMain and strUser) of Titan Quest and of Immortal
     ''' Throne: lstList gets the name with its tag from Settings, lstFiles the full path of its
@@ -206,6 +209,7 @@ Handler:
         lstFiles.Items.Clear()
         lstList.Items.AddRange(strNames.ToArray())
         lstFiles.Items.AddRange(strFiles.ToArray())
+        strScannedFolders = CharacterFolders(strPath, strITPath, strMain, strUser)
         ' Settings' Auto-Backup tab lists the same characters, tagged [TQ] or [IT] as its backups
         ' are kept (an "Immortal Throne" path is IT, as Create Backup(s) counts it); the backups
         ' listed for the character chosen before are cleared with them.
@@ -220,15 +224,22 @@ Handler:
     End Sub
 
     ''' <summary>
-    ''' True when the characters on disk no longer match what lstList shows.
+    ''' True when the characters on disk are no longer those of the last ScanDirs. The tags and
+    ''' show settings play no part: Settings' own edits are refreshed when Settings closes.
     ''' </summary>
     Public Function CheckDirsChanged(ByVal strPath As String, ByVal strITPath As String, ByVal strMain As String, ByVal strUser As String, ByVal lstList As ListBox) As Boolean
-        Dim strNames As List(Of String) = ListCharacters(strPath, strITPath, strMain, strUser, New List(Of String))
-        If strNames.Count <> lstList.Items.Count Then Return True
-        For i As Integer = 0 To strNames.Count - 1
-            If strNames(i) <> CStr(lstList.Items(i)) Then Return True
+        Return CharacterFolders(strPath, strITPath, strMain, strUser) <> strScannedFolders
+    End Function
+
+    ''' <summary>
+    ''' Every character file in the four save folders, whatever Settings shows.
+    ''' </summary>
+    Private Function CharacterFolders(ByVal strPath As String, ByVal strITPath As String, ByVal strMain As String, ByVal strUser As String) As String
+        Dim strFiles As New List(Of String)
+        For Each strFolder As String In {strPath & "\" & strMain, strPath & "\" & strUser, strITPath & "\" & strMain, strITPath & "\" & strUser}
+            AddCharacters(strFolder, "", New List(Of String), strFiles)
         Next
-        Return False
+        Return Join(strFiles.ToArray(), vbLf)
     End Function
 
     ''' <summary>

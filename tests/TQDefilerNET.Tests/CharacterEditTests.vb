@@ -133,6 +133,8 @@ Public Class CharacterEditTests
     <Fact>
     Public Sub RebirthFountainShowsEachDifficultyAndSetsTheChosenOne()
         Dim c As New CharFile With {.Name = "Fount"}
+        ' The legendary fountain is a custom map's, which the list lacks: the blank entry shows.
+        c.StartingPoints(2) = "1:2:3:4:5:6:7:8:9:10:11:12:13:14:15:16"
         Dim file As String = Program.Load(c)
         Dim giza As Integer
         Ui.Run(Sub()
@@ -141,7 +143,7 @@ Public Class CharacterEditTests
                    For Each opt In {Main.optRFNormal, Main.optRFEpic, Main.optRFLegendary}
                        opt.Checked = True
                        Assert.Equal(opt.Text, Main.lblSLDifficulty.Text)
-                       Assert.Equal(Array.IndexOf({Main.optRFNormal, Main.optRFEpic, Main.optRFLegendary}, opt) + 1, Main.cboStartingLocation.SelectedIndex)
+                       Assert.Equal({1, 2, 0}(Array.IndexOf({Main.optRFNormal, Main.optRFEpic, Main.optRFLegendary}, opt)), Main.cboStartingLocation.SelectedIndex)
                    Next
                    Main.optRFEpic.Checked = True
                    giza = Main.cboStartingLocation.FindStringExact("Giza Plateau")

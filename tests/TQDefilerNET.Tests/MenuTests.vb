@@ -256,8 +256,10 @@ Public Class MenuTests
         Dim shown = Said("Game Not Running!")
         Ui.Run(Sub() Raise("cmdPatchGame_Click"))
         Assert.StartsWith("Titan Quest is not running!", shown.Result)
+        ' The two test buttons sit on the Character tab's Misc page.
+        Program.Load(New CharFile With {.Name = "Bytes"})
         shown = Said("Byte Test")
-        Ui.Run(Sub() Raise("cmdByteTest_Click"))
+        ExistingCharacterTests.Press("Misc", "cmdByteTest")
         Assert.Equal("Titan Quest is not running!", shown.Result)
 
         Dim game As String = Files.NewFolder()
@@ -271,11 +273,11 @@ Public Class MenuTests
                        Main.strGameDir = Files.Win(game)
                    End Sub)
             shown = Said("CRC Test")
-            Ui.Run(Sub() Raise("cmdCRCTest_Click"))
+            ExistingCharacterTests.Press("Misc", "cmdCRCTest")
             Assert.Equal("0:0:20:0", shown.Result)
             Ui.Run(Sub() Main.strGameDir = Files.Win(Files.NewFolder()))
             shown = Said("CRC Test")
-            Ui.Run(Sub() Raise("cmdCRCTest_Click"))
+            ExistingCharacterTests.Press("Misc", "cmdCRCTest")
             Assert.Equal("Titan Quest.exe was not found in the game folder!", shown.Result)
         Finally
             Ui.Run(Sub() Main.strGameDir = oldDir)

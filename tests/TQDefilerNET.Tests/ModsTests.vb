@@ -175,8 +175,12 @@ Public Class ModsTests
             OpenMods(0)
             Ui.Run(Sub()
                        Assert.Equal({"Fly (TQ)", "All (Both)"}, Mods.mnuProfile.ComboBox.Items.Cast(Of String).ToArray())
-                       ' The first profile removed, the other one still sets its boxes.
+                       ' Selecting a profile turns its mods on in the game files and the others off.
+                       Click(Mods.chkBmanRelicsInAll)
                        Mods.mnuProfile.ComboBox.SelectedIndex = 0
+                       Assert.Equal({"A0291710", "0F95C0EB"}, {Hex(GameDll, &H387CC, 4), Hex(GameDll, &H9726D, 4)})
+                       Assert.True(Mods.chkBmanFlyingBodies.Checked And Not Mods.chkBmanRelicsInAll.Checked)
+                       ' The first profile removed, the other one still sets its boxes.
                        Mods.mnuMainProfilesRemove.PerformClick()
                        Assert.Equal({"All (Both)"}, Mods.mnuProfile.ComboBox.Items.Cast(Of String).ToArray())
                        Mods.mnuProfile.ComboBox.SelectedIndex = 0

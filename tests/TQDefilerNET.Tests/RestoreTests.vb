@@ -38,15 +38,21 @@ Public Class RestoreTests
             Assert.False(File.Exists(GameFile(games(1))))
         Finally
             CloseMods()
-            For Each g As String In games
-                File.Delete(GameFile(g)) : File.Delete(GameFile(g, True))
-            Next
+            RemoveGameFiles()
         End Try
+    End Sub
+
+    Private Sub RemoveGameFiles()
+        For Each g As String In games
+            File.Delete(GameFile(g)) : File.Delete(GameFile(g, True))
+        Next
     End Sub
 
     <Fact>
     Public Sub AdvancedRestoreListsTheOriginalFilesAndDownloadOpensTheirAddresses()
         Program.Start()
+        ' No game files: opening the mods window makes no backups to report.
+        RemoveGameFiles()
         Dim r As frmRestore = Nothing
         Try
             OpenMods()

@@ -12,8 +12,43 @@ Public Class StartAndLoadTests
                    Assert.Contains("[1.30][IT N/A]", Main.Text)
                    Assert.True(Main.sysIcon.Visible)
                    Assert.Equal(Files.Win(SaveData), Settings.lblSaveData.Text)
+                   ' Quotes are off in this run's Settings: the quote's link has nothing to open.
+                   GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.lblQuoteLink, {New LinkLabelLinkClickedEventArgs(Main.lblQuoteLink.Links(0))})
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub TheTrayMenusQuitEndsTheProgramSavingItsSettings()
+        ' Quit ends the process it runs in, so the program runs on its own here, on a screen of its
+        ' own with its icon in a tray (trayer) at the top left; the tray menu opens at the mouse.
+        Dim folder As String = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
+        Dim dat As String = Path.Combine(folder, "Settings.dat")
+        File.WriteAllLines(dat, {"""[gameversion]=1.20""", """[disableinternet]=True""", """[disablequote]=True"""})
+        Dim screen As Process = Start("Xvfb", "-displayfd 1 -screen 0 1280x1024x24")
+        Dim display As String = ":" & screen.StandardOutput.ReadLine()
+        Dim tray As Process = Start("trayer", "--edge top --align left --widthtype request --height 24", display)
+        Dim program As Process = Nothing
+        Try
+            Assert.True(Start("xdotool", "search --sync --name ^panel$", display).WaitForExit(30000))
+            program = Start("mono", "TQDefilerNET.exe", display, folder)
+            Assert.True(Start("xdotool", "search --sync --onlyvisible --name ""\[1\.20\]""", display).WaitForExit(30000))
+            Start("xdotool", "sleep 1 mousemove 12 12 click 3 sleep 1 mousemove 60 24 click 1", display).WaitForExit()
+            Assert.True(program.WaitForExit(20000))
+            ' Its settings were saved on the way out.
+            Assert.Contains(File.ReadAllLines(dat), Function(l) l.StartsWith("""[enableab]="))
+        Finally
+            For Each p As Process In {program, tray, screen}
+                If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
+            Next
+            File.Delete(dat)
+        End Try
+    End Sub
+
+    Private Shared Function Start(ByVal file As String, ByVal args As String, Optional ByVal display As String = Nothing, Optional ByVal folder As String = "") As Process
+        Dim info As New ProcessStartInfo(file, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = folder}
+        If display IsNot Nothing Then info.EnvironmentVariables("DISPLAY") = display
+        Return Process.Start(info)
+    End Function
 
     <Fact>
     Public Sub ListsBothGamesAndFolderKindsWithTheirTags()
@@ -41,8 +76,17 @@ Public Class StartAndLoadTests
             Program.Tick()
             Ui.Run(Sub() Assert.Equal(4, Main.lstCharList.Items.Count))
 
-            ' "Only show Immortal Throne characters" hides the others.
-            Ui.Run(Sub() Settings.chkShowITOnly.Checked = True)
+            ' "Only show Immortal Throne characters" hides the others once Settings closes; while it
+            ' is open, nothing changed on disk, so the tick reloads nothing.
+            Ui.Run(Sub()
+                       Main.mnuMainSettings.PerformClick()
+                       Settings.chkShowITOnly.Checked = True
+                   End Sub)
+            Program.Tick()
+            Ui.Run(Sub()
+                       Assert.Equal(4, Main.lstCharList.Items.Count)
+                       Settings.cmdExit.PerformClick()
+                   End Sub)
             Program.Tick()
             Ui.Run(Sub() Assert.Equal({"Cleo [Main IT Quest]", "Dion [Custom IT Quest]"}, Main.lstCharList.Items.Cast(Of String).ToArray()))
         Finally
