@@ -7,6 +7,7 @@ Public Class frmMain
     Private Sub CheckForUpdates()
         'Variables
         Dim strTempVersion As String
+        Dim verTemp As Version = Nothing
         lblStatus.Text = "Checking for update tool updates..."
         'Start download...
         Try
@@ -16,7 +17,7 @@ Public Class frmMain
             Exit Sub
         End Try
         'Check versions
-        If Replace(strTempVersion, ".", "") > Replace(Application.ProductVersion.ToString, ".", "") Then
+        If Version.TryParse(strTempVersion, verTemp) AndAlso verTemp > New Version(Application.ProductVersion) Then
             'We need to download the new version
             MsgBox("New version of the update tool found, processing update!", MsgBoxStyle.Information, "Update Found!")
             Try
@@ -63,6 +64,7 @@ Public Class frmMain
             While EOF(intFile) = False
                 'First get a line
                 strLine = LineInput(intFile)
+                If strLine = "" Then Continue While
                 'Trim it
                 strLine = Strings.Left(strLine, Len(strLine) - 1)
                 strLine = Strings.Right(strLine, Len(strLine) - 1)
@@ -73,7 +75,8 @@ Public Class frmMain
                         strProgram = strSplit(1)
                         lblProgram.Text = "Updating " & strSplit(1) & "..."
                     Case "[file]"
-                        'Get the file data
+                        'Get the file data (the URL runs to the last "=")
+                        strSplit = New String() {strSplit(0), Mid(strLine, 8, InStrRev(strLine, "=") - 8), Mid(strLine, InStrRev(strLine, "=") + 1)}
                         lblStatus.Text = "Processing file tag for " & strSplit(2) & "."
                         'First build the split data
                         strFiles = Split(strSplit(1), "/")
@@ -146,6 +149,7 @@ Public Class frmMain
         wrGrab.Credentials = System.Net.CredentialCache.DefaultCredentials
         webresp = DirectCast(wrGrab.GetResponse(), Net.HttpWebResponse)
         If webresp.StatusDescription <> "OK" Then
+            webresp.Close()
             Exit Function
         Else
             strmGrab = webresp.GetResponseStream

@@ -22,9 +22,10 @@ Public Class UpdateTests
         Site.PutCopy(Site.Updates & "TQDefilerNET.tmp", Path.Combine(Site.Bin, "TQDefilerNET.exe"))
         File.AppendAllText(Path.Combine(Site.Root, Site.Updates & "TQDefilerNET.tmp"), "2.0.1")
         Site.Put(Site.Updates & "Changes.tmp", "2.0.1")
+        ' The script ends with a blank line, which SSUpdate skips.
         Site.Put(Site.Updates & "script.ss", """[program]=TQ Defiler.NET""" & vbLf &
                  """[file]=http://www.updates.example/apps/tqdefiler/TQDefilerNET.tmp=TQDefilerNET.exe""" & vbLf &
-                 """[file]=http://www.updates.example/apps/tqdefiler/Changes.tmp=Changes.txt""" & vbLf)
+                 """[file]=http://www.updates.example/apps/tqdefiler/Changes.tmp=Changes.txt""" & vbLf & vbLf)
         Site.Put(Site.Updates & "netlatestversion.txt", "2.0.1.0")
         Site.Put(Site.News & "netlatestversion.txt", "2.0.1.0")
         Site.Put(Site.News & "netlatestnews.txt", "2.0.1 @ 2026-12-01$Fixes.")
@@ -64,8 +65,9 @@ Public Class UpdateTests
         Dim found As Task = Ui.Answer(New Reply("^Update Found!$"))
         Dim tool As Process = Site.Run(dir, "SSUpdate.exe", "-$" & Path.Combine(dir, "TQDefilerNET.exe"))
         found.Wait()
-        ' SSUpdate2 is that version; with no update script in the folder it says so and stops.
-        Site.Put(Site.Tool & "latestversion.txt", "1.0.0.0")
+        ' SSUpdate2 is that version (the site's file now ends with a line end); with no update
+        ' script in the folder it says so and stops.
+        Site.Put(Site.Tool & "latestversion.txt", "1.0.0.0" & vbCrLf)
         Ui.Answer(New Reply("^Success!$"), New Reply("^No Update Script!$")).Wait()
         Assert.True(tool.WaitForExit(10000))
         Assert.Equal(File.ReadAllBytes(Path.Combine(Site.Bin, "SSUpdate.exe")), File.ReadAllBytes(Path.Combine(dir, "SSUpdate2.exe")))
