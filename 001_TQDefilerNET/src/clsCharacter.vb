@@ -635,7 +635,7 @@ ErrHandler:
                 Waypoints(1, I) = False
                 Waypoints(2, I) = False
             Next
-            frmMain.chkCheckAllHades.Visible = True
+            frmMain.chkCheckAllHades.Visible = False
             frmMain.lblHades.Enabled = False
         End If
         For J As Short = 0 To intMax
@@ -808,6 +808,7 @@ ErrHandler:
         Return intChanged
 ErrHandler:
         FixCaravanFiles = -1
+        FileClose(intWinsysOut, intWinsysTmp)
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(FixCaravanFiles() Error)")
     End Function
     ''' <summary>
@@ -827,6 +828,8 @@ ErrHandler:
         Dim intWinsysOut As Integer = FreeFile()
         For I As Integer = 0 To 1
             If I = 0 Then strPlayerPath = "\winsys.dxb" Else strPlayerPath = "\winsys.dxg"
+            ' A missing file of the two is left missing.
+            If Not Exists(strPath & strPlayerPath) Then Continue For
             FileOpen(intWinsysOut, strPath & strPlayerPath, OpenMode.Binary)
             'Get the current image width and height (using the difference between each map type as a guide) and increment accordingly
             If bteHeight = 0 And bteWidth = 0 Then
@@ -846,13 +849,17 @@ ErrHandler:
             FileGet(intWinsysOut, bteLength, 53)
             FilePut(intWinsysOut, bteWidth, bteLength + 70)
             FilePut(intWinsysOut, bteHeight, bteLength + 88)
-            'Fix the checksum on the file
-            FilePut(intWinsysOut, CreateCaravanCheck(strPath & strPlayerPath), 1)
+            'Fix the checksum on the file (CreateCaravanCheck opens it, so it is closed first)
+            FileClose(intWinsysOut)
+            Dim intCheck As Integer = CreateCaravanCheck(strPath & strPlayerPath)
+            FileOpen(intWinsysOut, strPath & strPlayerPath, OpenMode.Binary)
+            FilePut(intWinsysOut, intCheck, 1)
             FileClose(intWinsysOut)
         Next
         Return 2
 ErrHandler:
         ExpandCaravan = -1
+        FileClose(intWinsysOut)
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(Expand Caravan Error)")
     End Function
     ''' <summary>
@@ -1451,10 +1458,10 @@ PlayerNoGo:
             FileClose(intCharFileOut)
         Else
             ' The seek subtracts 1 to turn the 1-based address into a stream position. Write is
-            ' bound at run time to the overload for the value's type. For a String, BinaryWriter
-            ' puts a length prefix before the characters.
+            ' bound at run time to the overload for the value's type. A String is written as its
+            ' characters alone, as on disk, without BinaryWriter's length prefix.
             fBinaryWriter.Seek(lngAddress - 1, SeekOrigin.Begin)
-            fBinaryWriter.Write(Value)
+            If TypeOf Value Is String Then fBinaryWriter.Write(CStr(Value).ToCharArray()) Else fBinaryWriter.Write(Value)
         End If
         Exit Sub
 ErrHandler:
@@ -1588,7 +1595,7 @@ ErrHandler:
     Public Sub OpenFile(ByVal strFile As String, ByRef objMemoryStream As MemoryStream)
         Dim fFileStream As FileStream = Nothing
         Try
-            fFileStream = New FileStream(strFile, FileMode.Open)
+            fFileStream = New FileStream(strFile, FileMode.Open, FileAccess.Read)
             objMemoryStream = New MemoryStream()
             Dim Buffer(256) As Byte
             Dim BytesRead As Integer

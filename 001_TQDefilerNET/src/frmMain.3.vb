@@ -270,6 +270,7 @@ errHandler:
 
             ' LoadChar can leave File empty. The Character tab is then not shown.
             If TQChar.File = "" Then
+                lstCharList.Enabled = True
                 Me.Enabled = True
                 Exit Sub
             End If
@@ -313,6 +314,8 @@ errHandler:
                     FileCopy(TQChar.GetTempFile, TQChar.File)
                     Kill(TQChar.GetTempFile)
                     tmrFixMe.Tag = TQChar.File
+                    ' With no selection, the tick's selecting it again is a change, which reloads it.
+                    lstCharList.SelectedIndex = -1
                     MsgBox("New character texture saved.  Recovery successful.", vbOKOnly, "Success!")
                     Exit Sub
                 End If
@@ -330,10 +333,10 @@ errHandler:
                     TQChar.BackupCharacter("difficultyfixbak")
                     fileNum = FreeFile() + 1
                     FileOpen(fileNum, TQChar.File, OpenMode.Binary)
-                    ' This writes the entered byte at the difficulty position. The combo box
-                    ' is then set to match, and the equal-value guard in its handler stops a
+                    ' This writes the entered value as the four-byte difficulty field. The combo
+                    ' box is then set to match, and the equal-value guard in its handler stops a
                     ' second write.
-                    FilePut(fileNum, byteTemp, TQChar.locDifficulty)
+                    FilePut(fileNum, CInt(byteTemp), TQChar.locDifficulty)
                     FileClose(fileNum)
                     TQChar.Difficulty = byteTemp
                     cboHighestDifficulty.SelectedIndex = byteTemp
@@ -342,6 +345,7 @@ errHandler:
             End If
 
             lstCharList.Enabled = True
+            Me.Enabled = True
 
             Exit Sub
 

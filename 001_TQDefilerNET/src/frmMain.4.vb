@@ -109,6 +109,7 @@ Err:
             Else
                 fileu = TQChar.GetCaravanFile2
             End If
+            If Not Exists(fileu) Then Continue For
             'open caravan file
             FileOpen(FF, fileu, OpenMode.Binary)
             'get first byte (where first GRAPHIC is but not the one to set)
@@ -123,6 +124,7 @@ Err:
         MsgBox("Operation completed successfully!  " & TQChar.Name & "'s new caravan size is now " & col & "X" & row & "!", MsgBoxStyle.Information, "Success!")
         Exit Sub
 Err:
+        FileClose(FF)
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(Expand Caravan Error)")
     End Sub
 
@@ -169,6 +171,7 @@ Err:
             Else
                 fileu = CleanStr(TQChar.ITPath & "\Sys\winsys.dxg")
             End If
+            If Not Exists(fileu) Then Continue For
             'open caravan file
             FileOpen(FF, fileu, OpenMode.Binary)
             'get first byte (where first GRAPHIC is but not the one to set)
@@ -183,6 +186,7 @@ Err:
         MsgBox("Operation completed successfully!  New shared storage size is now " & col & "X" & row & "!", MsgBoxStyle.Information, "Success!")
         Exit Sub
 Err:
+        FileClose(FF)
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(Expand Shared Storage Error)")
     End Sub
 
@@ -236,6 +240,7 @@ Err:
     Private Sub cmdGetNews_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetNews.Click
         On Error GoTo Err
         Dim date_down As String
+        Dim verNew As Version = Nothing
         Dim news As String = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestnews.txt")
         Dim newversion As String = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestversion.txt")
         date_down = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestdate.txt")
@@ -266,7 +271,7 @@ Err:
             ' a heading. The two increments plus Next step past the blank, the heading and the
             ' line after it, so a heading is never taken for a blank.
             For aa As Integer = 2 To Me.rtfLatestNews.Lines.Length - 1
-                If Me.rtfLatestNews.Lines.GetValue(aa).ToString = Nothing Then
+                If Me.rtfLatestNews.Lines.GetValue(aa).ToString = Nothing And aa < Me.rtfLatestNews.Lines.Length - 1 Then
                     aa += 1
                     Me.rtfLatestNews.SelectionStart = Me.rtfLatestNews.GetFirstCharIndexFromLine(aa)
                     ' The extra 1 also colours the line break after the heading.
@@ -284,9 +289,8 @@ Err:
             Me.rtfLatestNews.WordWrap = True
             'check version
             newversion = Trim(newversion)
-            ' The dots are removed and the two results are compared as strings. For example,
-            ' "1.2.3" becomes "123" and beats "1.2.2", which becomes "122".
-            If Replace(newversion, ".", "") > Replace(Application.ProductVersion.ToString, ".", "") Then
+            ' The two are compared as versions, part by part: "1.10" is newer than "1.9".
+            If Version.TryParse(newversion, verNew) AndAlso verNew > New Version(Application.ProductVersion) Then
                 Me.btnUpdateNow.Visible = True
                 ' When this box is checked, the update runs straight away with no prompt.
                 If Not frmSettings.chkDisableOutdated.Checked Then

@@ -415,7 +415,7 @@ ErrorSave:
         dlgSave.DefaultExt = "chr"
         ' The dialog asks before replacing an existing file.
         dlgSave.OverwritePrompt = True
-        dlgSave.ShowDialog()
+        If dlgSave.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Dim File As FileStream
         Dim bytSaveFileByte As Byte

@@ -380,6 +380,7 @@ End Sub
         Me.TQChar.LoadChar(False)
         Exit Sub
 ErrorHandler:
+        If FileNum <> 0 Then FileClose(FileNum)
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(Mastery One Reset Error)")
     End Sub
 

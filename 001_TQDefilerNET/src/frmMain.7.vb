@@ -67,6 +67,7 @@ Conts:
         MsgBox("IMPORTANT!! Please take note of the following!!  After making this change, you will need to enter the game with that character, exit to the main menu, and enter the game again for it to register the new rebirth fountain!  This is required as the game won't recognize the new rebirth fountain until the character's CRC check matches the character file.  You MAY have to set the fountain and/or re-enter the game multiple times.", MsgBoxStyle.Exclamation, "FINAL STEP! IMPORTANT!")
         Exit Sub
 Err:
+        If handle <> 0 Then FileClose(handle)
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(Rebirth Fountain Shorcut Error)")
     End Sub
 #End Region
@@ -87,9 +88,9 @@ Err:
                 MsgBox("Could not retrieve version information!", MsgBoxStyle.Exclamation, "Retrieval Error!")
                 Exit Sub
             Else
-                Dim latestbuild As String = Strings.Replace(latestversion, ".", "")
-                Dim currentbuild As String = Strings.Replace(Application.ProductVersion.ToString, ".", "")
-                If latestbuild > currentbuild Then
+                Dim latestbuild As Version = Nothing
+                Dim currentbuild As New Version(Application.ProductVersion)
+                If Version.TryParse(latestversion, latestbuild) AndAlso latestbuild > currentbuild Then
                     'variables check out, there is a newer version, continue
                 Else
                     MsgBox("No newer version available!", MsgBoxStyle.Information, "No New Version!")

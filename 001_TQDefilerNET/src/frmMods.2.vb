@@ -84,7 +84,7 @@ Partial Public Class frmMods
 			End If
 			
 			'goto the first tab with mods on it
-			tabMain.SelectedIndex = 1
+			tabMain.SelectedTab = IT
 		End If
 
 		'Refresh our mods now

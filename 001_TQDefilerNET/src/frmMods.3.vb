@@ -378,8 +378,8 @@ ErrHandler:
         If mnuProfile.ComboBox.SelectedIndex < 0 Then
             Exit Sub
         End If
-        ' Only the first two characters decide which tab pages are reset. "TQ" maps to page 0,
-        ' "IT" to page 1 and "Bo" to both, by position in tabMain.TabPages.
+        ' Only the first two characters decide which tab pages are reset. "TQ" maps to 0 (the TQ
+        ' page), "IT" to 1 (the IT page) and "Bo" to both.
         strTabName = Microsoft.VisualBasic.Left(strModProfiles(mnuProfile.ComboBox.SelectedIndex), 2)
         If strTabName = "TQ" Then
             Start = 0
@@ -392,24 +392,26 @@ ErrHandler:
             Finish = 1
         End If
         For intIndex2 = Start To Finish
-            For intIndex = 0 To tabMain.TabPages(intIndex2).Controls.Count - 1
+            ' A page taken off the tabs (no version for its game) is left as it is.
+            If tabMain.TabPages.IndexOf({TQ, IT}(intIndex2)) = -1 Then Continue For
+            For intIndex = 0 To {TQ, IT}(intIndex2).Controls.Count - 1
                 ' Same traversal as when saving: only checkboxes directly inside a group box on
                 ' the tab page are touched.
-                If tabMain.TabPages(intIndex2).Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
-                    For i As Short = 0 To tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Count - 1
-                        If tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
-                            Dim blnWasChecked As Boolean = CType(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked
+                If {TQ, IT}(intIndex2).Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
+                    For i As Short = 0 To {TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Count - 1
+                        If {TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
+                            Dim blnWasChecked As Boolean = CType({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked
                             ' Every checkbox in range is cleared first, so the result matches the
                             ' profile exactly rather than adding to the current choices.
-                            CType(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = False
+                            CType({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = False
                             ' InStr returns a position, and any nonzero value counts as True. The
                             ' match is a substring search over the whole stored string, including
                             ' the tab prefix and profile name, not a comparison of single fields.
-                            If InStr(strModProfiles(mnuProfile.ComboBox.SelectedIndex), tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i).Name) Then
-                                CType(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True
+                            If InStr(strModProfiles(mnuProfile.ComboBox.SelectedIndex), {TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i).Name) Then
+                                CType({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True
                             End If
                             ' A box the profile turns on or off is then patched as a click on it patches it.
-                            If CType(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked <> blnWasChecked Then ModMouseUp(tabMain.TabPages(intIndex2).Controls.Item(intIndex).Controls.Item(i))
+                            If CType({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked <> blnWasChecked Then ModMouseUp({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i))
                         End If
                     Next
                 End If

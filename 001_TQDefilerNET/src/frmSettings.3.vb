@@ -162,7 +162,7 @@ LocalError:
         On Error GoTo LocalError
         ' If the current path no longer exists, the dialog starts at the Documents folder.
         If Exists(lblSaveData.Text) Then fbDialog.SelectedPath = lblSaveData.Text Else fbDialog.RootFolder = Environment.SpecialFolder.Personal
-        fbDialog.ShowDialog()
+        If fbDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         If fbDialog.SelectedPath <> "" And Exists(fbDialog.SelectedPath) Then
             lblSaveData.Text = fbDialog.SelectedPath
             frmMain.TQChar.Path = fbDialog.SelectedPath

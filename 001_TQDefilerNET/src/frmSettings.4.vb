@@ -13,10 +13,8 @@ Partial Public Class frmSettings
             ' SelectedPath can still hold what an earlier pick left in it.
             fbDialog.RootFolder = Environment.SpecialFolder.MyDocuments
         End If
-        fbDialog.ShowDialog()
-        ' And does not short-circuit, so Exists also runs on an empty path. The ShowDialog result
-        ' is not checked. On Cancel, SelectedPath keeps its preset value, so the current path is
-        ' written back again.
+        If fbDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
+        ' And does not short-circuit, so Exists also runs on an empty path.
         If fbDialog.SelectedPath <> "" And Exists(fbDialog.SelectedPath) Then
             lblITSaveData.Text = fbDialog.SelectedPath
             ' The label and ITPath change before WriteKey and ScanDirs. If either of those fails,
@@ -45,7 +43,7 @@ ErrorHandler:
         Else
             fbDialog.RootFolder = Environment.SpecialFolder.MyComputer
         End If
-        fbDialog.ShowDialog()
+        If fbDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         If fbDialog.SelectedPath <> "" And Exists(fbDialog.SelectedPath) Then
             lblGame.Text = fbDialog.SelectedPath
             frmMain.strGameDir = fbDialog.SelectedPath
@@ -77,7 +75,7 @@ ErrorHandler:
         Else
             fbDialog.RootFolder = Environment.SpecialFolder.MyComputer
         End If
-        fbDialog.ShowDialog()
+        If fbDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         If fbDialog.SelectedPath <> "" And Exists(fbDialog.SelectedPath) Then
             lblITGame.Text = fbDialog.SelectedPath
             frmMain.strITGameDir = fbDialog.SelectedPath

@@ -144,6 +144,7 @@ ErrorHandler:  'ErrorHandler
 			cboExplicitMinutes.Enabled = False
 			lblExplicitMinutes.Enabled = False
 			cboExplicitCharacter.Items.Clear()
+			lstExplicitDirs.Items.Clear()
 		End If
 		If tmrExplicit.Enabled = True Then
 			lblCountDownExplicit.Text = cboExplicitMinutes.Text & " min"

@@ -50,6 +50,7 @@ Partial Public Class frmSettings
                 frmMain.mnuChanges.Enabled = True
                 frmMain.TQChar.ClearUndos()
             Else
+                chkSaveAsYouChange.Checked = True
                 frmMain.mnuChanges.Enabled = False
             End If
         End If

@@ -14,9 +14,8 @@ Partial Public Class frmSettings
         Else
             fbDialog.SelectedPath = VaultDirectory()
         End If
-        ' The dialog result is not checked. After Cancel, SelectedPath still holds the preset, so
-        ' an existing preset gets stored as the path.
-        fbDialog.ShowDialog()
+        ' Cancel keeps the current path.
+        If fbDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         If fbDialog.SelectedPath <> "" And Exists(fbDialog.SelectedPath) Then
             lblTQVaultPath.Text = fbDialog.SelectedPath
             frmMain.strTQVaultDir = fbDialog.SelectedPath
@@ -67,13 +66,13 @@ ErrHandler:
             End If
         End If
         If Exists("C:\Program Files (x86)\vaultmaker\TQVault\TQVault.exe") Then
-            If MsgBox("TQ Vault was found within its own install folder, use this path as the TQ Vault path?" & vbCrLf & vbCrLf & VaultDirectory(), MsgBoxStyle.YesNo, "TQ Vault Found!") = MsgBoxResult.Yes Then
+            If MsgBox("TQ Vault was found within its own install folder, use this path as the TQ Vault path?" & vbCrLf & vbCrLf & "C:\Program Files (x86)\vaultmaker\TQVault", MsgBoxStyle.YesNo, "TQ Vault Found!") = MsgBoxResult.Yes Then
                 frmMain.strTQVaultDir = "C:\Program Files (x86)\vaultmaker\TQVault"
                 lblTQVaultPath.Text = frmMain.strTQVaultDir : Exit Sub
             End If
         End If
         If Exists("C:\Program Files\vaultmaker\TQVault\TQVault.exe") Then
-            If MsgBox("TQ Vault was found within its own install folder, use this path as the TQ Vault path?" & vbCrLf & vbCrLf & VaultDirectory(), MsgBoxStyle.YesNo, "TQ Vault Found!") = MsgBoxResult.Yes Then
+            If MsgBox("TQ Vault was found within its own install folder, use this path as the TQ Vault path?" & vbCrLf & vbCrLf & "C:\Program Files\vaultmaker\TQVault", MsgBoxStyle.YesNo, "TQ Vault Found!") = MsgBoxResult.Yes Then
                 frmMain.strTQVaultDir = "C:\Program Files\vaultmaker\TQVault"
                 lblTQVaultPath.Text = frmMain.strTQVaultDir : Exit Sub
             End If

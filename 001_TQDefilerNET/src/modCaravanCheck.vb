@@ -40,6 +40,7 @@ Module modCaravanCheck
 
         FileOpen(intFileHandle, strFile, OpenMode.Binary)
         If LOF(intFileHandle) = 0 Then
+            FileClose(intFileHandle)
             Exit Function
         End If
 

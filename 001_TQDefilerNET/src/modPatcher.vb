@@ -55,12 +55,12 @@ Module modPatcher
                 End If
 
                 ' State 1 (modified found) writes the original bytes back; state 0 writes the
-                ' modified ones, so each call toggles the patch.
+                ' modified ones, so each call toggles the patch. Neither goes to the rollback.
                 If intResult = 1 Then
                     strInput = strOriginal(i)
                 ElseIf intResult = 0 Then
                     strInput = strModified(i)
-                Else : Patcher = 0 : Exit Function
+                Else : Patcher = 0 : GoTo Handler
                 End If
 
                 j = 1
@@ -114,9 +114,12 @@ EH:
             MsgBox("An error occurred while attempting to patch, operation was cancelled.  Details below:" & vbCrLf & vbCrLf & "Error #" & Err.Number & ": " & Err.Description, MsgBoxStyle.Exclamation, "Patcher Error")
         End If
         FileClose(intFF)
+        ' Nothing was written yet (n is set by the first write), so there is nothing to roll back.
+        If n = 0 Then Patcher = lngErr : frmMods.tmrRefresh.Enabled = True : Exit Function
         intFF = FreeFile() + 1
         FileOpen(intFF, CleanStr(strFile), OpenMode.Binary)
         For i = 0 To UBound(strAddress)
+            If strAddress(i) = "" Then Continue For
             '--original
             j = 1
             For n = CLng(strAddress(i)) To CLng(CLng(strAddress(i)) + (Len(strOriginal(i)) / 2) - 1)

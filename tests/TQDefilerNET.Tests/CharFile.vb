@@ -16,7 +16,7 @@ Public Class CharFile
     Public StartingPoints() As String = {"17:199:172:201:149:106:16:188:149:65:110:251:86:184:239:81", "13:34:19:136:55:120:201:142:228:68:240:132:43:28:74:167", "245:234:78:224:177:250:11:160:32:67:218:8:187:67:238:130"}
     Public Gold As Integer = 12345
     Public Texture As String = "Creatures\PC\Male\MalePC01_Blue.tex"
-    Public Difficulty As Byte = 1
+    Public Difficulty As Integer = 1
     Public Skills() As String = {"Records\Skills\Warfare\WarfareMastery.dbr", "Records\Skills\Warfare\BattleRage.dbr", "Records\Skills\Defensive\DefensiveMastery.dbr", "Records\Skills\Defensive\Rebuke.dbr"}
     Public SkillLevels() As Byte = {16, 5, 8, 3}
     Public MasteriesAllowed As Byte = 2
@@ -122,7 +122,7 @@ Public Class CharFile
         PutBytes(tex + 4, Ascii(Texture))
         Dim diff As Integer = tex + Texture.Length + If(IT, 98, 12)
         Loc("Difficulty") = diff
-        PutByte(diff, Difficulty)
+        PutInt(diff, Difficulty)
         PutByte(diff + 68, CByte(Skills.Length))
         Dim j As Integer = diff + 104
         For s As Integer = 0 To Skills.Length - 1

@@ -196,6 +196,32 @@ Public Class ModsTests
     End Sub
 
     <Fact>
+    Public Sub AProfileSetsTheBoxesOfItsOwnGameWhenTheOtherGameHasNoTab()
+        File.WriteAllLines("ModProfiles.dat", {"IT$It$chkITBmanPotionStacking"})
+        Ui.Run(Sub()
+                   Main.TQChar.Version = "N/A"
+                   Main.TQChar.ITVersion = "1.10"
+               End Sub)
+        Try
+            Dim answered = Ui.Answer(New Reply("^Game Version$"))
+            Ui.Run(Sub() Main.mnuModsBy.PerformClick())
+            answered.Wait()
+            Ui.Run(Sub()
+                       Assert.Equal(0, Mods.tabMain.TabPages.IndexOf(Mods.IT))
+                       Mods.mnuProfile.ComboBox.SelectedIndex = 0
+                       Assert.True(Mods.chkITBmanPotionStacking.Checked)
+                   End Sub)
+        Finally
+            CloseMods()
+            Ui.Run(Sub()
+                       Main.TQChar.Version = "1.30"
+                       Main.TQChar.ITVersion = "N/A"
+                   End Sub)
+            File.Delete("ModProfiles.dat")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AnUnsupportedVersionLeavesTheFilesUntouched()
         OpenMods()
         Dim before = {File.ReadAllBytes(GameDll), File.ReadAllBytes(GameExe)}

@@ -34,7 +34,12 @@ Public Class SettingsTests
                 ' Titan Quest.exe is in the game folder, Tqit.exe not in the IT one.
                 Assert.Equal({game, game, itGame, itGame}, {s.lblGame.Text, m.strGameDir, s.lblITGame.Text, m.strITGameDir})
                 Assert.Equal({True, True, False}, {m.mnuMainRunTQ.Enabled, m.mnuMainRunTQPVP.Enabled, m.mnuMainRunIT.Enabled})
+                s.lblITSaveData.Text = it & "-gone" : s.lblGame.Text = game & "-gone"
             End Sub)
+            ' With the shown path gone and the last pick still in the dialog, Cancel changes nothing.
+            Click(Function() s.cmdChangeITSD, Browse(Nothing))
+            Click(Function() s.cmdChangeG, Browse(Nothing))
+            Ui.Run(Sub() Assert.Equal({it, game}, {m.TQChar.ITPath, m.strGameDir}))
         Finally
             CloseSettings()
             Restart(before)
@@ -189,6 +194,14 @@ Public Class SettingsTests
         Ui.Run(Sub() s = Settings)
         Try
             Program.UseFolders(tq, it)
+            ' Explicit mode lists each character's folder beside it, afresh each time it is turned on.
+            Ui.Run(Sub()
+                For Each value In {True, False, True}
+                    s.chkExplicitMode.Checked = value
+                Next
+                Assert.Equal({Files.Win(tq) & "\Main\_Cato", Files.Win(it) & "\Main\_Dora"}, s.lstExplicitDirs.Items.Cast(Of String))
+                s.chkExplicitMode.Checked = False
+            End Sub)
             Ui.Run(Sub() s.cboABMinutes.SelectedIndex = 0)
             TurnOnAutoBackup()
             Ui.Run(Sub()
@@ -367,7 +380,8 @@ Public Class SettingsTests
     ''' <summary>
     ''' Answers Mono's folder dialog, which has no box to type a path into, as a user does: clicks
     ''' the top of its folder tree, opens folder after folder with the arrow keys down to the one
-    ''' wanted (reading the tree as the user reads the screen), then clicks OK.
+    ''' wanted (reading the tree as the user reads the screen), then clicks OK. With no folder it
+    ''' clicks Cancel.
     ''' </summary>
     Private Function Browse(folder As String) As Task
         Dim owner As Form = Nothing
@@ -385,6 +399,12 @@ Public Class SettingsTests
                 dlg = Application.OpenForms.Cast(Of Form).First(Function(f) f.Visible AndAlso f.Text = "Browse For Folder")
                 tree = dlg.Controls.OfType(Of TreeView).First()
             End Sub))
+            If folder Is Nothing Then
+                Dim cancel As Button = Nothing
+                dlg.Invoke(New Action(Sub() cancel = dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel")))
+                ClickAt(dlg, cancel, Function() cancel.ClientRectangle)
+                Return
+            End If
             ' A node is on the way when its folder is the one wanted or holds it.
             Dim onTheWay = Function(n As TreeNode) As Boolean
                 Dim p As String = CStr(n.Tag)

@@ -151,7 +151,39 @@ Public Class StartAndLoadTests
         Ui.Run(Sub()
                    Assert.Equal("", Main.TQChar.File)
                    Assert.Equal(-1, Main.tabMain.TabPages.IndexOf(Main.Character))
+                   Assert.True(Main.Enabled And Main.lstCharList.Enabled)
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RecoversAMissingTextureAndAnOutOfRangeDifficulty()
+        ' A wrong class first: repaired, the load stops there and leaves the window usable.
+        Dim answered = Ui.Answer(New Reply("^Invalid Class Value$", "y"), New Reply("^Success!$"), New Reply("^Data Not Found Or Data Corrupted$", "n"))
+        Program.Load(New CharFile With {.Name = "Klass", .ClassName = "Warlord"})
+        answered.Wait()
+        Ui.Run(Sub() Assert.True(Main.Enabled And Main.lstCharList.Enabled))
+        Program.Tick()
+
+        ' The texture: the next tick loads the character again, with the default texture.
+        answered = Ui.Answer(New Reply("^Data Not Found Or Data Corrupted$", "y"), New Reply("^Success!$"))
+        Program.Load(New CharFile With {.Name = "Pale", .Texture = ""})
+        answered.Wait()
+        Program.Tick()
+        Ui.Run(Sub()
+                   Assert.Equal({"Creatures\PC\Male\MalePC01_White.tex", "Pale"}, {Main.TQChar.CharacterTexture, Main.lblName.Text})
+                   Assert.True(Main.Enabled And Main.lstCharList.Enabled)
+               End Sub)
+
+        ' The difficulty, all four bytes out of range: a value over 2 is refused, 2 is written.
+        Dim c As New CharFile With {.Name = "Wild", .Difficulty = -1}
+        Dim file As String = Nothing
+        For Each value In {"5", "2"}
+            answered = Ui.Answer(New Reply("^Data Not Found Or Data Corrupted$", "y"), New Reply("^Difficulty Value$", text:=value), New Reply(If(value = "5", "^Invalid Value$", "^Success!$")))
+            file = Program.Load(c)
+            answered.Wait()
+            Ui.Run(Sub() Assert.True(Main.Enabled And Main.lstCharList.Enabled))
+        Next
+        Assert.Equal({2, 0, 0, 0}, IO.File.ReadAllBytes(file).Skip(c.Loc("Difficulty") - 1).Take(4).Select(Function(b) CInt(b)))
     End Sub
 
     <Fact>

@@ -27,9 +27,11 @@ Public Class UpdateSiteTests
                    Assert.False(Main.btnUpdateNow.Visible)
                End Sub)
 
-        ' A newer version shows Update Now and (outdated prompt off in Settings) runs the update,
-        ' which finds no SSUpdate.exe in this folder.
-        Site.Put(Site.News & "netlatestversion.txt", "2.0.1.0")
+        ' A newer version (a two-digit part, and news ending with a blank line) shows Update Now
+        ' and (outdated prompt off in Settings) runs the update, which finds no SSUpdate.exe in
+        ' this folder.
+        Site.Put(Site.News & "netlatestnews.txt", "10.0 @ 2026-12-01$The auto-update again.$")
+        Site.Put(Site.News & "netlatestversion.txt", "10.0.0.0")
         InFolder(Sub() Click(Sub() Main.cmdGetNews.PerformClick(), "Update Program Not Found!"))
         Ui.Run(Sub() Assert.True(Main.btnUpdateNow.Visible))
 
@@ -97,7 +99,7 @@ Public Class UpdateSiteTests
                      Click(Sub() Main.mnuDownloadUpdateNow.PerformClick(), "Retrieval Error!")
                      Site.Put(Site.Updates & "netlatestversion.txt", "2.0.0.0")
                      Click(Sub() Main.mnuDownloadUpdateNow.PerformClick(), "No New Version!")
-                     Site.Put(Site.Updates & "netlatestversion.txt", "2.0.1.0")
+                     Site.Put(Site.Updates & "netlatestversion.txt", "10.0.0.0")
                      Site.Put(Site.Updates & "script.ss", Nothing)
                      Click(Sub() Main.mnuDownloadUpdateNow.PerformClick(), "Auto-Update Error")
                      Assert.False(File.Exists("script.ss"))
