@@ -65,9 +65,12 @@ Public Module Ui
                                 Else
                                     Xdo("key --window " & w & " " & r.Keys)
                                 End If
+                                ' A key that comes before the dialog takes it is pressed again.
                                 Dim t As Date = Now.AddSeconds(10)
+                                Dim again As Date = Now.AddSeconds(2)
                                 While Now < t AndAlso Xdo("search --onlyvisible --name " & Quote(r.Title)).Contains(w)
                                     Thread.Sleep(100)
+                                    If r.Text Is Nothing AndAlso Now > again Then Xdo("key --window " & w & " " & r.Keys) : again = Now.AddSeconds(2)
                                 End While
                             Next
                         End Sub)
