@@ -392,26 +392,27 @@ ErrHandler:
             Finish = 1
         End If
         For intIndex2 = Start To Finish
+            Dim pagCurrent As TabPage = {TQ, IT}(intIndex2)
             ' A page taken off the tabs (no version for its game) is left as it is.
-            If tabMain.TabPages.IndexOf({TQ, IT}(intIndex2)) = -1 Then Continue For
-            For intIndex = 0 To {TQ, IT}(intIndex2).Controls.Count - 1
+            If tabMain.TabPages.IndexOf(pagCurrent) = -1 Then Continue For
+            For intIndex = 0 To pagCurrent.Controls.Count - 1
                 ' Same traversal as when saving: only checkboxes directly inside a group box on
                 ' the tab page are touched.
-                If {TQ, IT}(intIndex2).Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
-                    For i As Short = 0 To {TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Count - 1
-                        If {TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
-                            Dim blnWasChecked As Boolean = CType({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked
+                If pagCurrent.Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
+                    For i As Short = 0 To pagCurrent.Controls.Item(intIndex).Controls.Count - 1
+                        If pagCurrent.Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
+                            Dim blnWasChecked As Boolean = CType(pagCurrent.Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked
                             ' Every checkbox in range is cleared first, so the result matches the
                             ' profile exactly rather than adding to the current choices.
-                            CType({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = False
+                            CType(pagCurrent.Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = False
                             ' InStr returns a position, and any nonzero value counts as True. The
                             ' match is a substring search over the whole stored string, including
                             ' the tab prefix and profile name, not a comparison of single fields.
-                            If InStr(strModProfiles(mnuProfile.ComboBox.SelectedIndex), {TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i).Name) Then
-                                CType({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True
+                            If InStr(strModProfiles(mnuProfile.ComboBox.SelectedIndex), pagCurrent.Controls.Item(intIndex).Controls.Item(i).Name) Then
+                                CType(pagCurrent.Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True
                             End If
                             ' A box the profile turns on or off is then patched as a click on it patches it.
-                            If CType({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked <> blnWasChecked Then ModMouseUp({TQ, IT}(intIndex2).Controls.Item(intIndex).Controls.Item(i))
+                            If CType(pagCurrent.Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked <> blnWasChecked Then ModMouseUp(pagCurrent.Controls.Item(intIndex).Controls.Item(i))
                         End If
                     Next
                 End If
