@@ -133,7 +133,7 @@ Public Class frmMain
     End Sub
 
     Private Sub ErrorEvent(ByVal ex As System.Exception, ByVal strMessage As String, ByVal strTitleBar As String)
-        MsgBox(strMessage & vbNewLine & vbNewLine & "Exception Description:" & vbNewLine & ex.Message & vbNewLine & vbNewLine & "Exception Method:" & vbNewLine & ex.TargetSite.ToString, MsgBoxStyle.Exclamation, "BelsaRia's Update Tool" & " " & strTitleBar)
+        MsgBox(strMessage & vbNewLine & vbNewLine & "Exception Description:" & vbNewLine & ex.Message & vbNewLine & vbNewLine & "Exception Method:" & vbNewLine & ex.TargetSite.ToString, MsgBoxStyle.Exclamation, strAppTitle & " " & strTitleBar)
     End Sub
 
     Public Function GetHTTP(ByVal strURL As String) As String

@@ -177,7 +177,7 @@ Err:
             If TQChar.IT And frmSettings.chkITUseCustom.Checked Then strMap = """" & frmSettings.txtITCustomMap.Text & """"
             If Not TQChar.IT And frmSettings.chkTQUseCustom.Checked Then strMap = """" & frmSettings.txtTQCustomMap.Text & """"
         End If
-        ShellExecute(0&, "Open", CleanStr(strTQVaultDir & "\TQVault.exe"), strMap, strTQVaultDir, 1)
+        ShellExecute(0&, "Open", CleanStr(strTQVaultDir & "\TQVault.exe"), strMap, strTQVaultDir, SW_SHOWNORMAL)
         Exit Sub
 Err:
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(View Inventory Error)")

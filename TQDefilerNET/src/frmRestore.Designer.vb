@@ -152,8 +152,8 @@ Partial Class frmRestore
         Me.fraTitanQuest.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
-        ldr.a.load_resources(Me)
-        ldr.b.load_resources(Me)
+        ldr.PrimaryLoader.load_resources(Me)
+        ldr.SecondaryLoader.load_resources(Me)
 
     End Sub
     Friend WithEvents fraMain As System.Windows.Forms.GroupBox

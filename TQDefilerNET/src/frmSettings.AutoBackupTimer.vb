@@ -147,13 +147,13 @@ Partial Public Class frmSettings
             lblCountDownAll.Text = CInt(cboABMinutes.Text) - (CInt(ArmyTime("")) - CInt(tmrAB.Tag)) & " min"
         End If
         '''''''''''''''''''''''''''''''''''''''
-        Me.Text = "BelsaRia's TQ Defiler.NET Settings"
+        Me.Text = strAppTitle & " Settings"
         Exit Sub
 err_Renamed:
         ' The tab and title are restored here as well, because the error jump skips the normal
         ' exit.
         tabSettings.TabPages.Add(AutoBackup)
-        Me.Text = "BelsaRia's TQ Defiler.NET Settings"
+        Me.Text = strAppTitle & " Settings"
         Call ErrorEvent(Err.Number, Err.Description, Err.Source, "(Auto-Backup Error)")
     End Sub
 

@@ -131,7 +131,7 @@ ErrorHandler:  'ErrorHandler
 			If cboExplicitCharacter.Items.Count > 0 Then
 				cboExplicitCharacter.SelectedIndex = 0
 			Else
-				MsgBox("There are no characters to use this mode with!", 48, "Oops!")
+				MsgBox("There are no characters to use this mode with!", MsgBoxStyle.Exclamation, "Oops!")
 				' Unchecking here raises CheckedChanged again, which runs the Else branch before
 				' this call resumes.
 				chkExplicitMode.Checked = False
@@ -157,7 +157,7 @@ ErrorHandler:  'ErrorHandler
 
     'Purpose: to explain to the user about explicit mode
 	Private Sub lblExplicitHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblExplicitHelp.Click
-		MsgBox("The backups created by 'Explicit Mode' are saved under the following folder: My Documents\My Games\Titan Quest[ - Immortal Throne]\SaveData\Defiler Backups\Explicit\[Type]\[Character Name]" & vbNewLine & vbNewLine & "Note that you'll have up to two folders under that with a date and time in the name, use the files under the later one if possible.", 64, "Explicit Mode Help")
+		MsgBox("The backups created by 'Explicit Mode' are saved under the following folder: My Documents\My Games\Titan Quest[ - Immortal Throne]\SaveData\Defiler Backups\Explicit\[Type]\[Character Name]" & vbNewLine & vbNewLine & "Note that you'll have up to two folders under that with a date and time in the name, use the files under the later one if possible.", MsgBoxStyle.Information, "Explicit Mode Help")
 	End Sub
 
     'Purpose: to restore a selected character with the given name and backup with a given date and time
@@ -174,8 +174,7 @@ ErrorHandler:  'ErrorHandler
 		Dim blnCharacterRestored As Boolean = False
 		Dim blnCaravanRestored As Boolean = False
 		
-		' 52 shows Yes/No buttons with a warning icon, and 7 means the user chose No.
-		If MsgBox("Are you sure you want to restore character " & lstABCharacters.Text & " with the backup created @ " & NormalTime(Strings.Right(lstBackups.Text, 4)) & " on " & Replace(Strings.Left(lstBackups.Text, 10), ".", "/") & "?" & vbNewLine & vbNewLine & "NOTE: A backup file will be created if the character has a player.chr file currently in its directory.", 52, "Are You Sure?") = 7 Then Exit Sub
+		If MsgBox("Are you sure you want to restore character " & lstABCharacters.Text & " with the backup created @ " & NormalTime(Strings.Right(lstBackups.Text, 4)) & " on " & Replace(Strings.Left(lstBackups.Text, 10), ".", "/") & "?" & vbNewLine & vbNewLine & "NOTE: A backup file will be created if the character has a player.chr file currently in its directory.", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "Are You Sure?") = MsgBoxResult.No Then Exit Sub
 		
 		' The current file is copied aside and deleted before the backup is copied in. If the
 		' backup is missing or the copy fails, the character remains only as player.restorebak.
@@ -220,7 +219,7 @@ ErrorHandler:  'ErrorHandler
 		End If
 		
 		' This is reached only if no step raised an error. The flags show which files existed.
-		MsgBox("Restoration completed with no errors!  The original character file was renamed to player.restorebak if you ever need it, this is deleted and replaced by a new copy each time you restore the character.  The same goes for the caravan files (if they exist).   The following status report was gathered:" & vbNewLine & vbNewLine & "Original Character Backed Up=" & blnCharacterBackedUp & vbNewLine & "Original Caravan Backed Up=" & blnCaravanBackedUp & vbNewLine & "Character Restored=" & blnCharacterRestored & vbNewLine & "Caravan Restored=" & blnCaravanRestored, 64, "Complete!")
+		MsgBox("Restoration completed with no errors!  The original character file was renamed to player.restorebak if you ever need it, this is deleted and replaced by a new copy each time you restore the character.  The same goes for the caravan files (if they exist).   The following status report was gathered:" & vbNewLine & vbNewLine & "Original Character Backed Up=" & blnCharacterBackedUp & vbNewLine & "Original Caravan Backed Up=" & blnCaravanBackedUp & vbNewLine & "Character Restored=" & blnCharacterRestored & vbNewLine & "Caravan Restored=" & blnCaravanRestored, MsgBoxStyle.Information, "Complete!")
 		Exit Sub
 ErrorHandler:  'ErrorHandler
 		Call ErrorEvent(Err.Number, Err.Description, Err.Source, "(Restore Character Error)")

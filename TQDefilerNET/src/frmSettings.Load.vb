@@ -15,7 +15,7 @@ Partial Public Class frmSettings
 
         'Initialize Stuff
         Icon = frmMain.Icon
-        Text = "BelsaRia's TQ Defiler.NET Settings"
+        Text = strAppTitle & " Settings"
 
         'If the Settings file exists, then load it
         If Exists(System.Windows.Forms.Application.StartupPath & "\Settings.dat") Then
@@ -136,7 +136,7 @@ Partial Public Class frmSettings
         End If
 
         ' The title is built after loading so it shows the versions read from the file.
-        frmMain.Text = "BelsaRia's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
+        frmMain.Text = strAppTitle & " " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
 
         ' The backup folders are made only when a save path is set, and ones that already exist
         ' are left alone.

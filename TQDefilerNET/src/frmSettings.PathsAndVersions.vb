@@ -133,7 +133,7 @@ ErrorHandler:
             End If
         End If
         ' Update the form and MDI caption
-        frmMain.Text = "BelsaRia's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
+        frmMain.Text = strAppTitle & " " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
         Exit Sub
         'Error Handling
 ErrorHandler:
@@ -172,7 +172,7 @@ ErrorHandler:
             End If
         End If
         ' Update the form and MDI caption
-        frmMain.Text = "BelsaRia's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
+        frmMain.Text = strAppTitle & " " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "][IT " & frmMain.TQChar.ITVersion & "]"
         Exit Sub
         'Error Handling
 ErrorHandler:

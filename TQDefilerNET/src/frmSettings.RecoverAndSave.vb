@@ -351,12 +351,12 @@ Partial Public Class frmSettings
         frmMain.TQChar.Version = cboTQ.Text
         ' Both version handlers rebuild the whole title, so it always shows both versions.
         ' Example: Version "1.30" and ITVersion "N/A" make the title end with " [1.30][IT N/A]".
-        frmMain.Text = "BelsaRia's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "]" & "[IT " & frmMain.TQChar.ITVersion & "]"
+        frmMain.Text = strAppTitle & " " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "]" & "[IT " & frmMain.TQChar.ITVersion & "]"
     End Sub
 
     Private Sub cboIT_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboIT.SelectedIndexChanged
         frmMain.TQChar.ITVersion = cboIT.Text
-        frmMain.Text = "BelsaRia's TQ Defiler.NET " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "]" & "[IT " & frmMain.TQChar.ITVersion & "]"
+        frmMain.Text = strAppTitle & " " & frmMain.lblVersion.Text & " [" & frmMain.TQChar.Version & "]" & "[IT " & frmMain.TQChar.ITVersion & "]"
     End Sub
 
 End Class

@@ -7,8 +7,6 @@
 Friend Module ldr
     Friend ReadOnly PrimaryLoader As New FormResourceLoader(False)
     Friend ReadOnly SecondaryLoader As New FormResourceLoader(True)
-    Friend ReadOnly a As FormResourceLoader = PrimaryLoader
-    Friend ReadOnly b As FormResourceLoader = SecondaryLoader
 End Module
 
 Friend Class FormResourceLoader

@@ -46,8 +46,8 @@ Module modOther
 
     Public Sub OpenWeb(ByVal strURL As String)
         Dim lngRet As Long
-        lngRet = ShellExecute(frmMain.Handle, "open", strURL, CStr(0L), CStr(0L), 1)
-        If lngRet = 31 Then
+        lngRet = ShellExecute(frmMain.Handle, "open", strURL, CStr(0L), CStr(0L), SW_SHOWNORMAL)
+        If lngRet = SE_ERR_NOASSOC Then
             MsgBox("Couldn't load the default web application!")
             Shell("rundll32.exe shell32.dll,OpenAs_RunDLL " & strURL, vbNormalFocus)
         End If
