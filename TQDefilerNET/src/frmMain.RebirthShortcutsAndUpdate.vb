@@ -9,8 +9,7 @@ Partial Public Class frmMain
         'handle shortcut location gathering here
         CheckIsRunning()
         If Exists(TQChar.File) = False Then Exit Sub
-        If Not (MsgBox("Are you sure you wish to set your character's rebirth fountain to " & cboRFShortcuts.Text & "?", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "Are You Sure?") = MsgBoxResult.No) Then GoTo Conts Else Exit Sub
-Conts:
+        If MsgBox("Are you sure you wish to set your character's rebirth fountain to " & cboRFShortcuts.Text & "?", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "Are You Sure?") = MsgBoxResult.No Then Exit Sub
         'backup character
         If MsgBox("WARNING: This will delete the character's backup folder if it exists.  There will also be a backup of the character created (player.rfbak) if it doesn't already exist.  Continue?", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "Continue?") = MsgBoxResult.No Then Exit Sub
         TQChar.BackupCharacter("rfbak")

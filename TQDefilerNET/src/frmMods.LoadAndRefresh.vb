@@ -52,9 +52,9 @@ Partial Public Class frmMods
 	 ByVal sender As Object, _
 	 ByVal e As System.EventArgs _
 	 ) Handles MyBase.Load
-		' Any error jumps to L0, which skips every remaining step, including the conflict check
+		' Any error jumps to ErrHandler, which skips every remaining step, including the conflict check
 		' and loading the profiles.
-		On Error GoTo L0
+		On Error GoTo ErrHandler
 		
 		Icon = frmMain.Icon
 
@@ -148,7 +148,7 @@ Partial Public Class frmMods
 
 		' Exit Sub keeps the normal path from running into the error handler.
 		Exit Sub
-		L0:
+		ErrHandler:
 		ErrorEvent(Err.Number, Err.Description, Err.Source, "(Mods By Initialization)")
 	End Sub
 	
@@ -156,7 +156,7 @@ Partial Public Class frmMods
 	 ByVal sender As System.Object, _
 	 ByVal e As System.EventArgs _
 	 ) Handles tmrRefresh.Tick
-		On Error GoTo L0
+		On Error GoTo ErrHandler
 		
 		'Disable the timer so we don't get a read violation or something where the time in between refreshes is greater
 		' than the time between timer ticks
@@ -184,7 +184,7 @@ Partial Public Class frmMods
 		
 		' Exit Sub keeps a successful refresh from running into the error handler.
 		Exit Sub
-		L0:
+		ErrHandler:
 		ErrorEvent(Err.Number, Err.Description, Err.Source, "(Refresh Timer)")
 		' The timer is also re-enabled after an error, so one failed refresh does not stop all
 		' later refreshes.

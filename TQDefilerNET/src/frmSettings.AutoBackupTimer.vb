@@ -5,9 +5,9 @@ Partial Public Class frmSettings
     Inherits System.Windows.Forms.Form
 
     Private Sub tmrAB_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrAB.Tick
-        ' Any failure in a tick jumps to err_Renamed, which puts the tab and title back before
+        ' Any failure in a tick jumps to ErrHandler, which puts the tab and title back before
         ' reporting, so one bad file ends the whole run early.
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         ' An empty combo would make the CInt conversions below fail, so it falls back to the first
         ' choice.
         If cboABMinutes.Text = "" Then
@@ -149,7 +149,7 @@ Partial Public Class frmSettings
         '''''''''''''''''''''''''''''''''''''''
         Me.Text = strAppTitle & " Settings"
         Exit Sub
-err_Renamed:
+ErrHandler:
         ' The tab and title are restored here as well, because the error jump skips the normal
         ' exit.
         tabSettings.TabPages.Add(AutoBackup)

@@ -3,8 +3,6 @@ Imports Microsoft.VisualBasic.FileIO.FileSystem
 Partial Public Class frmSettings
 	Inherits System.Windows.Forms.Form
 
-	'Backup Settings 2
-
 #Region " Backup Settings "
 
     ''' <summary>

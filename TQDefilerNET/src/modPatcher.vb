@@ -98,7 +98,6 @@ Module modPatcher
 Handler:
         Dim lngErr As Long = Err.Number
 ' On failure every address gets its original bytes back, so the file is left unpatched.
-EH:
         If Patcher = 1 Or Patcher = 2 Then
             frmMods.tmrRefresh.Enabled = True
             Exit Function
