@@ -137,7 +137,6 @@ Public Class frmMain
     End Sub
 
     Public Function GetHTTP(ByVal strURL As String) As String
-        Dim strVersion As String
         Dim wrGrab As System.Net.WebRequest = _
             System.Net.HttpWebRequest.Create( _
             strURL)
@@ -154,8 +153,7 @@ Public Class frmMain
         Else
             strmGrab = webresp.GetResponseStream
             sridata = New System.IO.StreamReader(strmGrab)
-            strVersion = sridata.ReadToEnd()
-            GetHTTP = strVersion
+            GetHTTP = sridata.ReadToEnd()
             sridata.Close()
             strmGrab.Close()
             webresp.Close()

@@ -5,7 +5,6 @@ Imports System.IO
 ''' variable-length fields, so they are valid only after LoadChar has run for the current file.
 ''' </summary>
 Public Class clsCharacter
-    Private Const V As Short = -1
     Public FileSize As Long
     ''' <summary>
     ''' An empty string in slot 0 marks the buffer as empty (see AddUndo).
@@ -529,7 +528,6 @@ ErrHandler:
     ''' </summary>
     Public Function GetStartingLocationName(intDifficulty As Short) As String
         On Error GoTo ErrHandler
-        Dim strName As String = ""
         For I As Short = 0 To RebirthID.Length - 1
             If RebirthID(I) = StartingPoints(intDifficulty) Then
                 GetStartingLocationName = RebirthLocation(I)
@@ -646,7 +644,7 @@ ErrHandler:
                     ' A zero code becomes a space, because LoadChar also turns zero bytes in the
                     ' waypoint block into spaces. Both sides must be converted the same way for
                     ' the search to match.
-                    If T = 0 Then strCity &= " " Else strCity &= CChar(Chr(T))
+                    If T = 0 Then strCity &= " " Else strCity &= Chr(T)
                 Next
             Else
                 ' A Tag without a colon gets this fixed string instead of a decoded name.
@@ -718,7 +716,6 @@ ErrHandler:
     Public Function FixCaravanFiles(Optional strPath As String = "", Optional blnSpecialSlashes As Boolean = False, Optional strNewPath As String = "", Optional blnCreateBackup As Boolean = True) As Short
         On Error GoTo ErrHandler
         Dim bteByte As Byte
-        Dim bteByte2 As Byte
         Dim strPlayerPath As String
         Dim bteLength As Byte
         Dim intChanged As Short
@@ -1105,7 +1102,7 @@ ErrHandler:
         locCharacterTexture = locCompassState + 101
         bteGender = GetByte(locCharacterTexture)
         CharacterTexture = ""
-        For I As Double = locCharacterTexture + 4 To locCharacterTexture + 3 + Int(bteGender)
+        For I As Double = locCharacterTexture + 4 To locCharacterTexture + 3 + bteGender
             bteLength = GetByte(I)
             If bteLength <> 0 Then CharacterTexture &= Chr(bteLength)
         Next
@@ -1533,7 +1530,7 @@ ErrHandler:
         If Stream.Length = 0 Then GetShort = Nothing : Exit Function
         Dim MemoryReader As New BinaryReader(Stream)
         Stream.Position = lngAddress - 1
-        Return CShort(MemoryReader.ReadInt16())
+        Return MemoryReader.ReadInt16()
 ErrHandler:
         MsgBox(Err.Number & ": " & Err.Description, MsgBoxStyle.Critical, "GetShort() Error!")
     End Function
@@ -1543,7 +1540,7 @@ ErrHandler:
         If Stream.Length = 0 Then GetInteger = Nothing : Exit Function
         Dim MemoryReader As New BinaryReader(Stream)
         Stream.Position = lngAddress - 1
-        Return CInt(MemoryReader.ReadInt32())
+        Return MemoryReader.ReadInt32()
 ErrHandler:
         MsgBox(Err.Number & ": " & Err.Description, MsgBoxStyle.Critical, "GetInteger() Error!")
     End Function
@@ -1553,7 +1550,7 @@ ErrHandler:
         If Stream.Length = 0 Then GetSingle = Nothing : Exit Function
         Dim MemoryReader As New BinaryReader(Stream)
         Stream.Position = lngAddress - 1
-        Return CSng(MemoryReader.ReadSingle())
+        Return MemoryReader.ReadSingle()
 ErrHandler:
         MsgBox(Err.Number & ": " & Err.Description, MsgBoxStyle.Critical, "GetSingle() Error!")
     End Function
@@ -1567,7 +1564,6 @@ ErrHandler:
         Dim arrBytes() As Byte
         Dim strTemp As String = ""
         If Stream.Length = 0 Then GetString = Nothing : Exit Function
-        strTemp = ""
         ReDim arrBytes((intLength - 1))
         Stream.Position = lngAddress - 1
         Stream.Read(arrBytes, 0, intLength)

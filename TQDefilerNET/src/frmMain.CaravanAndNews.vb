@@ -193,10 +193,9 @@ Err:
     '--INFO TAB--
     Private Sub GetDownloadCaptions()
         On Error GoTo Err
-        Dim UpdateText As String = GetData("http://www.defiler-updates.example/apps/tqdefiler/netdownloadcaptions.txt")
         Dim iText, indTxt
         ' Lines are split on LF only.
-        iText = Split(UpdateText, vbLf)
+        iText = Split(GetData("http://www.defiler-updates.example/apps/tqdefiler/netdownloadcaptions.txt"), vbLf)
         For a As Integer = 0 To UBound(iText)
             ' Each line is split on every "=", so only the text between the first and second "="
             ' becomes the caption. A line with no "=" raises an error and ends the loop.

@@ -128,7 +128,7 @@ errHandler:
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo errHandler
 
-        lblVersion.Text = "[v" & Microsoft.VisualBasic.Left(Application.ProductVersion.ToString, Len(Application.ProductVersion.ToString) - 2) & " " & lblVersion.Text
+        lblVersion.Text = "[v" & Microsoft.VisualBasic.Left(Application.ProductVersion, Len(Application.ProductVersion) - 2) & " " & lblVersion.Text
 
         frmSettings.Show()
         ' The Character tab stays hidden until a character loads successfully and it is

@@ -189,16 +189,14 @@ Private Sub cmdLevelMeUp_Click(ByVal sender As System.Object, ByVal e As System.
     FileOpen(FileNum, TQChar.File, OpenMode.Binary)
     'We need to go up to the new level.
     'Since we go 2 available stat points per level add two * the difference between the live and new level.
-    'Types should be the same, so conversions shouldn't matter?
-    TQChar.ModifierPoints = Int(TQChar.ModifierPoints) + (NewLevel - TQChar.Level) * 2
+    TQChar.ModifierPoints = TQChar.ModifierPoints + (NewLevel - TQChar.Level) * 2
     ' Both point grants use TQChar.Level as the old level, so they must run before Level is
     ' overwritten below; otherwise the difference is zero. For example, going from level 10 to 15
     ' adds 10 stat points and 15 skill points.
     FilePut(FileNum, TQChar.ModifierPoints, TQChar.locModifierPoints)
     lblStatPoints.Text = CStr(TQChar.ModifierPoints)
     'Since we go 3 available skill points per level add three * the difference between the live and new level.
-    'Types should be the same, so conversions shouldn't matter?
-    TQChar.SkillPoints = Int(TQChar.SkillPoints) + (NewLevel - TQChar.Level) * 3
+    TQChar.SkillPoints = TQChar.SkillPoints + (NewLevel - TQChar.Level) * 3
     ' In Binary mode FilePut writes the value at the given 1-based byte position, using the width
     ' of the value's own type, so changing the type of ModifierPoints, SkillPoints, Level or
     ' Experience changes how many bytes land in the file.

@@ -29,7 +29,7 @@ Partial Public Class frmMods
 				If strModProfiles(intI) <> vbNullString Then
 					' For example, profiles "A" and "B" are written as "A" CrLf "B" CrLf. On the
 					' next load this splits into three elements, the last one empty.
-					FileIO.FileSystem.WriteAllText("ModProfiles.dat", strModProfiles(intI).ToString & vbCrLf, True)
+					FileIO.FileSystem.WriteAllText("ModProfiles.dat", strModProfiles(intI) & vbCrLf, True)
 				End If
 			Next
 		End If

@@ -349,7 +349,7 @@ ErrHandler:
             End If
             ' Element 0 is the tab prefix and element 1 the profile name, so "TQ$Run$chkA" is
             ' listed as "Run (TQ)".
-            intSplit = Split(strModProfiles(intIndex).ToString, "$")
+            intSplit = Split(strModProfiles(intIndex), "$")
             mnuProfile.ComboBox.Items.Add(intSplit(1) & " (" & intSplit(0) & ")")
         Next
         If mnuProfile.ComboBox.Items.Count > 0 Then

@@ -39,12 +39,11 @@ Partial Public Class frmSettings
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             Dim sSplit
             Dim X As Long
-            Dim L As Long
             Dim AA As Long
             ' Each entry is split on "\" to name the backup folder. For
             ' "...\Main\_Bob\Player.chr", the folder two levels up ("Main") stays as is, "User"
             ' would become "Custom", and the parent "_Bob" becomes "Bob".
-            For Y As Integer = 0 To (CInt(frmMain.lstCharFiles.Items.Count) - 1)
+            For Y As Integer = 0 To (frmMain.lstCharFiles.Items.Count - 1)
                 sSplit = Split(frmMain.lstCharFiles.Items(Y), "\")
                 ''''''''''' If Character is in the Classic Throne ''''''''''''''''''''''''''''
                 If InStr(1, frmMain.lstCharFiles.Items(Y), "Immortal Throne") = 0 Then
@@ -61,11 +60,10 @@ Partial Public Class frmSettings
                     ' count.
                     If GetNumberBackups(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "")) > cboNumberBackups.Text Then
                         ''''''''''''''''''
-                        L = 1
                         ' AA is how many backups to drop. For example, 7 found with 5 kept gives 2
                         ' deletions.
                         AA = GetNumberBackups(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "")) - CInt(cboNumberBackups.Text)
-                        For X = L To AA
+                        For X = 1 To AA
                             ' Deletion always takes entries from the front of lstBackupFiles2, so
                             ' that list must hold this folder's backups with the ones to drop
                             ' first.
@@ -91,7 +89,7 @@ Partial Public Class frmSettings
                 MkDir(frmMain.TQChar.ITPath & "\Defiler Backups\Custom")
             End If
             '''''''''''''''''''''''''''''''''''''''''''''''''''''
-            For Y As Integer = 0 To (CInt(frmMain.lstCharFiles.Items.Count) - 1)
+            For Y As Integer = 0 To (frmMain.lstCharFiles.Items.Count - 1)
                 sSplit = Split(frmMain.lstCharFiles.Items(Y), "\")
                 If Not InStr(1, frmMain.lstCharFiles.Items(Y), "Immortal Throne") = 0 Then
                     If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "") = False Then
@@ -126,9 +124,8 @@ Partial Public Class frmSettings
                     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                     If GetNumberBackups(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "")) > cboNumberBackups.Text Then
                         ''''''''''''''''''
-                        L = 1
                         AA = GetNumberBackups(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "")) - CInt(cboNumberBackups.Text)
-                        For X = L To AA
+                        For X = 1 To AA
                             If Exists(lstBackupFiles2.Items(0)) = True Then
                                 Kill(lstBackupFiles2.Items(0))
                             End If

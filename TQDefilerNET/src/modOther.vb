@@ -33,8 +33,7 @@ Module modOther
         FileClose(intFF)
         FileIO.FileSystem.DeleteFile("tmp.tmp")
 
-        strReturn = strCurLine
-        Return strReturn
+        Return strCurLine
     End Function
 
     Public Sub DisplayIcon(ByVal strMessage As String, Optional ByVal strTitle As String = Nothing, Optional ByVal sysIcon As ToolTipIcon = ToolTipIcon.None, Optional ByVal intTimeOut As Integer = 2000)
