@@ -814,42 +814,42 @@ ErrHandler:
     ''' width is at 110 and height at 128. Returns 3 if neither file exists, 2 on success, and -1 on
     ''' error.
     ''' </summary>
-    Public Function ExpandCaravan(Optional strPath As String = "", Optional bteWidth As Short = 0, Optional bteHeight As Short = 0) As Short
+    Public Function ExpandCaravan(Optional strPath As String = "", Optional intWidth As Short = 0, Optional intHeight As Short = 0) As Short
         On Error GoTo ErrHandler
         If strPath = "" Then strPath = Replace(File, "\player.chr", "")
         If Not Exists(strPath & "\winsys.dxb") And Not Exists(strPath & "\winsys.dxg") Then
             Return 3
         End If
-        Dim strPlayerPath As String
+        Dim strCaravanFile As String
         Dim bteLength As Byte
         Dim intWinsysOut As Integer = FreeFile()
         For I As Integer = 0 To 1
-            If I = 0 Then strPlayerPath = "\winsys.dxb" Else strPlayerPath = "\winsys.dxg"
+            If I = 0 Then strCaravanFile = "\winsys.dxb" Else strCaravanFile = "\winsys.dxg"
             ' A missing file of the two is left missing.
-            If Not Exists(strPath & strPlayerPath) Then Continue For
-            FileOpen(intWinsysOut, strPath & strPlayerPath, OpenMode.Binary)
+            If Not Exists(strPath & strCaravanFile) Then Continue For
+            FileOpen(intWinsysOut, strPath & strCaravanFile, OpenMode.Binary)
             'Get the current image width and height (using the difference between each map type as a guide) and increment accordingly
-            If bteHeight = 0 And bteWidth = 0 Then
+            If intHeight = 0 And intWidth = 0 Then
                 FileGet(intWinsysOut, bteLength, 53)
                 ' The width is read into a Short, so two bytes are read here and two bytes are
                 ' written back below.
-                FileGet(intWinsysOut, bteWidth, bteLength + 70)
-                If bteWidth = 6 Or bteWidth = 9 Then 'Expand to 9 x 15
-                    bteWidth = 9
-                    bteHeight = 15
+                FileGet(intWinsysOut, intWidth, bteLength + 70)
+                If intWidth = 6 Or intWidth = 9 Then 'Expand to 9 x 15
+                    intWidth = 9
+                    intHeight = 15
                 Else 'Expand to 10 x 15
-                    bteWidth = 10
-                    bteHeight = 15
+                    intWidth = 10
+                    intHeight = 15
                 End If
             End If
             'Put width and height values
             FileGet(intWinsysOut, bteLength, 53)
-            FilePut(intWinsysOut, bteWidth, bteLength + 70)
-            FilePut(intWinsysOut, bteHeight, bteLength + 88)
+            FilePut(intWinsysOut, intWidth, bteLength + 70)
+            FilePut(intWinsysOut, intHeight, bteLength + 88)
             'Fix the checksum on the file (CreateCaravanCheck opens it, so it is closed first)
             FileClose(intWinsysOut)
-            Dim intCheck As Integer = CreateCaravanCheck(strPath & strPlayerPath)
-            FileOpen(intWinsysOut, strPath & strPlayerPath, OpenMode.Binary)
+            Dim intCheck As Integer = CreateCaravanCheck(strPath & strCaravanFile)
+            FileOpen(intWinsysOut, strPath & strCaravanFile, OpenMode.Binary)
             FilePut(intWinsysOut, intCheck, 1)
             FileClose(intWinsysOut)
         Next
@@ -1009,16 +1009,16 @@ ErrHandler:
         ' For each difficulty, the bytes from count + 8 through count + 31 * n + 4 become a
         ' string, with zero bytes turned into spaces. LoadWaypoints searches this string. Example:
         ' n = 2 reads offsets +8..+66. A count of 0 gives an empty string, so every city is unset.
-        For bteLayer As Short = 0 To 2
+        For intDifficulty As Short = 0 To 2
             strWaypoints = ""
-            If GetNumWaypoints(bteLayer) > 0 Then
-                bteHigh = GetLocWaypoints(bteLayer) + GetNumWaypoints(bteLayer) * 31 + 4
-                For bteWaypoint As Integer = GetLocWaypoints(bteLayer) + 8 To bteHigh
-                    bteLength = GetByte(bteWaypoint)
+            If GetNumWaypoints(intDifficulty) > 0 Then
+                bteHigh = GetLocWaypoints(intDifficulty) + GetNumWaypoints(intDifficulty) * 31 + 4
+                For lngAddress As Integer = GetLocWaypoints(intDifficulty) + 8 To bteHigh
+                    bteLength = GetByte(lngAddress)
                     If bteLength <> 0 Then strWaypoints &= Chr(bteLength) Else strWaypoints &= " "
                 Next
             End If
-            LoadWaypoints(bteLayer, strWaypoints)
+            LoadWaypoints(intDifficulty, strWaypoints)
         Next
         frmMain.optWPsNormal.Checked = True
         ' The handler is called directly so the grid shows the normal difficulty even if that
@@ -1094,9 +1094,9 @@ ErrHandler:
         frmMain.optRFNormal.Checked = True
         'Do gold, etc
         locGold = locStartingPointLegendary + 25
-        Dim intGold As Integer = GetInteger(locGold)
-        Gold = intGold
-        frmMain.lblGold.Text = Format(intGold, "#,##0")
+        Dim intValue As Integer = GetInteger(locGold)
+        Gold = intValue
+        frmMain.lblGold.Text = Format(intValue, "#,##0")
         locCompassState = locGold + 20
         CompassState = GetByte(locCompassState)
         locCharacterTexture = locCompassState + 101
@@ -1160,12 +1160,12 @@ ErrHandler:
             ' first one found fills slot one, the second fills slot two, and any further ones are
             ' ignored. Example: "a\b\swordmastery.dbr" gives the mastery "sword" and the tree "b".
             If (Right(LCase(strTempSkill), 11) = "mastery.dbr") Or (Right(LCase(strTempSkill), 11) = "mastery0dbr") Then
-                Dim strTemp As Object
-                strTemp = Split(strTempSkill, "\")
+                Dim arrPath As Object
+                arrPath = Split(strTempSkill, "\")
                 If frmMain.lblMasteryOne.Text = "<None>" Then
-                    frmMain.lblMasteryOne.Text = Left(strTemp(UBound(strTemp, 1)), Len(strTemp(UBound(strTemp, 1))) - 11)
+                    frmMain.lblMasteryOne.Text = Left(arrPath(UBound(arrPath, 1)), Len(arrPath(UBound(arrPath, 1))) - 11)
                     MasteryOne = frmMain.lblMasteryOne.Text
-                    MasteryOneTree = strTemp(UBound(strTemp, 1) - 1)
+                    MasteryOneTree = arrPath(UBound(arrPath, 1) - 1)
                     locMasteryOne = J
                     ' This is the index AddSkill has just used, so it points at this skill in
                     ' every skill array.
@@ -1180,9 +1180,9 @@ ErrHandler:
                         frmMain.cmdResetMasteryOne.Visible = True
                     End If
                 ElseIf frmMain.lblMasteryTwo.Text = "<None>" Then
-                    frmMain.lblMasteryTwo.Text = Left(strTemp(UBound(strTemp, 1)), Len(strTemp(UBound(strTemp, 1))) - 11)
+                    frmMain.lblMasteryTwo.Text = Left(arrPath(UBound(arrPath, 1)), Len(arrPath(UBound(arrPath, 1))) - 11)
                     MasteryTwo = frmMain.lblMasteryTwo.Text
-                    MasteryTwoTree = strTemp(UBound(strTemp, 1) - 1)
+                    MasteryTwoTree = arrPath(UBound(arrPath, 1) - 1)
                     locMasteryTwo = J
                     MasteryTwoSkillNum = SkillLocations.GetUpperBound(0)
                     frmMain.cmdResetMasteryTwo.Enabled = True
@@ -1213,82 +1213,82 @@ ErrHandler:
         ' mana potions +890, max level +906, hits received +929, hits inflicted +953, greatest
         ' damage +984, monster record +1023.
         locLevel = 537 + locReclamationPointsUsed
-        intGold = GetInteger(locLevel)
-        frmMain.lblLevel.Text = Format(intGold, "#,##0")
-        Level = intGold
+        intValue = GetInteger(locLevel)
+        frmMain.lblLevel.Text = Format(intValue, "#,##0")
+        Level = intValue
         'Do xp/stats/weapon/etc
         locExperience = 537 + 37 + locReclamationPointsUsed
-        intGold = GetInteger(locExperience)
-        Experience = intGold
+        intValue = GetInteger(locExperience)
+        Experience = intValue
         frmMain.lblExperience.Text = Format(Experience, "#,##0")
         locModifierPoints = 537 + 37 + 22 + locReclamationPointsUsed
-        intGold = GetInteger(locModifierPoints)
-        ModifierPoints = intGold
-        frmMain.lblStatPoints.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locModifierPoints)
+        ModifierPoints = intValue
+        frmMain.lblStatPoints.Text = Format(intValue, "#,##0")
         locSkillPoints = 537 + 37 + 22 + 19 + locReclamationPointsUsed
-        intGold = GetInteger(locSkillPoints)
-        SkillPoints = intGold
-        frmMain.lblSkillPoints.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locSkillPoints)
+        SkillPoints = intValue
+        frmMain.lblSkillPoints.Text = Format(intValue, "#,##0")
         locStrength = 537 + 37 + 22 + 19 + 48 + locReclamationPointsUsed
-        Dim sngGold As Single
+        Dim sngValue As Single
         Dim clrMonster As System.Drawing.Color
-        sngGold = GetSingle(locStrength)
-        Strength = sngGold
-        frmMain.lblStrength.Text = Format(sngGold, "#,##0")
+        sngValue = GetSingle(locStrength)
+        Strength = sngValue
+        frmMain.lblStrength.Text = Format(sngValue, "#,##0")
         locDexterity = 537 + 37 + 22 + 19 + 48 + 12 + locReclamationPointsUsed
-        sngGold = GetSingle(locDexterity)
-        Dexterity = sngGold
-        frmMain.lblDexterity.Text = Format(sngGold, "#,##0")
+        sngValue = GetSingle(locDexterity)
+        Dexterity = sngValue
+        frmMain.lblDexterity.Text = Format(sngValue, "#,##0")
         locIntelligence = 537 + 37 + 22 + 19 + 48 + 12 + 12 + locReclamationPointsUsed
-        sngGold = GetSingle(locIntelligence)
-        Intelligence = sngGold
-        frmMain.lblIntelligence.Text = Format(sngGold, "#,##0")
+        sngValue = GetSingle(locIntelligence)
+        Intelligence = sngValue
+        frmMain.lblIntelligence.Text = Format(sngValue, "#,##0")
         locHealth = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + locReclamationPointsUsed
-        sngGold = GetSingle(locHealth)
-        Health = sngGold
-        frmMain.lblHealth.Text = Format(sngGold, "#,##0")
+        sngValue = GetSingle(locHealth)
+        Health = sngValue
+        frmMain.lblHealth.Text = Format(sngValue, "#,##0")
         locEnergy = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + locReclamationPointsUsed
-        sngGold = GetSingle(locEnergy)
-        Energy = sngGold
-        frmMain.lblEnergy.Text = Format(sngGold, "#,##0")
+        sngValue = GetSingle(locEnergy)
+        Energy = sngValue
+        frmMain.lblEnergy.Text = Format(sngValue, "#,##0")
         locPlayTimeInSeconds = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + locReclamationPointsUsed
-        intGold = GetInteger(locPlayTimeInSeconds)
-        PlayTimeInSeconds = intGold
-        frmMain.lblPlayTimeInSeconds.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locPlayTimeInSeconds)
+        PlayTimeInSeconds = intValue
+        frmMain.lblPlayTimeInSeconds.Text = Format(intValue, "#,##0")
         locNumberOfDeaths = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + locReclamationPointsUsed
-        intGold = GetInteger(locNumberOfDeaths)
+        intValue = GetInteger(locNumberOfDeaths)
         ' NumberOfDeaths is a Short, so a stored value above 32767 raises an overflow and ends the
         ' load through the error path.
-        NumberOfDeaths = intGold
-        frmMain.lblNumberOfDeaths.Text = Format(intGold, "#,##0")
+        NumberOfDeaths = intValue
+        frmMain.lblNumberOfDeaths.Text = Format(intValue, "#,##0")
         locNumberOfKills = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + locReclamationPointsUsed
-        intGold = GetInteger(locNumberOfKills)
-        NumberOfKills = intGold
-        frmMain.lblNumberOfKills.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locNumberOfKills)
+        NumberOfKills = intValue
+        frmMain.lblNumberOfKills.Text = Format(intValue, "#,##0")
         locExperienceFromKills = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + 27 + locReclamationPointsUsed
-        intGold = GetInteger(locExperienceFromKills)
-        ExperienceFromKills = intGold
-        frmMain.lblExperienceFromKills.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locExperienceFromKills)
+        ExperienceFromKills = intValue
+        frmMain.lblExperienceFromKills.Text = Format(intValue, "#,##0")
         locHealthPotionsUsed = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + 27 + 25 + locReclamationPointsUsed
-        intGold = GetInteger(locHealthPotionsUsed)
-        HealthPotionsUsed = intGold
-        frmMain.lblHealthPotions.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locHealthPotionsUsed)
+        HealthPotionsUsed = intValue
+        frmMain.lblHealthPotions.Text = Format(intValue, "#,##0")
         locManaPotionsUsed = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + 27 + 25 + 23 + locReclamationPointsUsed
-        intGold = GetInteger(locManaPotionsUsed)
-        ManaPotionsUsed = intGold
-        frmMain.lblManaPotions.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locManaPotionsUsed)
+        ManaPotionsUsed = intValue
+        frmMain.lblManaPotions.Text = Format(intValue, "#,##0")
         locMaxLevel = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + 27 + 25 + 23 + 16 + locReclamationPointsUsed
         locHitsReceived = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + 27 + 25 + 23 + 16 + 23 + locReclamationPointsUsed
-        intGold = GetInteger(locHitsReceived)
-        HitsReceived = intGold
-        frmMain.lblHitsReceived.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locHitsReceived)
+        HitsReceived = intValue
+        frmMain.lblHitsReceived.Text = Format(intValue, "#,##0")
         locHitsInflicted = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + 27 + 25 + 23 + 16 + 23 + 24 + locReclamationPointsUsed
-        intGold = GetInteger(locHitsInflicted)
-        HitsInflicted = intGold
-        frmMain.lblHitsInflicted.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locHitsInflicted)
+        HitsInflicted = intValue
+        frmMain.lblHitsInflicted.Text = Format(intValue, "#,##0")
         locGreatestDamageDealt = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + 27 + 25 + 23 + 16 + 23 + 24 + 31 + locReclamationPointsUsed
-        sngGold = GetSingle(locGreatestDamageDealt)
-        GreatestDamageDealt = Math.Round(sngGold)
+        sngValue = GetSingle(locGreatestDamageDealt)
+        GreatestDamageDealt = Math.Round(sngValue)
         frmMain.lblGreatestDamage.Text = Format(GreatestDamageDealt, "#,##0")
         locGreatestMonsterKilledNormal = 537 + 37 + 22 + 19 + 48 + 12 + 12 + 12 + 12 + 61 + 22 + 21 + 27 + 25 + 23 + 16 + 23 + 24 + 31 + 39 + locReclamationPointsUsed
         ' The monster record holds a length byte, a colour byte at +8, and name bytes from +11
@@ -1306,14 +1306,14 @@ ErrHandler:
                 Case 121 : clrMonster = System.Drawing.Color.Yellow
                 Case 114 : clrMonster = System.Drawing.Color.Red
             End Select
-            intGold = 0
+            intValue = 0
             strTempSkill = ""
-            Do Until intGold = bteLength * 2 - 6
-                bteGender = GetByte(locGreatestMonsterKilledNormal + 11 + intGold)
+            Do Until intValue = bteLength * 2 - 6
+                bteGender = GetByte(locGreatestMonsterKilledNormal + 11 + intValue)
                 If bteGender <> 125 And bteGender <> 42 And bteGender <> 123 And bteGender <> 40 And bteGender <> 0 Then strTempSkill &= Chr(bteGender)
-                intGold += 1
+                intValue += 1
             Loop
-            bteLength = GetByte(locGreatestMonsterKilledNormal + 46 + intGold) 'This will now store the monster level
+            bteLength = GetByte(locGreatestMonsterKilledNormal + 46 + intValue) 'This will now store the monster level
             GreatestMonsterKilledNormal = Replace(strTempSkill, Chr(0), "")
             GreatestMonsterKilledNormalLevel = bteLength
             GreatestMonsterKilledNormalColor = clrMonster
@@ -1333,14 +1333,14 @@ ErrHandler:
                 Case 121 : clrMonster = System.Drawing.Color.Yellow
                 Case 114 : clrMonster = System.Drawing.Color.Red
             End Select
-            intGold = 0
+            intValue = 0
             strTempSkill = ""
-            Do Until intGold = bteLength * 2 - 6
-                bteGender = GetByte(locGreatestMonsterKilledEpic + 11 + intGold)
+            Do Until intValue = bteLength * 2 - 6
+                bteGender = GetByte(locGreatestMonsterKilledEpic + 11 + intValue)
                 If bteGender <> 125 And bteGender <> 42 And bteGender <> 123 And bteGender <> 40 And bteGender <> 0 Then strTempSkill &= Chr(bteGender)
-                intGold += 1
+                intValue += 1
             Loop
-            bteLength = GetByte(locGreatestMonsterKilledEpic + 46 + intGold) 'This will now store the monster level
+            bteLength = GetByte(locGreatestMonsterKilledEpic + 46 + intValue) 'This will now store the monster level
             GreatestMonsterKilledEpic = Replace(strTempSkill, Chr(0), "")
             GreatestMonsterKilledEpicLevel = bteLength
             GreatestMonsterKilledEpicColor = clrMonster
@@ -1358,14 +1358,14 @@ ErrHandler:
                 Case 121 : clrMonster = System.Drawing.Color.Yellow
                 Case 114 : clrMonster = System.Drawing.Color.Red
             End Select
-            intGold = 0
+            intValue = 0
             strTempSkill = ""
-            Do Until intGold = bteLength * 2 - 6
-                bteGender = GetByte(locGreatestMonsterKilledLegendary + 11 + intGold)
+            Do Until intValue = bteLength * 2 - 6
+                bteGender = GetByte(locGreatestMonsterKilledLegendary + 11 + intValue)
                 If bteGender <> 125 And bteGender <> 42 And bteGender <> 123 And bteGender <> 40 And bteGender <> 0 Then strTempSkill &= Chr(bteGender)
-                intGold += 1
+                intValue += 1
             Loop
-            bteLength = GetByte(locGreatestMonsterKilledLegendary + 46 + intGold) 'This will now store the monster level
+            bteLength = GetByte(locGreatestMonsterKilledLegendary + 46 + intValue) 'This will now store the monster level
             GreatestMonsterKilledLegendary = Replace(strTempSkill, Chr(0), "")
             GreatestMonsterKilledLegendaryLevel = bteLength
             GreatestMonsterKilledLegendaryColor = clrMonster
@@ -1375,13 +1375,13 @@ ErrHandler:
         ' Critical hits inflicted lie 115 bytes past the legendary record's name span. Critical
         ' hits received lie 28 bytes after that.
         locCriticalHitsInflicted = locGreatestMonsterKilledLegendary + GreatestMonsterKilledLegendaryLength * 2 + 115
-        intGold = GetInteger(locCriticalHitsInflicted)
-        CriticalHitsInflicted = intGold
-        frmMain.lblCriticalHitsInflicted.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locCriticalHitsInflicted)
+        CriticalHitsInflicted = intValue
+        frmMain.lblCriticalHitsInflicted.Text = Format(intValue, "#,##0")
         locCriticalHitsReceived = locCriticalHitsInflicted + 28
-        intGold = GetInteger(locCriticalHitsReceived)
-        CriticalHitsReceived = intGold
-        frmMain.lblCriticalHitsReceived.Text = Format(intGold, "#,##0")
+        intValue = GetInteger(locCriticalHitsReceived)
+        CriticalHitsReceived = intValue
+        frmMain.lblCriticalHitsReceived.Text = Format(intValue, "#,##0")
         ' Score = 3200 + experience from kills - 6500 per death - 1625 per minute played. Example:
         ' 100000 experience, 2 deaths and 3600 seconds give 3200 + 87000 - 97500 = -7300.
         frmMain.lblPlayerScore.Text = Format(Math.Round(3200 + (Val(ExperienceFromKills) - (Val(NumberOfDeaths) * 6500)) - (Val(PlayTimeInSeconds) / 60 * 5 * 325)), "#,##0")
@@ -1585,8 +1585,8 @@ ErrHandler:
     End Function
     ''' <summary>
     ''' Copies the file in 256-byte chunks into a new stream, which is assigned back through ByRef.
-    ''' The file is opened for read and write, the FileStream default, so a read-only or locked file
-    ''' fails here silently, and the caller sees only an empty stream.
+    ''' The file is opened for reading only; a missing or locked file fails here silently, and the
+    ''' caller sees only an empty stream.
     ''' </summary>
     Public Sub OpenFile(ByVal strFile As String, ByRef objMemoryStream As MemoryStream)
         Dim fFileStream As FileStream = Nothing
@@ -1612,7 +1612,7 @@ ErrHandler:
     ''' True, so pass True to keep using fMemoryStream.
     ''' </summary>
     Public Function SaveToDisk(ByVal Path As String, ByVal MemoryStream As MemoryStream, Optional ByVal LeaveMemoryStreamOpen As Boolean = False) As Boolean
-        Dim r As Boolean = True
+        Dim blnResult As Boolean = True
         Dim fFileStream As FileStream = Nothing
         Try
             If MemoryStream Is Nothing Then Return Nothing
@@ -1626,14 +1626,14 @@ ErrHandler:
                 BytesRead = MemoryStream.Read(Buffer, 0, 256)
             End While
         Catch ex As Exception
-            r = False
+            blnResult = False
         Finally
             If Not LeaveMemoryStreamOpen AndAlso Not MemoryStream Is Nothing Then
                 MemoryStream.Close()
             End If
             If Not fFileStream Is Nothing Then fFileStream.Close()
         End Try
-        Return r
+        Return blnResult
     End Function
     ''' <summary>
     ''' Reads from the stream's current position, not from 0. The array has Length + 1 elements, so
