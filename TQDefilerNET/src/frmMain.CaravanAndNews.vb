@@ -54,7 +54,7 @@ Err:
     Private Sub mnuCharacterExpandCaravan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCharacterExpandCaravan.Click
         On Error GoTo Err
         'variables
-        Dim where As Byte                                                   'which byte to read
+        Dim bytPathLength As Byte                                                   'which byte to read
         Dim col As Byte, row As Byte
         'ensure there is a character loaded
         If TQChar.File = "" Then
@@ -101,22 +101,22 @@ Err:
             End If
         End If
         'use A1 if set, then A2
-        Dim fileu As String
+        Dim strFile As String
         For aa As Int16 = 0 To 1
             'either Storage0.chr or Storage1.chr
             If aa = 0 Then
-                fileu = TQChar.GetCaravanFile1
+                strFile = TQChar.GetCaravanFile1
             Else
-                fileu = TQChar.GetCaravanFile2
+                strFile = TQChar.GetCaravanFile2
             End If
-            If Not Exists(fileu) Then Continue For
+            If Not Exists(strFile) Then Continue For
             'open caravan file
-            FileOpen(FF, fileu, OpenMode.Binary)
+            FileOpen(FF, strFile, OpenMode.Binary)
             'get first byte (where first GRAPHIC is but not the one to set)
-            FileGet(FF, where, 53)
+            FileGet(FF, bytPathLength, 53)
             'first set the graphic slots so that when it's saved it doesn't reset back to the original 8X5
-            FilePut(FF, col, where + 70)
-            FilePut(FF, row, where + 88)
+            FilePut(FF, col, bytPathLength + 70)
+            FilePut(FF, row, bytPathLength + 88)
             FileClose(FF)
         Next
         'fix files
@@ -131,7 +131,7 @@ Err:
     Private Sub mnuCharacterExpandSS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCharacterExpandSS.Click
         On Error GoTo Err
         'variables
-        Dim where As Byte                                                   'which byte to read
+        Dim bytPathLength As Byte                                                   'which byte to read
         Dim col As Byte, row As Byte
         'set column then maybe change it
         col = 6
@@ -162,23 +162,23 @@ Err:
             Exit Sub
         End If
         'use both DXB and DXG
-        Dim fileu As String
+        Dim strFile As String
         ' Both the .dxb and .dxg files are written with the same sizes.
         For aa As Integer = 0 To 1
             'either winsys.dxb or winsys.dxg
             If aa = 0 Then
-                fileu = CleanStr(TQChar.ITPath & "\Sys\winsys.dxb")
+                strFile = CleanStr(TQChar.ITPath & "\Sys\winsys.dxb")
             Else
-                fileu = CleanStr(TQChar.ITPath & "\Sys\winsys.dxg")
+                strFile = CleanStr(TQChar.ITPath & "\Sys\winsys.dxg")
             End If
-            If Not Exists(fileu) Then Continue For
+            If Not Exists(strFile) Then Continue For
             'open caravan file
-            FileOpen(FF, fileu, OpenMode.Binary)
+            FileOpen(FF, strFile, OpenMode.Binary)
             'get first byte (where first GRAPHIC is but not the one to set)
-            FileGet(FF, where, 53)
+            FileGet(FF, bytPathLength, 53)
             'first set the graphic slots so that when it's saved it doesn't reset back to the original size
-            FilePut(FF, col, where + 70)
-            FilePut(FF, row, where + 88)
+            FilePut(FF, col, bytPathLength + 70)
+            FilePut(FF, row, bytPathLength + 88)
             FileClose(FF)
         Next
         'fix files
@@ -193,26 +193,26 @@ Err:
     '--INFO TAB--
     Private Sub GetDownloadCaptions()
         On Error GoTo Err
-        Dim iText, indTxt
+        Dim arrLines, arrParts
         ' Lines are split on LF only.
-        iText = Split(GetData("http://www.defiler-updates.example/apps/tqdefiler/netdownloadcaptions.txt"), vbLf)
-        For a As Integer = 0 To UBound(iText)
+        arrLines = Split(GetData("http://www.defiler-updates.example/apps/tqdefiler/netdownloadcaptions.txt"), vbLf)
+        For a As Integer = 0 To UBound(arrLines)
             ' Each line is split on every "=", so only the text between the first and second "="
             ' becomes the caption. A line with no "=" raises an error and ends the loop.
-            indTxt = Split(iText(a), "=")                                   'indTxt(0)="website", indTxt(1)=link
+            arrParts = Split(arrLines(a), "=")                                   'arrParts(0)="website", arrParts(1)=link
             ' Keys are matched in lower case, so the file may use any case.
-            Select Case LCase(indTxt(0)) 'what control is this for?
-                Case "[autoupdate]" : Me.mnuDownloadUpdateNow.Text = indTxt(1)
-                Case "[defiler]" : Me.mnuDownloadLite.Text = indTxt(1)
-                Case "[defilerfull]" : Me.mnuDownloadFull.Text = indTxt(1)
-                Case "[bugfixfp]" : Me.mnuDownloadCBFP.Text = indTxt(1)
-                Case "[tqvaultfull]" : Me.mnuDownloadBmansTQVault.Text = indTxt(1)
-                Case "[tqvaultexe]" : Me.mnuDownloadBmansTQVaultNI.Text = indTxt(1)
-                Case "[tqvaultsc]" : Me.mnuDownloadBmansTQVaultS.Text = indTxt(1)
-                Case "[tqmercury]" : Me.mnuDownloadRavensTQMercury.Text = indTxt(1)
-                Case "[itallskins]" : Me.mnuDownloadAllSkinsIT.Text = indTxt(1)
-                Case "[tqallskins]" : Me.mnuDownloadAllSkinsTQ.Text = indTxt(1)
-                Case "[itemus]" : Me.mnuDownloadItemusModule.Text = indTxt(1)
+            Select Case LCase(arrParts(0)) 'what control is this for?
+                Case "[autoupdate]" : Me.mnuDownloadUpdateNow.Text = arrParts(1)
+                Case "[defiler]" : Me.mnuDownloadLite.Text = arrParts(1)
+                Case "[defilerfull]" : Me.mnuDownloadFull.Text = arrParts(1)
+                Case "[bugfixfp]" : Me.mnuDownloadCBFP.Text = arrParts(1)
+                Case "[tqvaultfull]" : Me.mnuDownloadBmansTQVault.Text = arrParts(1)
+                Case "[tqvaultexe]" : Me.mnuDownloadBmansTQVaultNI.Text = arrParts(1)
+                Case "[tqvaultsc]" : Me.mnuDownloadBmansTQVaultS.Text = arrParts(1)
+                Case "[tqmercury]" : Me.mnuDownloadRavensTQMercury.Text = arrParts(1)
+                Case "[itallskins]" : Me.mnuDownloadAllSkinsIT.Text = arrParts(1)
+                Case "[tqallskins]" : Me.mnuDownloadAllSkinsTQ.Text = arrParts(1)
+                Case "[itemus]" : Me.mnuDownloadItemusModule.Text = arrParts(1)
             End Select
         Next
         Exit Sub
@@ -238,11 +238,11 @@ Err:
 
     Private Sub cmdGetNews_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetNews.Click
         On Error GoTo Err
-        Dim date_down As String
+        Dim strLatestDate As String
         Dim verNew As Version = Nothing
         Dim news As String = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestnews.txt")
         Dim newversion As String = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestversion.txt")
-        date_down = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestdate.txt")
+        strLatestDate = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestdate.txt")
         ' A trailing space is added so that the Replace below strips a final ".0" only for
         ' display. For example, "2.0" is shown as "2". Trim restores "2.0" before the comparison.
         If Microsoft.VisualBasic.Right(newversion, 2) = ".0" Then newversion = newversion & " "
@@ -252,7 +252,7 @@ Err:
             Me.rtfLatestNews.SelectionColor = Color.IndianRed
         Else
             'set news
-            Me.rtfLatestNews.Text = "Последняя версия: " & Replace(newversion, ".0 ", "") & vbNewLine & "Последняя загруженная: " & date_down
+            Me.rtfLatestNews.Text = "Последняя версия: " & Replace(newversion, ".0 ", "") & vbNewLine & "Последняя загруженная: " & strLatestDate
             Me.rtfLatestNews.SelectAll()
             Me.rtfLatestNews.SelectionColor = Color.BlueViolet
             ' Tag keeps the header length so that only the appended news body is recoloured black

@@ -61,14 +61,14 @@ Partial Public Class frmMain
         ' One file number serves both checks because each file is closed right after opening. An
         ' open that throws means the file can't be opened from here, and the mods form is not
         ' shown.
-        Dim intFileItem As Integer = FreeFile()
+        Dim intFileNum As Integer = FreeFile()
         Try
             If modOther.Exists(TQChar.Path & "\game.dll") Then
-                FileOpen(intFileItem, TQChar.Path & "\game.dll", OpenMode.Binary) : FileClose(intFileItem)
+                FileOpen(intFileNum, TQChar.Path & "\game.dll", OpenMode.Binary) : FileClose(intFileNum)
             End If
 
             If modOther.Exists(TQChar.ITPath & "\game.dll") Then
-                FileOpen(intFileItem, TQChar.ITPath & "\game.dll", OpenMode.Binary) : FileClose(intFileItem)
+                FileOpen(intFileNum, TQChar.ITPath & "\game.dll", OpenMode.Binary) : FileClose(intFileNum)
             End If
         Catch fError As Exception
             MsgBox("The Defiler.NET failed to open the files needed for modification successfully.  This occurs when Vista UAC or XP file protection has blocked this program from opening the file.  You must run the Defiler.NET with administrator privileges in order to apply/remove mods!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "File Check Failed!")
@@ -387,17 +387,17 @@ GenderError:
         End If
         If modOther.Exists(TQChar.File) Then modOther.Rename(TQChar.File, TQChar.File & "old")
 
-        Dim File As FileStream
+        Dim fFileStream As FileStream
         Dim bytSaveFileByte As Byte
         Dim Ctr As Long
         ' FileMode.Create truncates any existing file.
-        File = New FileStream(TQChar.File, FileMode.Create)
+        fFileStream = New FileStream(TQChar.File, FileMode.Create)
         For Ctr = 1 To TQChar.fMemoryStream.Length
             TQChar.fMemoryStream.Position = Ctr
             bytSaveFileByte = TQChar.GetByte(Ctr, Nothing)
-            File.WriteByte(bytSaveFileByte)
+            fFileStream.WriteByte(bytSaveFileByte)
         Next
-        File.Close()
+        fFileStream.Close()
 
         MsgBox("Персонаж сохранен!.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Сохранение выполнено")
         On Error GoTo 0
@@ -417,16 +417,16 @@ ErrorSave:
         dlgSave.OverwritePrompt = True
         If dlgSave.ShowDialog() <> DialogResult.OK Then Exit Sub
 
-        Dim File As FileStream
+        Dim fFileStream As FileStream
         Dim bytSaveFileByte As Byte
         Dim Ctr As Long
-        File = New FileStream(dlgSave.FileName, FileMode.Create)
+        fFileStream = New FileStream(dlgSave.FileName, FileMode.Create)
         For Ctr = 1 To TQChar.fMemoryStream.Length
             TQChar.fMemoryStream.Position = Ctr
             bytSaveFileByte = TQChar.GetByte(Ctr, Nothing)
-            File.WriteByte(bytSaveFileByte)
+            fFileStream.WriteByte(bytSaveFileByte)
         Next
-        File.Close()
+        fFileStream.Close()
 
         MsgBox("Персонаж сохранен!.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Сохранение выполнено!")
         On Error GoTo 0

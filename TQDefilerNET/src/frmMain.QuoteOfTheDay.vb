@@ -6,9 +6,9 @@ Partial Public Class frmMain
     ''' gone through, it starts over.
     ''' </summary>
     Private Sub tmrQOTD_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrQOTD.Tick
-        intTime += 1
-        If intTime > Len(tmrQOTD.Tag) Then intTime = 0
-        lblQOTD.Text = Mid(tmrQOTD.Tag, intTime + 1)
+        intQuotePosition += 1
+        If intQuotePosition > Len(tmrQOTD.Tag) Then intQuotePosition = 0
+        lblQOTD.Text = Mid(tmrQOTD.Tag, intQuotePosition + 1)
     End Sub
 
     Private Sub lblQuoteLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblQuoteLink.LinkClicked

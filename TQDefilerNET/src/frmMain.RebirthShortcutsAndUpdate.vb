@@ -18,13 +18,13 @@ Partial Public Class frmMain
         Dim handle As Integer = FreeFile()
         FileOpen(handle, TQChar.File, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
         'Set the starting position
-        Dim tempStartPos As Long
+        Dim lngStartPos As Long
         If lblSLDifficulty.Text = "Normal" Then
-            tempStartPos = TQChar.GetLocStartingPoints(0)
+            lngStartPos = TQChar.GetLocStartingPoints(0)
         ElseIf lblSLDifficulty.Text = "Epic" Then
-            tempStartPos = TQChar.GetLocStartingPoints(1)
+            lngStartPos = TQChar.GetLocStartingPoints(1)
         ElseIf lblSLDifficulty.Text = "Legendary" Then
-            tempStartPos = TQChar.GetLocStartingPoints(2)
+            lngStartPos = TQChar.GetLocStartingPoints(2)
         End If
         'Get the bytes of the rebirth fountain ID
         Dim tID As Object
@@ -51,8 +51,8 @@ Partial Public Class frmMain
         tID = Strings.Split(tID, ":")
         Dim B As Object
         For Each B In tID
-            FilePut(handle, CByte(B), tempStartPos)
-            tempStartPos += 1
+            FilePut(handle, CByte(B), lngStartPos)
+            lngStartPos += 1
         Next
         FileClose(handle)
         If TQChar.IT = False Then

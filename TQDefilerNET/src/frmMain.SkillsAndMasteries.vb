@@ -22,9 +22,9 @@ Private Sub cmdDeleteSkill_Click(ByVal sender As System.Object, ByVal e As Syste
     'If the game is running and the user attempts to save without exiting the game
     'the game will overwrite the changes when it is closed.
     CheckIsRunning()
-    Dim GetSkillNameStuff As Object
+    Dim arrSkillPath As Object
     Dim x As Integer
-    Dim RemoveSkills As Long
+    Dim lngReAddedSkillPoints As Long
     Dim theFile As String
     'If the player wants to delete the selected skill then...
     If Me.cmdDeleteSkill.Text = "Delete Skill" Then
@@ -65,27 +65,27 @@ Private Sub cmdDeleteSkill_Click(ByVal sender As System.Object, ByVal e As Syste
                     'If the skill in question has a backslash in the word, then....
                     If InStr(Me.TQChar.GetSkillName(CType(x, Short)), "\") Then
                         'Put the string into an array so we can read it here.
-                        GetSkillNameStuff = Split(Me.TQChar.GetSkillName(CType(x, Short)), "\")
-                        'GetSkillNameStuff(2) contains the mastery associated with the skill in question.
+                        arrSkillPath = Split(Me.TQChar.GetSkillName(CType(x, Short)), "\")
+                        'arrSkillPath(2) contains the mastery associated with the skill in question.
                         'If it is the mastery being re-added then re-add the skill, else not do.
-                        If LCase(GetSkillNameStuff(2)) = theFile Then
+                        If LCase(arrSkillPath(2)) = theFile Then
                             'Re-add the skill itself.
                             Me.TQChar.SetValue(Me.TQChar.GetSkillLocation(CType(x, Short)) + Me.TQChar.GetSkillLength(CType(x, Short)), ".", "")
                             ' Adds up the levels of every re-added skill in the tree, so the total
                             ' can be subtracted once in the prompt below.
-                            RemoveSkills += Me.TQChar.GetSkillValue(CType(x, Short))
+                            lngReAddedSkillPoints += Me.TQChar.GetSkillValue(CType(x, Short))
                         End If
                     End If
                 Next
                 'Ask if they want to subtract the skill points spent in the mastery tree from the
                 'available skill points.
-                If MsgBox("The mastery skill and all associated skills has been re-added to your character.  Would you like to subtract their skill's points level (" & CStr(RemoveSkills) & ") from your character's available skill points (" & CType(Me.TQChar.SkillPoints, String) & ")?  (If this would lower the available points below zero, the available skill points will be zero.)", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, MsgBoxStyle), "Subtract Skill Points?") = MsgBoxResult.Yes Then
+                If MsgBox("The mastery skill and all associated skills has been re-added to your character.  Would you like to subtract their skill's points level (" & CStr(lngReAddedSkillPoints) & ") from your character's available skill points (" & CType(Me.TQChar.SkillPoints, String) & ")?  (If this would lower the available points below zero, the available skill points will be zero.)", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, MsgBoxStyle), "Subtract Skill Points?") = MsgBoxResult.Yes Then
                     ' The result is clamped at zero. For example, with 5 available points and 12
                     ' to remove, 0 is written instead of -7. An exact result of 0 takes the else
                     ' branch, which gives the same value.
-                    If Me.TQChar.SkillPoints - RemoveSkills > 0 Then
+                    If Me.TQChar.SkillPoints - lngReAddedSkillPoints > 0 Then
                         'Slap the available skillpoints down with what that skill is spent at.
-                        Me.TQChar.SetValue(Me.TQChar.locSkillPoints, CInt(Me.TQChar.SkillPoints - RemoveSkills), "")
+                        Me.TQChar.SetValue(Me.TQChar.locSkillPoints, CInt(Me.TQChar.SkillPoints - lngReAddedSkillPoints), "")
                     Else
                         Me.TQChar.SetValue(Me.TQChar.locSkillPoints, 0, "")
                     End If
@@ -325,17 +325,17 @@ End Sub
             'Get the skill name stuff and parse it looking for backslashes.  If the skill is
             'a mastery skill then the third part of the name is the mastery it belongs to.
             Dim x As Integer
-            Dim GetSkillNameStuff As Object
+            Dim arrSkillPath As Object
             ' Skill names without a backslash are skipped, so Split is only indexed on names that
             ' have at least one backslash.
             For x = 0 To TQChar.Skills()
                 'If the skill in question has a backslash in the word, then....
                 If InStr(TQChar.GetSkillName(CType(x, Short)), "\") Then
                     'Put the string into an array so we can read it here.
-                    GetSkillNameStuff = Split(TQChar.GetSkillName(CType(x, Short)), "\")
-                    'GetSkillNameStuff(2) contains the mastery associated with the skill in question.
+                    arrSkillPath = Split(TQChar.GetSkillName(CType(x, Short)), "\")
+                    'arrSkillPath(2) contains the mastery associated with the skill in question.
                     'If it is the first mastery then delete the skill, else not do.
-                    If LCase(GetSkillNameStuff(2)) = LCase(TQChar.MasteryOneTree) Then
+                    If LCase(arrSkillPath(2)) = LCase(TQChar.MasteryOneTree) Then
                         'Delete the skill (don't forget it has a troublesome .)
                         FilePut(FileNum, "0", TQChar.GetSkillLocation(CType(x, Short)) + TQChar.GetSkillLength(CType(x, Short)), False)
                         ' The sum is later passed through CInt before it is written, so the

@@ -227,13 +227,13 @@ ErrorHandler:
             FileNum = FreeFile()
             FileOpen(FileNum, TQChar.File, OpenMode.Binary)
             Dim x As Integer
-            Dim GetSkillNameStuff As Object
+            Dim arrSkillPath As Object
             For x = 0 To TQChar.Skills()
                 If InStr(TQChar.GetSkillName(CType(x, Short)), "\") Then
-                    GetSkillNameStuff = Split(TQChar.GetSkillName(CType(x, Short)), "\")
-                    'GetSkillNameStuff(2) contains the mastery associated with the skill in question.
+                    arrSkillPath = Split(TQChar.GetSkillName(CType(x, Short)), "\")
+                    'arrSkillPath(2) contains the mastery associated with the skill in question.
                     'If it is the second mastery then delete the skill, else not do.
-                    If LCase(GetSkillNameStuff(2)) = LCase(TQChar.MasteryTwoTree) Then
+                    If LCase(arrSkillPath(2)) = LCase(TQChar.MasteryTwoTree) Then
                         FilePut(FileNum, "0", TQChar.GetSkillLocation(CType(x, Short)) + TQChar.GetSkillLength(CType(x, Short)), False)
                         RefundedSkillPoints += TQChar.GetSkillValue(CType(x, Short))
                     End If
@@ -305,18 +305,18 @@ ErrorHandler:
 
         Dim handle As Integer = FreeFile()
         FileOpen(handle, TQChar.File, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
-        Dim tempStartPos As Long
+        Dim lngStartPos As Long
         If lblSLDifficulty.Text = "Normal" Then
-            tempStartPos = TQChar.GetLocStartingPoints(0)
+            lngStartPos = TQChar.GetLocStartingPoints(0)
         ElseIf lblSLDifficulty.Text = "Epic" Then
-            tempStartPos = TQChar.GetLocStartingPoints(1)
+            lngStartPos = TQChar.GetLocStartingPoints(1)
         ElseIf lblSLDifficulty.Text = "Legendary" Then
-            tempStartPos = TQChar.GetLocStartingPoints(2)
+            lngStartPos = TQChar.GetLocStartingPoints(2)
         End If
         Dim B As Object
         For Each B In Strings.Split(TQChar.GetRebirthID(cboStartingLocation.SelectedIndex), ":")
-            FilePut(handle, CByte(B), tempStartPos)
-            tempStartPos += 1
+            FilePut(handle, CByte(B), lngStartPos)
+            lngStartPos += 1
         Next
         FileClose(handle)
         If TQChar.IT = False Then

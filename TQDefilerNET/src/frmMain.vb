@@ -117,6 +117,6 @@ Partial Public Class frmMain
     ''' <summary>
     ''' This counter starts at 0, and only code inside frmMain can change it.
     ''' </summary>
-    Private intTime As Integer
+    Private intQuotePosition As Integer
 
 End Class
