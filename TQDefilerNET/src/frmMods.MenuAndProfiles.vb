@@ -275,7 +275,7 @@ ErrHandler:
     End Sub
 
     Private Sub mnuMainProfilesAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMainProfilesAdd.Click
-        Dim strProfile As String, mnuCurrTab As TabPage, intIndex As Short
+        Dim strProfile As String, pagCurrent As TabPage, intIndex As Short
         ' The "$" rule exists because "$" separates the fields of a stored profile.
         strProfile = InputBox("Please enter a name for your mod profile below (cannot contain the '$' character):", "[" & tabMain.SelectedTab.Name & "] Profile Name")
         ' InputBox returns an empty string when cancelled, so Cancel also shows this message.
@@ -290,9 +290,9 @@ ErrHandler:
         ' Only the two built-in tab pages can be saved. Any other tab is rejected here, before the
         ' checkboxes are read.
         If tabMain.SelectedTab.Name = "IT" Then
-            mnuCurrTab = IT
+            pagCurrent = IT
         ElseIf tabMain.SelectedTab.Name = "TQ" Then
-            mnuCurrTab = TQ
+            pagCurrent = TQ
         Else
             MsgBox("Cannot make a profile with the user-made tab!", MsgBoxStyle.Exclamation, "Profile Tab Error!")
             Exit Sub
@@ -300,15 +300,15 @@ ErrHandler:
         ' Stored layout is Tab$Name$CheckBox$CheckBox... Later code reads the tab back from the
         ' first two characters and splits on "$", which is why "$" is refused in names.
         strProfile = tabMain.SelectedTab.Name & "$" & strProfile
-        For intIndex = 0 To mnuCurrTab.Controls.Count - 1
+        For intIndex = 0 To pagCurrent.Controls.Count - 1
             ' Types are compared by full name string, so only exact GroupBox and CheckBox
             ' instances match. Checkboxes placed directly on the tab, or nested deeper than one
             ' group box, are not saved.
-            If mnuCurrTab.Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
-                For i As Short = 0 To mnuCurrTab.Controls.Item(intIndex).Controls.Count - 1
-                    If mnuCurrTab.Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
-                        If CType(mnuCurrTab.Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True Then
-                            strProfile = strProfile & "$" & mnuCurrTab.Controls.Item(intIndex).Controls.Item(i).Name
+            If pagCurrent.Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
+                For i As Short = 0 To pagCurrent.Controls.Item(intIndex).Controls.Count - 1
+                    If pagCurrent.Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
+                        If CType(pagCurrent.Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True Then
+                            strProfile = strProfile & "$" & pagCurrent.Controls.Item(intIndex).Controls.Item(i).Name
                         End If
                     End If
                 Next
@@ -336,7 +336,7 @@ ErrHandler:
     End Sub
 
     Private Sub RefreshProfiles()
-        Dim intIndex As Int16, intSplit
+        Dim intIndex As Int16, arrFields
         ' Empty slots (a removed profile, the empty last line of ModProfiles.dat) are dropped, so
         ' each combo index is the index of its profile in the array.
         strModProfiles = Array.FindAll(strModProfiles, Function(strSlot) strSlot <> Nothing)
@@ -349,8 +349,8 @@ ErrHandler:
             End If
             ' Element 0 is the tab prefix and element 1 the profile name, so "TQ$Run$chkA" is
             ' listed as "Run (TQ)".
-            intSplit = Split(strModProfiles(intIndex), "$")
-            mnuProfile.ComboBox.Items.Add(intSplit(1) & " (" & intSplit(0) & ")")
+            arrFields = Split(strModProfiles(intIndex), "$")
+            mnuProfile.ComboBox.Items.Add(arrFields(1) & " (" & arrFields(0) & ")")
         Next
         If mnuProfile.ComboBox.Items.Count > 0 Then
             mnuProfile.Enabled = True
@@ -371,7 +371,7 @@ ErrHandler:
     End Sub
 
     Private Sub mnuProfile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuProfile.SelectedIndexChanged
-        Dim Start, Finish As Short, intIndex As Short, intIndex2 As Short
+        Dim Start, Finish As Short, intIndex As Short, intPage As Short
         Dim strTabName As String
         ' Clearing the combo list raises this event with index -1, which must not be used to index
         ' the array.
@@ -391,8 +391,8 @@ ErrHandler:
             Start = 0
             Finish = 1
         End If
-        For intIndex2 = Start To Finish
-            Dim pagCurrent As TabPage = {TQ, IT}(intIndex2)
+        For intPage = Start To Finish
+            Dim pagCurrent As TabPage = {TQ, IT}(intPage)
             ' A page taken off the tabs (no version for its game) is left as it is.
             If tabMain.TabPages.IndexOf(pagCurrent) = -1 Then Continue For
             For intIndex = 0 To pagCurrent.Controls.Count - 1
@@ -417,7 +417,7 @@ ErrHandler:
                     Next
                 End If
             Next
-        Next intIndex2
+        Next intPage
     End Sub
 
 End Class

@@ -7,66 +7,66 @@ Partial Public Class frmMods
 #Region "Community mods"
 
     ''' <summary>
-    ''' s, rUndo and f are index-aligned: entry i is an offset, the bytes expected there when the
+    ''' strAddress, strOriginal and strModified are index-aligned: entry i is an offset, the bytes expected there when the
     ''' mod is off, and the bytes written when on. Each pair is two hex characters per byte, and
-    ''' rUndo(i) and f(i) must be the same length, e.g. "898678030000" and "909090909090" are both 6
+    ''' strOriginal(i) and strModified(i) must be the same length, e.g. "898678030000" and "909090909090" are both 6
     ''' bytes.
     ''' </summary>
     Private Sub chkBmanPotionStacking_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanPotionStacking.MouseUp
         ' Any runtime error jumps to Err, so the display is still refreshed; the normal path falls
         ' through the same label.
         On Error GoTo Err
-        Dim s(1) As String, f(1) As String, rUndo(1) As String
+        Dim strAddress(1) As String, strModified(1) As String, strOriginal(1) As String
         ' Supported versions share the same bytes and differ only in offsets. A new version needs
         ' a branch in every handler.
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&HB4265"
-            s(1) = "&HB42CF"
-            rUndo(0) = "898678030000"
-            rUndo(1) = "1BC040"
-            f(0) = "909090909090"
-            f(1) = "33C090"
+            strAddress(0) = "&HB4265"
+            strAddress(1) = "&HB42CF"
+            strOriginal(0) = "898678030000"
+            strOriginal(1) = "1BC040"
+            strModified(0) = "909090909090"
+            strModified(1) = "33C090"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&HB4201"
-            s(1) = "&HB426B"
-            rUndo(0) = "898678030000"
-            rUndo(1) = "1BC040"
-            f(0) = "909090909090"
-            f(1) = "33C090"
+            strAddress(0) = "&HB4201"
+            strAddress(1) = "&HB426B"
+            strOriginal(0) = "898678030000"
+            strOriginal(1) = "1BC040"
+            strModified(0) = "909090909090"
+            strModified(1) = "33C090"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&HB3B1C"
-            s(1) = "&HB3B86"
-            rUndo(0) = "898678030000"
-            rUndo(1) = "1BC040"
-            f(0) = "909090909090"
-            f(1) = "33C090"
+            strAddress(0) = "&HB3B1C"
+            strAddress(1) = "&HB3B86"
+            strOriginal(0) = "898678030000"
+            strOriginal(1) = "1BC040"
+            strModified(0) = "909090909090"
+            strModified(1) = "33C090"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&HB4AC2"
-            s(1) = "&HB4B2C"
-            rUndo(0) = "898678030000"
-            rUndo(1) = "1BC040"
-            f(0) = "909090909090"
-            f(1) = "33C090"
+            strAddress(0) = "&HB4AC2"
+            strAddress(1) = "&HB4B2C"
+            strOriginal(0) = "898678030000"
+            strOriginal(1) = "1BC040"
+            strModified(0) = "909090909090"
+            strModified(1) = "33C090"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&HB4E52"
-            s(1) = "&HB4EBC"
-            rUndo(0) = "898678030000"
-            rUndo(1) = "1BC040"
-            f(0) = "909090909090"
-            f(1) = "33C090"
+            strAddress(0) = "&HB4E52"
+            strAddress(1) = "&HB4EBC"
+            strOriginal(0) = "898678030000"
+            strOriginal(1) = "1BC040"
+            strModified(0) = "909090909090"
+            strModified(1) = "33C090"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&HB5063"
-            s(1) = "&HB50CD"
-            rUndo(0) = "898678030000"
-            rUndo(1) = "1BC040"
-            f(0) = "909090909090"
-            f(1) = "33C090"
+            strAddress(0) = "&HB5063"
+            strAddress(1) = "&HB50CD"
+            strOriginal(0) = "898678030000"
+            strOriginal(1) = "1BC040"
+            strModified(0) = "909090909090"
+            strModified(1) = "33C090"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             ' Leaves before Patcher, so Game.dll is not touched for an unset or unknown version.
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -77,77 +77,77 @@ Err:
     ''' </summary>
     Private Sub chkBmanShowDamage_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanShowDamage.MouseUp
         On Error GoTo Err
-        Dim s(2) As String, f(2) As String, rUndo(2) As String
+        Dim strAddress(2) As String, strModified(2) As String, strOriginal(2) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H38A35"
-            s(1) = "&H38A70"
-            s(2) = "&H38AB9"
-            rUndo(0) = "0F85AD010000"
-            rUndo(1) = "4C"
-            rUndo(2) = "4C"
-            f(0) = "909090909090"
-            f(1) = "3C"
-            f(2) = "3C"
+            strAddress(0) = "&H38A35"
+            strAddress(1) = "&H38A70"
+            strAddress(2) = "&H38AB9"
+            strOriginal(0) = "0F85AD010000"
+            strOriginal(1) = "4C"
+            strOriginal(2) = "4C"
+            strModified(0) = "909090909090"
+            strModified(1) = "3C"
+            strModified(2) = "3C"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H38A27"
-            s(1) = "&H38A62"
-            s(2) = "&H38AAB"
-            rUndo(0) = "0F85AD010000"
-            rUndo(1) = "4C"
-            rUndo(2) = "4C"
-            f(0) = "909090909090"
-            f(1) = "3C"
-            f(2) = "3C"
+            strAddress(0) = "&H38A27"
+            strAddress(1) = "&H38A62"
+            strAddress(2) = "&H38AAB"
+            strOriginal(0) = "0F85AD010000"
+            strOriginal(1) = "4C"
+            strOriginal(2) = "4C"
+            strModified(0) = "909090909090"
+            strModified(1) = "3C"
+            strModified(2) = "3C"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H38990"
-            s(1) = "&H389CB"
-            s(2) = "&H38A14"
-            rUndo(0) = "0F85AD010000"
-            rUndo(1) = "4C"
-            rUndo(2) = "4C"
-            f(0) = "909090909090"
-            f(1) = "3C"
-            f(2) = "3C"
+            strAddress(0) = "&H38990"
+            strAddress(1) = "&H389CB"
+            strAddress(2) = "&H38A14"
+            strOriginal(0) = "0F85AD010000"
+            strOriginal(1) = "4C"
+            strOriginal(2) = "4C"
+            strModified(0) = "909090909090"
+            strModified(1) = "3C"
+            strModified(2) = "3C"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H3858D"
-            s(1) = "&H385C8"
-            s(2) = "&H38611"
-            rUndo(0) = "0F85AD010000"
-            rUndo(1) = "4C"
-            rUndo(2) = "4C"
-            f(0) = "909090909090"
-            f(1) = "3C"
-            f(2) = "3C"
+            strAddress(0) = "&H3858D"
+            strAddress(1) = "&H385C8"
+            strAddress(2) = "&H38611"
+            strOriginal(0) = "0F85AD010000"
+            strOriginal(1) = "4C"
+            strOriginal(2) = "4C"
+            strModified(0) = "909090909090"
+            strModified(1) = "3C"
+            strModified(2) = "3C"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H38640"
-            s(1) = "&H3867B"
-            s(2) = "&H386C4"
-            rUndo(0) = "0F85AD010000"
-            rUndo(1) = "4C"
-            rUndo(2) = "4C"
-            f(0) = "909090909090"
-            f(1) = "3C"
-            f(2) = "3C"
+            strAddress(0) = "&H38640"
+            strAddress(1) = "&H3867B"
+            strAddress(2) = "&H386C4"
+            strOriginal(0) = "0F85AD010000"
+            strOriginal(1) = "4C"
+            strOriginal(2) = "4C"
+            strModified(0) = "909090909090"
+            strModified(1) = "3C"
+            strModified(2) = "3C"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H387AD"
-            s(1) = "&H387E8"
-            s(2) = "&H38831"
-            rUndo(0) = "0F85AD010000"
-            rUndo(1) = "4C"
-            rUndo(2) = "4C"
-            f(0) = "909090909090"
-            f(1) = "3C"
-            f(2) = "3C"
+            strAddress(0) = "&H387AD"
+            strAddress(1) = "&H387E8"
+            strAddress(2) = "&H38831"
+            strOriginal(0) = "0F85AD010000"
+            strOriginal(1) = "4C"
+            strOriginal(2) = "4C"
+            strModified(0) = "909090909090"
+            strModified(1) = "3C"
+            strModified(2) = "3C"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
         ' The messages below treat a return of 1 as this mod now applied and 2 as now removed.
         ' Other values get no message.
-        Dim X As Long
-        X = Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
-        If X <= 2 And X >= 1 Then
-            Select Case X
+        Dim lngResult As Long
+        lngResult = Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
+        If lngResult <= 2 And lngResult >= 1 Then
+            Select Case lngResult
                 Case 1
                     MsgBox("Remember that you must have the 'Show Criticals' feature active in-game for this mod to do anything!", MsgBoxStyle.Information, "Mod Requirements")
                 Case 2
@@ -173,36 +173,36 @@ Err:
     ''' </summary>
     Private Sub chkBmanRelicsAreRelative_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanRelicsAreRelative.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H9707D"
-            rUndo(0) = "32DB"
-            f(0) = "B301"
+            strAddress(0) = "&H9707D"
+            strOriginal(0) = "32DB"
+            strModified(0) = "B301"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H97019"
-            rUndo(0) = "32DB"
-            f(0) = "B301"
+            strAddress(0) = "&H97019"
+            strOriginal(0) = "32DB"
+            strModified(0) = "B301"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H9693B"
-            rUndo(0) = "32DB"
-            f(0) = "B301"
+            strAddress(0) = "&H9693B"
+            strOriginal(0) = "32DB"
+            strModified(0) = "B301"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H97C36"
-            rUndo(0) = "32DB"
-            f(0) = "B301"
+            strAddress(0) = "&H97C36"
+            strOriginal(0) = "32DB"
+            strModified(0) = "B301"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H97F08"
-            rUndo(0) = "32DB"
-            f(0) = "B301"
+            strAddress(0) = "&H97F08"
+            strOriginal(0) = "32DB"
+            strModified(0) = "B301"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H98222"
-            rUndo(0) = "32DB"
-            f(0) = "B301"
+            strAddress(0) = "&H98222"
+            strOriginal(0) = "32DB"
+            strModified(0) = "B301"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -212,36 +212,36 @@ Err:
     ''' </summary>
     Private Sub chkBmanRemoveBrokenItems_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanRemoveBrokenItems.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H1A55F"
-            rUndo(0) = "7408"
-            f(0) = "9090"
+            strAddress(0) = "&H1A55F"
+            strOriginal(0) = "7408"
+            strModified(0) = "9090"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H1A55F"
-            rUndo(0) = "7408"
-            f(0) = "9090"
+            strAddress(0) = "&H1A55F"
+            strOriginal(0) = "7408"
+            strModified(0) = "9090"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H1A20B"
-            rUndo(0) = "7408"
-            f(0) = "9090"
+            strAddress(0) = "&H1A20B"
+            strOriginal(0) = "7408"
+            strModified(0) = "9090"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H1A4DE"
-            rUndo(0) = "7408"
-            f(0) = "9090"
+            strAddress(0) = "&H1A4DE"
+            strOriginal(0) = "7408"
+            strModified(0) = "9090"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H1A27D"
-            rUndo(0) = "7408"
-            f(0) = "9090"
+            strAddress(0) = "&H1A27D"
+            strOriginal(0) = "7408"
+            strModified(0) = "9090"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H1A2AB"
-            rUndo(0) = "7408"
-            f(0) = "9090"
+            strAddress(0) = "&H1A2AB"
+            strOriginal(0) = "7408"
+            strModified(0) = "9090"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -252,40 +252,40 @@ Err:
     ''' </summary>
     Private Sub chkBmanShowPetDamage_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanShowPetDamage.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H38B47"
-            rUndo(0) = "0F8592000000"
-            f(0) = "909090909090"
+            strAddress(0) = "&H38B47"
+            strOriginal(0) = "0F8592000000"
+            strModified(0) = "909090909090"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H38B39"
-            rUndo(0) = "0F8592000000"
-            f(0) = "909090909090"
+            strAddress(0) = "&H38B39"
+            strOriginal(0) = "0F8592000000"
+            strModified(0) = "909090909090"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H38AA2"
-            rUndo(0) = "0F8592000000"
-            f(0) = "909090909090"
+            strAddress(0) = "&H38AA2"
+            strOriginal(0) = "0F8592000000"
+            strModified(0) = "909090909090"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H3869F"
-            rUndo(0) = "0F8592000000"
-            f(0) = "909090909090"
+            strAddress(0) = "&H3869F"
+            strOriginal(0) = "0F8592000000"
+            strModified(0) = "909090909090"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H38752"
-            rUndo(0) = "0F8592000000"
-            f(0) = "909090909090"
+            strAddress(0) = "&H38752"
+            strOriginal(0) = "0F8592000000"
+            strModified(0) = "909090909090"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H388BF"
-            rUndo(0) = "0F8592000000"
-            f(0) = "909090909090"
+            strAddress(0) = "&H388BF"
+            strOriginal(0) = "0F8592000000"
+            strModified(0) = "909090909090"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Dim X As Long
-        X = Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Dim lngResult As Long
+        lngResult = Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
         ' Only the apply result pulls in the dependency; removing this mod leaves Show All Damage
         ' as it is.
-        If X = 1 Then
+        If lngResult = 1 Then
             If chkBmanShowDamage.Checked = False Then
                 MsgBox("In order for this mod to work, you must have the 'Show Criticals' option in-game enabled, and have Dax's 'Show All Damage' mod enabled.  Dax's 'Show All Damage' mod will now be activated for you.", MsgBoxStyle.Information, "Mod Requirements")
                 ' Set before the call so the box matches once Show All Damage is applied. That
@@ -307,36 +307,36 @@ Err:
     ''' </summary>
     Private Sub chkSSDisableZeusSpeech_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSDisableZeusSpeech.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H752CA"
-            rUndo(0) = "74"
-            f(0) = "EB"
+            strAddress(0) = "&H752CA"
+            strOriginal(0) = "74"
+            strModified(0) = "EB"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H75276"
-            rUndo(0) = "74"
-            f(0) = "EB"
+            strAddress(0) = "&H75276"
+            strOriginal(0) = "74"
+            strModified(0) = "EB"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H7494D"
-            rUndo(0) = "74"
-            f(0) = "EB"
+            strAddress(0) = "&H7494D"
+            strOriginal(0) = "74"
+            strModified(0) = "EB"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H74217"
-            rUndo(0) = "74"
-            f(0) = "EB"
+            strAddress(0) = "&H74217"
+            strOriginal(0) = "74"
+            strModified(0) = "EB"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H745E5"
-            rUndo(0) = "74"
-            f(0) = "EB"
+            strAddress(0) = "&H745E5"
+            strOriginal(0) = "74"
+            strModified(0) = "EB"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H749B4"
-            rUndo(0) = "74"
-            f(0) = "EB"
+            strAddress(0) = "&H749B4"
+            strOriginal(0) = "74"
+            strModified(0) = "EB"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -347,61 +347,61 @@ Err:
     ''' </summary>
     Private Sub chkNoGoldDrops_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkNoGoldDrops.MouseUp
         On Error GoTo Err
-        Dim s(1) As String, f(1) As String, rUndo(1) As String
+        Dim strAddress(1) As String, strModified(1) As String, strOriginal(1) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H7AA65"
-            s(1) = "&H3C967"
-            rUndo(0) = "0F84"
-            rUndo(1) = "0F"
-            f(0) = "90E9"
-            f(1) = "90E9"
+            strAddress(0) = "&H7AA65"
+            strAddress(1) = "&H3C967"
+            strOriginal(0) = "0F84"
+            strOriginal(1) = "0F"
+            strModified(0) = "90E9"
+            strModified(1) = "90E9"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H7AA11"
-            s(1) = "&H3C948"
-            rUndo(0) = "0F84"
-            rUndo(1) = "0F"
-            f(0) = "90E9"
-            f(1) = "90E9"
+            strAddress(0) = "&H7AA11"
+            strAddress(1) = "&H3C948"
+            strOriginal(0) = "0F84"
+            strOriginal(1) = "0F"
+            strModified(0) = "90E9"
+            strModified(1) = "90E9"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H7A138"
-            s(1) = "&H3C88E"
-            rUndo(0) = "0F84"
-            rUndo(1) = "0F"
-            f(0) = "90E9"
-            f(1) = "90E9"
+            strAddress(0) = "&H7A138"
+            strAddress(1) = "&H3C88E"
+            strOriginal(0) = "0F84"
+            strOriginal(1) = "0F"
+            strModified(0) = "90E9"
+            strModified(1) = "90E9"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H79A1E"
-            s(1) = "&H3BEC3"
-            rUndo(0) = "0F84"
-            rUndo(1) = "0F"
-            f(0) = "90E9"
-            f(1) = "90E9"
+            strAddress(0) = "&H79A1E"
+            strAddress(1) = "&H3BEC3"
+            strOriginal(0) = "0F84"
+            strOriginal(1) = "0F"
+            strModified(0) = "90E9"
+            strModified(1) = "90E9"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H79D8E"
-            s(1) = "&H3C0A4"
-            rUndo(0) = "0F84"
-            rUndo(1) = "0F"
-            f(0) = "90E9"
-            f(1) = "90E9"
+            strAddress(0) = "&H79D8E"
+            strAddress(1) = "&H3C0A4"
+            strOriginal(0) = "0F84"
+            strOriginal(1) = "0F"
+            strModified(0) = "90E9"
+            strModified(1) = "90E9"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H7A0F0"
-            s(1) = "&H3C5A3"
-            rUndo(0) = "0F84"
-            rUndo(1) = "0F"
-            f(0) = "90E9"
-            f(1) = "90E9"
+            strAddress(0) = "&H7A0F0"
+            strAddress(1) = "&H3C5A3"
+            strOriginal(0) = "0F84"
+            strOriginal(1) = "0F"
+            strModified(0) = "90E9"
+            strModified(1) = "90E9"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        ' Completes rUndo(1) to 2 bytes to match f(1). For 1.20 it becomes "0F84", for every other
+        ' Completes strOriginal(1) to 2 bytes to match strModified(1). For 1.20 it becomes "0F84", for every other
         ' supported version "0F85". This must run after the branch above and before Patcher.
         If frmMain.TQChar.Version = "1.20" Then
-            rUndo(1) = rUndo(1) & "84"
+            strOriginal(1) = strOriginal(1) & "84"
         Else
-            rUndo(1) = rUndo(1) & "85"
+            strOriginal(1) = strOriginal(1) & "85"
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub

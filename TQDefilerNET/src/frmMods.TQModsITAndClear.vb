@@ -8,36 +8,36 @@ Partial Public Class frmMods
     ''' </summary>
     Private Sub chkBmanFlyingBodies_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanFlyingBodies.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H387CC"
-            rUndo(0) = "B02D1310"
-            f(0) = "A0291710"
+            strAddress(0) = "&H387CC"
+            strOriginal(0) = "B02D1310"
+            strModified(0) = "A0291710"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H387BE"
-            rUndo(0) = "B02B1310"
-            f(0) = "A0291710"
+            strAddress(0) = "&H387BE"
+            strOriginal(0) = "B02B1310"
+            strModified(0) = "A0291710"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H38727"
-            rUndo(0) = "181C1310"
-            f(0) = "00321710"
+            strAddress(0) = "&H38727"
+            strOriginal(0) = "181C1310"
+            strModified(0) = "00321710"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H38324"
-            rUndo(0) = "701B1310"
-            f(0) = "580B1710"
+            strAddress(0) = "&H38324"
+            strOriginal(0) = "701B1310"
+            strModified(0) = "580B1710"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H383D7"
-            rUndo(0) = "481B1310"
-            f(0) = "A0291710"
+            strAddress(0) = "&H383D7"
+            strOriginal(0) = "481B1310"
+            strModified(0) = "A0291710"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H38544"
-            rUndo(0) = "B00A1310"
-            f(0) = "A01A1710"
+            strAddress(0) = "&H38544"
+            strOriginal(0) = "B00A1310"
+            strModified(0) = "A01A1710"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -47,36 +47,36 @@ Err:
     ''' </summary>
     Private Sub chkBmanRelicsInAll_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanRelicsInAll.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H9726D"
-            rUndo(0) = "0F95C0EB"
-            f(0) = "B00190EB"
+            strAddress(0) = "&H9726D"
+            strOriginal(0) = "0F95C0EB"
+            strModified(0) = "B00190EB"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H97209"
-            rUndo(0) = "0F95C0EB"
-            f(0) = "B00190EB"
+            strAddress(0) = "&H97209"
+            strOriginal(0) = "0F95C0EB"
+            strModified(0) = "B00190EB"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H96B2B"
-            rUndo(0) = "0F95C0EB"
-            f(0) = "B00190EB"
+            strAddress(0) = "&H96B2B"
+            strOriginal(0) = "0F95C0EB"
+            strModified(0) = "B00190EB"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H97E26"
-            rUndo(0) = "0F95C0EB"
-            f(0) = "B00190EB"
+            strAddress(0) = "&H97E26"
+            strOriginal(0) = "0F95C0EB"
+            strModified(0) = "B00190EB"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H980F8"
-            rUndo(0) = "0F95C0EB"
-            f(0) = "B00190EB"
+            strAddress(0) = "&H980F8"
+            strOriginal(0) = "0F95C0EB"
+            strModified(0) = "B00190EB"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H98412"
-            rUndo(0) = "0F95C0EB"
-            f(0) = "B00190EB"
+            strAddress(0) = "&H98412"
+            strOriginal(0) = "0F95C0EB"
+            strModified(0) = "B00190EB"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -86,36 +86,36 @@ Err:
     ''' </summary>
     Private Sub chkBmanRelicsInUniques_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanRelicsInUniques.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H9755B"
-            rUndo(0) = "741283F8"
-            f(0) = "909083F8"
+            strAddress(0) = "&H9755B"
+            strOriginal(0) = "741283F8"
+            strModified(0) = "909083F8"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H974F7"
-            rUndo(0) = "741283F8"
-            f(0) = "909083F8"
+            strAddress(0) = "&H974F7"
+            strOriginal(0) = "741283F8"
+            strModified(0) = "909083F8"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H96E19"
-            rUndo(0) = "741283F8"
-            f(0) = "909083F8"
+            strAddress(0) = "&H96E19"
+            strOriginal(0) = "741283F8"
+            strModified(0) = "909083F8"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H98114"
-            rUndo(0) = "741283F8"
-            f(0) = "909083F8"
+            strAddress(0) = "&H98114"
+            strOriginal(0) = "741283F8"
+            strModified(0) = "909083F8"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H983E6"
-            rUndo(0) = "741283F8"
-            f(0) = "909083F8"
+            strAddress(0) = "&H983E6"
+            strOriginal(0) = "741283F8"
+            strModified(0) = "909083F8"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H986F4"
-            rUndo(0) = "741283F8"
-            f(0) = "909083F8"
+            strAddress(0) = "&H986F4"
+            strOriginal(0) = "741283F8"
+            strModified(0) = "909083F8"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -125,16 +125,16 @@ Err:
     ''' </summary>
     Private Sub chkBmanRockinCriticals_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkBmanRockinCriticals.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H386B5"
-            rUndo(0) = "8D4D6B51"
-            f(0) = "E91E1A01"
+            strAddress(0) = "&H386B5"
+            strOriginal(0) = "8D4D6B51"
+            strModified(0) = "E91E1A01"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -148,36 +148,36 @@ Err:
     ''' </summary>
     Private Sub chkSSIgnoreItemRequirements_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSIgnoreItemRequirements.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H93B63"
-            rUndo(0) = "7D"
-            f(0) = "90"
+            strAddress(0) = "&H93B63"
+            strOriginal(0) = "7D"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H93AFF"
-            rUndo(0) = "7D"
-            f(0) = "90"
+            strAddress(0) = "&H93AFF"
+            strOriginal(0) = "7D"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H93421"
-            rUndo(0) = "7D"
-            f(0) = "90"
+            strAddress(0) = "&H93421"
+            strOriginal(0) = "7D"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H9471C"
-            rUndo(0) = "7D"
-            f(0) = "90"
+            strAddress(0) = "&H9471C"
+            strOriginal(0) = "7D"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H949EE"
-            rUndo(0) = "7D"
-            f(0) = "90"
+            strAddress(0) = "&H949EE"
+            strOriginal(0) = "7D"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H94D69"
-            rUndo(0) = "7D"
-            f(0) = "90"
+            strAddress(0) = "&H94D69"
+            strOriginal(0) = "7D"
+            strModified(0) = "90"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -187,36 +187,36 @@ Err:
     ''' </summary>
     Private Sub chkSSRemoveDeathPenalty_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSRemoveDeathPenalty.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H85EBE"
-            rUndo(0) = "D9"
-            f(0) = "90"
+            strAddress(0) = "&H85EBE"
+            strOriginal(0) = "D9"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H85E5A"
-            rUndo(0) = "D9"
-            f(0) = "90"
+            strAddress(0) = "&H85E5A"
+            strOriginal(0) = "D9"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H85371"
-            rUndo(0) = "D9"
-            f(0) = "90"
+            strAddress(0) = "&H85371"
+            strOriginal(0) = "D9"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H84C9E"
-            rUndo(0) = "D9"
-            f(0) = "90"
+            strAddress(0) = "&H84C9E"
+            strOriginal(0) = "D9"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H84FE5"
-            rUndo(0) = "D9"
-            f(0) = "90"
+            strAddress(0) = "&H84FE5"
+            strOriginal(0) = "D9"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H8531A"
-            rUndo(0) = "D9"
-            f(0) = "90"
+            strAddress(0) = "&H8531A"
+            strOriginal(0) = "D9"
+            strModified(0) = "90"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -226,36 +226,36 @@ Err:
     ''' </summary>
     Private Sub chkSSRemoveSkillCooldown_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSRemoveSkillCooldown.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&HDAFC5"
-            rUndo(0) = "E8"
-            f(0) = "90"
+            strAddress(0) = "&HDAFC5"
+            strOriginal(0) = "E8"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&HDAF61"
-            rUndo(0) = "E8"
-            f(0) = "90"
+            strAddress(0) = "&HDAF61"
+            strOriginal(0) = "E8"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&HDA366"
-            rUndo(0) = "E8"
-            f(0) = "90"
+            strAddress(0) = "&HDA366"
+            strOriginal(0) = "E8"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&HDA3F1"
-            rUndo(0) = "E8"
-            f(0) = "90"
+            strAddress(0) = "&HDA3F1"
+            strOriginal(0) = "E8"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&HDA406"
-            rUndo(0) = "E8"
-            f(0) = "90"
+            strAddress(0) = "&HDA406"
+            strOriginal(0) = "E8"
+            strModified(0) = "90"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&HDA26F"
-            rUndo(0) = "E8"
-            f(0) = "90"
+            strAddress(0) = "&HDA26F"
+            strOriginal(0) = "E8"
+            strModified(0) = "90"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -265,36 +265,36 @@ Err:
     ''' </summary>
     Private Sub chkSSMoneyNeverGoesDown_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSMoneyNeverGoesDown.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H19747"
-            rUndo(0) = "2B442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H19747"
+            strOriginal(0) = "2B442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H19747"
-            rUndo(0) = "2B442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H19747"
+            strOriginal(0) = "2B442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H193F3"
-            rUndo(0) = "2B442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H193F3"
+            strOriginal(0) = "2B442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H196C6"
-            rUndo(0) = "2B442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H196C6"
+            strOriginal(0) = "2B442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H19465"
-            rUndo(0) = "2B442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H19465"
+            strOriginal(0) = "2B442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H19493"
-            rUndo(0) = "2B442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H19493"
+            strOriginal(0) = "2B442404"
+            strModified(0) = "90909090"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -304,36 +304,36 @@ Err:
     ''' </summary>
     Private Sub chkSSUnlimitedHealthPlayerMonsters_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSUnlimitedHealthPlayerMonsters.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H2739D"
-            rUndo(0) = "D8642404"
-            f(0) = "90909090"
+            strAddress(0) = "&H2739D"
+            strOriginal(0) = "D8642404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H2738F"
-            rUndo(0) = "D8642404"
-            f(0) = "90909090"
+            strAddress(0) = "&H2738F"
+            strOriginal(0) = "D8642404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H27017"
-            rUndo(0) = "D8642404"
-            f(0) = "90909090"
+            strAddress(0) = "&H27017"
+            strOriginal(0) = "D8642404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H26F1C"
-            rUndo(0) = "D8642404"
-            f(0) = "90909090"
+            strAddress(0) = "&H26F1C"
+            strOriginal(0) = "D8642404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H26EB6"
-            rUndo(0) = "D8642404"
-            f(0) = "90909090"
+            strAddress(0) = "&H26EB6"
+            strOriginal(0) = "D8642404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H26F2D"
-            rUndo(0) = "D8642404"
-            f(0) = "90909090"
+            strAddress(0) = "&H26F2D"
+            strOriginal(0) = "D8642404"
+            strModified(0) = "90909090"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -343,36 +343,36 @@ Err:
     ''' </summary>
     Private Sub chkSSUnlimitedEnergyPlayerMonsters_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSUnlimitedEnergyPlayerMonsters.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H27375"
-            rUndo(0) = "D9442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H27375"
+            strOriginal(0) = "D9442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H27367"
-            rUndo(0) = "D9442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H27367"
+            strOriginal(0) = "D9442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H26FEF"
-            rUndo(0) = "D9442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H26FEF"
+            strOriginal(0) = "D9442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H26EF4"
-            rUndo(0) = "D9442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H26EF4"
+            strOriginal(0) = "D9442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H26E8E"
-            rUndo(0) = "D9442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H26E8E"
+            strOriginal(0) = "D9442404"
+            strModified(0) = "90909090"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H26F05"
-            rUndo(0) = "D9442404"
-            f(0) = "90909090"
+            strAddress(0) = "&H26F05"
+            strOriginal(0) = "D9442404"
+            strModified(0) = "90909090"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -382,20 +382,20 @@ Err:
     ''' </summary>
     Private Sub chkSSUndoMasteryAnytime_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSUndoMasteryAnytime.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H73BDC"
-            rUndo(0) = "74"
-            f(0) = "EB"
+            strAddress(0) = "&H73BDC"
+            strOriginal(0) = "74"
+            strModified(0) = "EB"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H73A2C"
-            rUndo(0) = "74"
-            f(0) = "EB"
+            strAddress(0) = "&H73A2C"
+            strOriginal(0) = "74"
+            strModified(0) = "EB"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Titan Quest.exe", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Titan Quest.exe", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
@@ -405,72 +405,72 @@ Err:
     ''' </summary>
     Private Sub chkSSPermanentPatchGame_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkSSPermanentPatchGame.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H3CB1"
-            rUndo(0) = "04"
-            f(0) = "00"
+            strAddress(0) = "&H3CB1"
+            strOriginal(0) = "04"
+            strModified(0) = "00"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H3CB1"
-            rUndo(0) = "04"
-            f(0) = "00"
+            strAddress(0) = "&H3CB1"
+            strOriginal(0) = "04"
+            strModified(0) = "00"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
-        Patcher(frmMain.strGameDir & "\Titan Quest.exe", s, rUndo, f, Nothing, -1, False)
+        Patcher(frmMain.strGameDir & "\Titan Quest.exe", strAddress, strOriginal, strModified, Nothing, -1, False)
 Err:
         tmrRefresh_Tick(Me, e)
     End Sub
 
     ''' <summary>
-    ''' The marker byte B8 is followed by the time of day, a Single, at n. The click has already
+    ''' The marker byte B8 is followed by the time of day, a Single, at strTimeAddress. The click has already
     ''' flipped the box, so Checked says which way the mod goes: on asks for the time and writes it
     ''' with the marker, off writes the original marker byte back (the time after it stays).
     ''' </summary>
     Private Sub chkMaxSoundFreezeTime_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkMaxSoundFreezeTime.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String, strValue As String
-        Dim n As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String, strValue As String
+        Dim strTimeAddress As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H1E434"
-            n = "&H1E435"
-            rUndo(0) = "8B"
-            f(0) = "B8"
+            strAddress(0) = "&H1E434"
+            strTimeAddress = "&H1E435"
+            strOriginal(0) = "8B"
+            strModified(0) = "B8"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H1E3E4"
-            n = "&H1E3E5"
-            rUndo(0) = "8B"
-            f(0) = "B8"
+            strAddress(0) = "&H1E3E4"
+            strTimeAddress = "&H1E3E5"
+            strOriginal(0) = "8B"
+            strModified(0) = "B8"
         ElseIf frmMain.TQChar.Version = "1.15" Then
-            s(0) = "&H1E584"
-            n = "&H1E585"
-            rUndo(0) = "8B"
-            f(0) = "B8"
+            strAddress(0) = "&H1E584"
+            strTimeAddress = "&H1E585"
+            strOriginal(0) = "8B"
+            strModified(0) = "B8"
         ElseIf frmMain.TQChar.Version = "1.11" Then
-            s(0) = "&H1D6E4"
-            n = "&H1D6E5"
-            rUndo(0) = "8B"
-            f(0) = "B8"
+            strAddress(0) = "&H1D6E4"
+            strTimeAddress = "&H1D6E5"
+            strOriginal(0) = "8B"
+            strModified(0) = "B8"
         ElseIf frmMain.TQChar.Version = "1.08" Then
-            s(0) = "&H1D4B4"
-            n = "&H1D4B5"
-            rUndo(0) = "8B"
-            f(0) = "B8"
+            strAddress(0) = "&H1D4B4"
+            strTimeAddress = "&H1D4B5"
+            strOriginal(0) = "8B"
+            strModified(0) = "B8"
         ElseIf frmMain.TQChar.Version = "1.01" Then
-            s(0) = "&H1DDF4"
-            n = "&H1DDF5"
-            rUndo(0) = "8B"
-            f(0) = "B8"
+            strAddress(0) = "&H1DDF4"
+            strTimeAddress = "&H1DDF5"
+            strOriginal(0) = "8B"
+            strModified(0) = "B8"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
         If chkMaxSoundFreezeTime.Checked = True Then
             strValue = InputBox("Please enter the time of day to freeze below:", "Freeze Time Of Day")
-            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Engine.dll", s, rUndo, f, New String() {n, strValue, "4"}, 0, False)
+            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Engine.dll", strAddress, strOriginal, strModified, New String() {strTimeAddress, strValue, "4"}, 0, False)
         Else
-            Patcher(frmMain.strGameDir & "\Engine.dll", s, rUndo, f, Nothing, 1, False)
+            Patcher(frmMain.strGameDir & "\Engine.dll", strAddress, strOriginal, strModified, Nothing, 1, False)
         End If
 Err:
         tmrRefresh_Tick(Me, e)
@@ -482,24 +482,24 @@ Err:
     ''' </summary>
     Private Sub chkRavenExperienceMultiplier_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkRavenExperienceMultiplier.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String, strValue As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String, strValue As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H120EE0"
-            rUndo(0) = "00"
-            f(0) = "01"
+            strAddress(0) = "&H120EE0"
+            strOriginal(0) = "00"
+            strModified(0) = "01"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H120DE0"
-            rUndo(0) = "00"
-            f(0) = "01"
+            strAddress(0) = "&H120DE0"
+            strOriginal(0) = "00"
+            strModified(0) = "01"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
         If chkRavenExperienceMultiplier.Checked = True Then
             strValue = InputBox("Please enter the experience multiplier below (1 to 250):", "Experience Multiplier")
-            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, New String() {s(0), strValue, "1"}, 0, False)
+            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, New String() {strAddress(0), strValue, "1"}, 0, False)
         Else
-            Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, 1, False)
+            Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, 1, False)
         End If
 Err:
         tmrRefresh_Tick(Me, e)
@@ -511,24 +511,24 @@ Err:
     ''' </summary>
     Private Sub chkRavenStatsPerLevel_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkRavenStatsPerLevel.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String, strValue As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String, strValue As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H120EFD"
-            rUndo(0) = "00"
-            f(0) = "01"
+            strAddress(0) = "&H120EFD"
+            strOriginal(0) = "00"
+            strModified(0) = "01"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H120DFD"
-            rUndo(0) = "00"
-            f(0) = "01"
+            strAddress(0) = "&H120DFD"
+            strOriginal(0) = "00"
+            strModified(0) = "01"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
         If chkRavenStatsPerLevel.Checked = True Then
             strValue = InputBox("Please enter the stat points gained per level below (1 to 250):", "Stat Points Per Level")
-            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, New String() {s(0), strValue, "1"}, 0, False)
+            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, New String() {strAddress(0), strValue, "1"}, 0, False)
         Else
-            Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, 1, False)
+            Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, 1, False)
         End If
 Err:
         tmrRefresh_Tick(Me, e)
@@ -540,24 +540,24 @@ Err:
     ''' </summary>
     Private Sub chkRavenSkillsPerLevel_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkRavenSkillsPerLevel.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String, strValue As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String, strValue As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H120F07"
-            rUndo(0) = "00"
-            f(0) = "01"
+            strAddress(0) = "&H120F07"
+            strOriginal(0) = "00"
+            strModified(0) = "01"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H120E07"
-            rUndo(0) = "00"
-            f(0) = "01"
+            strAddress(0) = "&H120E07"
+            strOriginal(0) = "00"
+            strModified(0) = "01"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
         If chkRavenSkillsPerLevel.Checked = True Then
             strValue = InputBox("Please enter the skill points gained per level below (1 to 250):", "Skill Points Per Level")
-            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, New String() {s(0), strValue, "1"}, 0, False)
+            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, New String() {strAddress(0), strValue, "1"}, 0, False)
         Else
-            Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, 1, False)
+            Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, 1, False)
         End If
 Err:
         tmrRefresh_Tick(Me, e)
@@ -569,24 +569,24 @@ Err:
     ''' </summary>
     Private Sub chkRavenChanceMultiplier_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkRavenChanceMultiplier.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String, strValue As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String, strValue As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H120F22"
-            rUndo(0) = "00000000"
-            f(0) = "32000000"
+            strAddress(0) = "&H120F22"
+            strOriginal(0) = "00000000"
+            strModified(0) = "32000000"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H120E22"
-            rUndo(0) = "00000000"
-            f(0) = "32000000"
+            strAddress(0) = "&H120E22"
+            strOriginal(0) = "00000000"
+            strModified(0) = "32000000"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
         If chkRavenChanceMultiplier.Checked = True Then
             strValue = InputBox("Please enter the unique chance multiplier below:", "Unique Chance Multiplier")
-            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, New String() {s(0), (CInt(strValue) - 1) * 50, "2"}, 0, False)
+            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, New String() {strAddress(0), (CInt(strValue) - 1) * 50, "2"}, 0, False)
         Else
-            Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, 1, False)
+            Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, 1, False)
         End If
 Err:
         tmrRefresh_Tick(Me, e)
@@ -598,24 +598,24 @@ Err:
     ''' </summary>
     Private Sub chkRavenChestItems_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chkRavenChestItems.MouseUp
         On Error GoTo Err
-        Dim s(0) As String, f(0) As String, rUndo(0) As String, strValue As String
+        Dim strAddress(0) As String, strModified(0) As String, strOriginal(0) As String, strValue As String
         If frmMain.TQChar.Version = "1.30" Then
-            s(0) = "&H120F14"
-            rUndo(0) = "00"
-            f(0) = "01"
+            strAddress(0) = "&H120F14"
+            strOriginal(0) = "00"
+            strModified(0) = "01"
         ElseIf frmMain.TQChar.Version = "1.20" Then
-            s(0) = "&H120E14"
-            rUndo(0) = "00"
-            f(0) = "01"
+            strAddress(0) = "&H120E14"
+            strOriginal(0) = "00"
+            strModified(0) = "01"
         Else
             MsgBox("Your game version has not been set or you are using an unsupported version, please make sure you have the correct version selected for this game.", MsgBoxStyle.Exclamation, "Error!")
             Exit Sub
         End If
         If chkRavenChestItems.Checked = True Then
             strValue = InputBox("Please enter the number of extra chest items below (1 to 255):", "Increase Chest Items")
-            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, New String() {s(0), strValue, "1"}, 0, False)
+            If strValue <> "" Then Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, New String() {strAddress(0), strValue, "1"}, 0, False)
         Else
-            Patcher(frmMain.strGameDir & "\Game.dll", s, rUndo, f, Nothing, 1, False)
+            Patcher(frmMain.strGameDir & "\Game.dll", strAddress, strOriginal, strModified, Nothing, 1, False)
         End If
 Err:
         tmrRefresh_Tick(Me, e)
@@ -746,13 +746,13 @@ Err:
             Exit Sub
         End If
         strProfile = "Both$" & strProfile
-        For Each mnuCurrTab As TabPage In New TabPage() {TQ, IT}
-            For intIndex = 0 To mnuCurrTab.Controls.Count - 1
-                If mnuCurrTab.Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
-                    For i As Short = 0 To mnuCurrTab.Controls.Item(intIndex).Controls.Count - 1
-                        If mnuCurrTab.Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
-                            If CType(mnuCurrTab.Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True Then
-                                strProfile = strProfile & "$" & mnuCurrTab.Controls.Item(intIndex).Controls.Item(i).Name
+        For Each pagCurrent As TabPage In New TabPage() {TQ, IT}
+            For intIndex = 0 To pagCurrent.Controls.Count - 1
+                If pagCurrent.Controls.Item(intIndex).GetType.ToString = "System.Windows.Forms.GroupBox" Then
+                    For i As Short = 0 To pagCurrent.Controls.Item(intIndex).Controls.Count - 1
+                        If pagCurrent.Controls.Item(intIndex).Controls.Item(i).GetType.ToString = "System.Windows.Forms.CheckBox" Then
+                            If CType(pagCurrent.Controls.Item(intIndex).Controls.Item(i), CheckBox).Checked = True Then
+                                strProfile = strProfile & "$" & pagCurrent.Controls.Item(intIndex).Controls.Item(i).Name
                             End If
                         End If
                     Next

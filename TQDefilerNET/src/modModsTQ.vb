@@ -9,9 +9,9 @@ Module modModsTQ
     Public Sub CheckMods()
         On Error GoTo ErrorHandler
 
-        ' bValue is scratch space shared by every single-byte check. s holds whichever file is
+        ' bValue is scratch space shared by every single-byte check. objMemoryStream holds whichever file is
         ' being read at the moment.
-        Dim bValue As Byte, s As New IO.MemoryStream()
+        Dim bValue As Byte, objMemoryStream As New IO.MemoryStream()
 
         ' FindWindow returns 0 when no top-level window matches both the class and the title. Any
         ' nonzero handle means the game is running.
@@ -46,12 +46,12 @@ Module modModsTQ
             frmMods.fraRaven.Enabled = True
             frmMods.fraTeamAGRU.Enabled = True
 
-            frmMain.TQChar.OpenFile(frmMain.strGameDir & "\Game.dll", s)
+            frmMain.TQChar.OpenFile(frmMain.strGameDir & "\Game.dll", objMemoryStream)
 
             ' Only 1.30 and 1.20 have the outdated item-requirements patch. The byte checked is
             ' the same position that the two FilePut calls below restore.
             If frmMain.TQChar.Version = "1.30" Then
-                bValue = frmMain.TQChar.GetByte(485220, s)
+                bValue = frmMain.TQChar.GetByte(485220, objMemoryStream)
                 If bValue = &HEB Then
                     Dim FileNumber As Integer = FreeFile()
                     FileOpen(FileNumber, frmMain.strGameDir & "\Game.dll", OpenMode.Binary)
@@ -64,7 +64,7 @@ Module modModsTQ
                     FileClose(FileNumber)
                 End If
             ElseIf frmMain.TQChar.Version = "1.20" Then
-                bValue = frmMain.TQChar.GetByte(485136, s)
+                bValue = frmMain.TQChar.GetByte(485136, objMemoryStream)
                 If bValue = &HEB Then
                     ' Same removal as for 1.30, at the 1.20 position.
                     Dim FileNumber As Integer = FreeFile()
@@ -111,7 +111,7 @@ Module modModsTQ
             ' recognise. Enabled is set again in each branch because the bytes, not the version
             ' list, decide the final state.
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 If bValue = &H90 Then
                     frmMods.chkSSIgnoreItemRequirements.Checked = True
                     frmMods.chkSSIgnoreItemRequirements.Enabled = True
@@ -154,7 +154,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 If bValue = &H90 Then
                     frmMods.chkSSRemoveDeathPenalty.Checked = True
                     frmMods.chkSSRemoveDeathPenalty.Enabled = True
@@ -195,7 +195,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 If bValue = &H90 Then
                     frmMods.chkSSRemoveSkillCooldown.Checked = True
                     frmMods.chkSSRemoveSkillCooldown.Enabled = True
@@ -236,7 +236,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 If bValue = &HEB Then
                     frmMods.chkSSDisableZeusSpeech.Checked = True
                     frmMods.chkSSDisableZeusSpeech.Enabled = True
@@ -280,7 +280,7 @@ Module modModsTQ
             ' This feature compares four bytes at once, read as one Integer. A partial or mixed
             ' patch then matches neither value and ends up disabled.
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 ' An unsuffixed hex literal above &H7FFFFFFF is a negative Integer in VB, so it
                 ' compares correctly with the signed value GetInteger returns.
                 If iValue = &H90909090 Then
@@ -323,7 +323,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 If iValue = &H90909090 Then
                     frmMods.chkSSUnlimitedHealthPlayerMonsters.Checked = True
                     frmMods.chkSSUnlimitedHealthPlayerMonsters.Enabled = True
@@ -364,7 +364,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 If iValue = &H90909090 Then
                     frmMods.chkSSUnlimitedEnergyPlayerMonsters.Checked = True
                     frmMods.chkSSUnlimitedEnergyPlayerMonsters.Enabled = True
@@ -394,7 +394,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 If bValue = &HEB Then
                     frmMods.chkSSAllowDecreaseMastery.Checked = True
                     frmMods.chkSSAllowDecreaseMastery.Enabled = True
@@ -435,7 +435,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 If iValue = &H90909090 Then
                     frmMods.chkBmanPotionStacking.Checked = True
                     frmMods.chkBmanPotionStacking.Enabled = True
@@ -476,7 +476,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 ' Here the expected values differ per version, so each value is paired with its
                 ' version. A value valid for one version does not count as applied on another.
                 ' 1.08, 1.20 and 1.30 share the applied value, but all six versions have different
@@ -521,7 +521,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 If iValue = &H90909090 Then
                     frmMods.chkBmanShowDamage.Checked = True
                     frmMods.chkBmanShowDamage.Enabled = True
@@ -548,7 +548,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 ' Neither state here is the repeated filler word used by other features, so both
                 ' values must match exactly.
                 If iValue = &H11A1EE9 Then
@@ -591,7 +591,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 ' The applied and original values differ only in their low 16 bits. Both checks
                 ' therefore also confirm that the neighbouring bytes are unchanged.
                 If iValue = &HF8839090 Then
@@ -634,7 +634,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 ' The applied and original values share only their top byte. The other three bytes
                 ' decide the state.
                 If iValue = &HEB9001B0 Then
@@ -677,7 +677,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 ' A single byte at this offset tells the two states apart.
                 If bValue = &HB3 Then
                     frmMods.chkBmanRelicsAreRelative.Checked = True
@@ -719,7 +719,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 ' As with the relic check, only the low 16 bits differ. The matching high half
                 ' confirms the surrounding code is as expected.
                 If iValue = &H4D8D9090 Then
@@ -762,7 +762,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 If iValue = &H90909090 Then
                     frmMods.chkBmanShowPetDamage.Checked = True
                     frmMods.chkBmanShowPetDamage.Enabled = True
@@ -794,7 +794,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 ' This byte stores the chosen amount itself, not an on/off marker. Values 1 to 250
                 ' count as applied, 0 as not applied, and 251 to 255 as unrecognised, which
                 ' disables the option.
@@ -831,7 +831,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 ' Same range rule as the experience byte: 1 to 250 is applied, 0 is not applied,
                 ' anything higher is unrecognised.
                 If bValue >= 1 And bValue <= 250 Then
@@ -865,7 +865,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 ' Same range rule again for the skill points byte.
                 If bValue >= 1 And bValue <= 250 Then
                     frmMods.chkRavenSkillsPerLevel.Checked = True
@@ -898,7 +898,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, s)
+                Dim iValue As Integer = frmMain.TQChar.GetInteger(iOffset, objMemoryStream)
                 ' This value must be a nonzero multiple of 50. The multiplier is 1 plus the value
                 ' divided by 50. For example, 100 gives 1 + 2 = 3, so the label reads "X3" and Tag
                 ' holds 3. The Mod test keeps the result a whole number.
@@ -940,7 +940,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 ' Any nonzero byte counts as applied and is taken as the item count. For example,
                 ' 5 gives "+5" and Tag 5.
                 If bValue <> 0 Then
@@ -990,7 +990,7 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 ' A single byte decides the state for this mod.
                 If bValue = &H90 Then
                     frmMods.chkNoGoldDrops.Checked = True
@@ -1007,8 +1007,8 @@ Module modModsTQ
                 End If
             End If
 
-            ' game.dll is finished. The same variable s is used next for engine.dll.
-            s.Close()
+            ' game.dll is finished. The same variable objMemoryStream is used next for engine.dll.
+            objMemoryStream.Close()
         Else
             ' Reached when game.dll is missing or the version is "N/A". The whole group of
             ' game.dll frames is disabled rather than each checkbox.
@@ -1023,7 +1023,7 @@ Module modModsTQ
         If Exists(frmMain.strGameDir & "\Engine.dll") And Not frmMain.TQChar.Version = "N/A" Then
             frmMods.fraMaxSound.Enabled = True
 
-            frmMain.TQChar.OpenFile(frmMain.strGameDir & "\Engine.dll", s)
+            frmMain.TQChar.OpenFile(frmMain.strGameDir & "\Engine.dll", objMemoryStream)
 
             Dim iOffset As Integer = 0
 
@@ -1050,35 +1050,35 @@ Module modModsTQ
             End If
 
             If iOffset <> 0 Then
-                bValue = frmMain.TQChar.GetByte(iOffset, s)
+                bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                 ' When this byte shows the mod is applied, the value stored right after it is read
                 ' for display.
                 If bValue = &HB8 Then
                     frmMods.chkMaxSoundFreezeTime.Checked = True
                     frmMods.chkMaxSoundFreezeTime.Enabled = True
                     frmMods.chkMaxSoundFreezeTime.ForeColor = Color.Blue
-                    ' For every version, n is iOffset + 1. For example, 1.30 uses &H1E434 for the
+                    ' For every version, iTimeOffset is iOffset + 1. For example, 1.30 uses &H1E434 for the
                     ' marker byte and &H1E435 for the stored Single.
-                    Dim n As Integer = 0
+                    Dim iTimeOffset As Integer = 0
 
                     If frmMain.TQChar.Version = "1.30" Then
-                        n = &H1E435
+                        iTimeOffset = &H1E435
                     ElseIf frmMain.TQChar.Version = "1.20" Then
-                        n = &H1E3E5
+                        iTimeOffset = &H1E3E5
                     ElseIf frmMain.TQChar.Version = "1.15" Then
-                        n = &H1E585
+                        iTimeOffset = &H1E585
                     ElseIf frmMain.TQChar.Version = "1.11" Then
-                        n = &H1D6E5
+                        iTimeOffset = &H1D6E5
                     ElseIf frmMain.TQChar.Version = "1.08" Then
-                        n = &H1D4B5
+                        iTimeOffset = &H1D4B5
                     ElseIf frmMain.TQChar.Version = "1.01" Then
-                        n = &H1DDF5
+                        iTimeOffset = &H1DDF5
                     End If
 
-                    ' n stays 0 only for a version missing from the list above. In that case the
+                    ' iTimeOffset stays 0 only for a version missing from the list above. In that case the
                     ' label keeps its previous text.
-                    If n > 0 Then
-                        Dim sVal As Single = frmMain.TQChar.GetSingle(n, s)
+                    If iTimeOffset > 0 Then
+                        Dim sVal As Single = frmMain.TQChar.GetSingle(iTimeOffset, objMemoryStream)
                         ' The label shows the frozen time value read from the file.
                         frmMods.chkMaxSoundFreezeTime.Text = "Freeze Time Of Day <" & sVal & "> (v1.01 to v1.30)"
                     End If
@@ -1095,7 +1095,7 @@ Module modModsTQ
                 End If
             End If
 
-            s.Close()
+            objMemoryStream.Close()
         Else
             frmMods.fraMaxSound.Enabled = False
         End If
@@ -1107,7 +1107,7 @@ Module modModsTQ
             frmMods.chkSSPermanentPatchGame.Enabled = True
 
             If Exists(frmMain.strGameDir & "\Titan Quest.exe") Then
-                frmMain.TQChar.OpenFile(frmMain.strGameDir & "\Titan Quest.exe", s)
+                frmMain.TQChar.OpenFile(frmMain.strGameDir & "\Titan Quest.exe", objMemoryStream)
 
                 Dim iOffset As Integer = 0
 
@@ -1122,7 +1122,7 @@ Module modModsTQ
                 End If
 
                 If iOffset <> 0 Then
-                    bValue = frmMain.TQChar.GetByte(iOffset, s)
+                    bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                     If bValue = &HEB Then
                         frmMods.chkSSUndoMasteryAnytime.Checked = True
                         frmMods.chkSSUndoMasteryAnytime.Enabled = True
@@ -1152,7 +1152,7 @@ Module modModsTQ
                 End If
 
                 If iOffset <> 0 Then
-                    bValue = frmMain.TQChar.GetByte(iOffset, s)
+                    bValue = frmMain.TQChar.GetByte(iOffset, objMemoryStream)
                     ' Here a zero byte means applied, unlike the other settings above where 0
                     ' means not applied.
                     If bValue = &H0 Then
@@ -1171,7 +1171,7 @@ Module modModsTQ
                 End If
             End If
 
-            s.Close()
+            objMemoryStream.Close()
         Else
             frmMods.chkSSUndoMasteryAnytime.Enabled = False
             frmMods.chkSSPermanentPatchGame.Enabled = False
@@ -1181,7 +1181,7 @@ Module modModsTQ
         Exit Sub
 
 ErrorHandler:
-        ' The error is passed on with a tag naming this method. No cleanup runs here, so s may
+        ' The error is passed on with a tag naming this method. No cleanup runs here, so objMemoryStream may
         ' still be open, and controls set before the failure keep their state.
         ErrorEvent(Err.Number, Err.Description, Err.Source, "(CheckMods() Error)")
     End Sub
