@@ -38,7 +38,7 @@ Public Class frmMain
         Dim intFile As Integer
         Dim strLine As String
         Dim strSplit() As String
-        Dim strFiles() As String
+        Dim strUrlParts() As String
         'Get load data
         strSplit = Split(Environment.CommandLine, "-$")
         If UBound(strSplit) = 0 Then
@@ -79,16 +79,16 @@ Public Class frmMain
                         strSplit = New String() {strSplit(0), Mid(strLine, 8, InStrRev(strLine, "=") - 8), Mid(strLine, InStrRev(strLine, "=") + 1)}
                         lblStatus.Text = "Processing file tag for " & strSplit(2) & "."
                         'First build the split data
-                        strFiles = Split(strSplit(1), "/")
+                        strUrlParts = Split(strSplit(1), "/")
                         'Add the last item to the old files list
-                        lstOld.Items.Add(strFiles(UBound(strFiles)))
+                        lstOld.Items.Add(strUrlParts(UBound(strUrlParts)))
                         'Add the current file to the new files list
                         lstNew.Items.Add(strSplit(2))
                         'Show the files to update
                         lblFiles.Text = "Files to update " & lstOld.Items.Count & "."
                         'Download the files
                         lblStatus.Text = "Downloading file " & strSplit(2) & "..."
-                        My.Computer.Network.DownloadFile(strSplit(1), strFiles(UBound(strFiles)))
+                        My.Computer.Network.DownloadFile(strSplit(1), strUrlParts(UBound(strUrlParts)))
                         'Tell the user the file was downloaded
                         lblStatus.Text = "Download complete."
                 End Select

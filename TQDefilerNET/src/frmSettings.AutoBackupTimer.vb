@@ -37,33 +37,33 @@ Partial Public Class frmSettings
                 MkDir(frmMain.TQChar.Path & "\Defiler Backups\Custom")
             End If
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-            Dim sSplit
+            Dim arrSplits
             Dim X As Long
-            Dim AA As Long
+            Dim lngSurplus As Long
             ' Each entry is split on "\" to name the backup folder. For
             ' "...\Main\_Bob\Player.chr", the folder two levels up ("Main") stays as is, "User"
             ' would become "Custom", and the parent "_Bob" becomes "Bob".
             For Y As Integer = 0 To (frmMain.lstCharFiles.Items.Count - 1)
-                sSplit = Split(frmMain.lstCharFiles.Items(Y), "\")
+                arrSplits = Split(frmMain.lstCharFiles.Items(Y), "\")
                 ''''''''''' If Character is in the Classic Throne ''''''''''''''''''''''''''''
                 If InStr(1, frmMain.lstCharFiles.Items(Y), "Immortal Throne") = 0 Then
-                    If Exists(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "") = False Then
-                        MkDir(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", ""))
+                    If Exists(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "") = False Then
+                        MkDir(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", ""))
                     End If
                     ' A second run on the same day with the same stamp would hit an existing name,
                     ' so the older copy is removed first.
-                    If Exists(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr") Then
-                        FileIO.FileSystem.DeleteFile(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
+                    If Exists(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr") Then
+                        FileIO.FileSystem.DeleteFile(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
                     End If
-                    FileCopy(frmMain.lstCharFiles.Items(Y), frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
+                    FileCopy(frmMain.lstCharFiles.Items(Y), frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
                     ' Trimming only starts once the folder holds more backups than the chosen
                     ' count.
-                    If GetNumberBackups(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "")) > cboNumberBackups.Text Then
+                    If GetNumberBackups(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "")) > cboNumberBackups.Text Then
                         ''''''''''''''''''
-                        ' AA is how many backups to drop. For example, 7 found with 5 kept gives 2
+                        ' lngSurplus is how many backups to drop. For example, 7 found with 5 kept gives 2
                         ' deletions.
-                        AA = GetNumberBackups(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "")) - CInt(cboNumberBackups.Text)
-                        For X = 1 To AA
+                        lngSurplus = GetNumberBackups(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "")) - CInt(cboNumberBackups.Text)
+                        For X = 1 To lngSurplus
                             ' Deletion always takes entries from the front of lstBackupFiles2, so
                             ' that list must hold this folder's backups with the ones to drop
                             ' first.
@@ -90,42 +90,42 @@ Partial Public Class frmSettings
             End If
             '''''''''''''''''''''''''''''''''''''''''''''''''''''
             For Y As Integer = 0 To (frmMain.lstCharFiles.Items.Count - 1)
-                sSplit = Split(frmMain.lstCharFiles.Items(Y), "\")
+                arrSplits = Split(frmMain.lstCharFiles.Items(Y), "\")
                 If Not InStr(1, frmMain.lstCharFiles.Items(Y), "Immortal Throne") = 0 Then
-                    If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "") = False Then
-                        MkDir(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", ""))
+                    If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "") = False Then
+                        MkDir(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", ""))
                     End If
                     ''''''''''''''''''''' Character '''''''''''''''''''''''''''
-                    If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr") Then
-                        FileIO.FileSystem.DeleteFile(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
+                    If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr") Then
+                        FileIO.FileSystem.DeleteFile(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
                     End If
                     ''''''''''''''''' Winsys (Skill Bar) '''''''''''''''''''''''''''
-                    If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxb") Then
-                        FileIO.FileSystem.DeleteFile(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxb")
+                    If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxb") Then
+                        FileIO.FileSystem.DeleteFile(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxb")
                     End If
                     ''''''''''''''''' Winsys Utility '''''''''''''''''''''''''''
-                    If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxg") Then
-                        FileIO.FileSystem.DeleteFile(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxg")
+                    If Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxg") Then
+                        FileIO.FileSystem.DeleteFile(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxg")
                     End If
                     ''''''''''''''''''''' Copy Files '''''''''''''''''''''''''''
-                    FileCopy(frmMain.lstCharFiles.Items(Y), frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
+                    FileCopy(frmMain.lstCharFiles.Items(Y), frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\player " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".chr")
                     ' The name is matched in any case, so "Player.chr" maps too; the rest of the
                     ' path keeps its case.
                     If Exists(Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxb", , , CompareMethod.Text)) Then
-                        Dim X2 As String
-                        X2 = Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxb", , , CompareMethod.Text)
-                        FileCopy(X2, frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxb")
+                        Dim strWinSys As String
+                        strWinSys = Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxb", , , CompareMethod.Text)
+                        FileCopy(strWinSys, frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxb")
                     End If
                     If Exists(Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxg", , , CompareMethod.Text)) Then
-                        Dim X2 As String
-                        X2 = Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxg", , , CompareMethod.Text)
-                        FileCopy(X2, frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxg")
+                        Dim strWinSys As String
+                        strWinSys = Replace(frmMain.lstCharFiles.Items(Y), "player.chr", "winsys.dxg", , , CompareMethod.Text)
+                        FileCopy(strWinSys, frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "") & "\winsys " & Replace(Format(Now.Date, "MM.dd.yyyy"), "/", ".") & "." & tmrAB.Tag & ".dxg")
                     End If
                     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-                    If GetNumberBackups(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "")) > cboNumberBackups.Text Then
+                    If GetNumberBackups(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "")) > cboNumberBackups.Text Then
                         ''''''''''''''''''
-                        AA = GetNumberBackups(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(sSplit(UBound(sSplit) - 2), "User", "Custom") & "\" & Replace(sSplit(UBound(sSplit) - 1), "_", "")) - CInt(cboNumberBackups.Text)
-                        For X = 1 To AA
+                        lngSurplus = GetNumberBackups(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "")) - CInt(cboNumberBackups.Text)
+                        For X = 1 To lngSurplus
                             If Exists(lstBackupFiles2.Items(0)) = True Then
                                 Kill(lstBackupFiles2.Items(0))
                             End If

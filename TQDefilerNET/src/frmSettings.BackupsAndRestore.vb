@@ -43,19 +43,19 @@ ErrorHandler:  'ErrorHandler
 		' A path with fewer than three parts raises an error and goes to the handler.
 		Dim strCharacter As String = CStr(lstABCharacterFiles.Items(lstABCharacters.SelectedIndex))
 		
-		Dim array = Split(strCharacter, "\")
+		Dim arrSplits = Split(strCharacter, "\")
 		
 		If InStr(lstABCharacters.Text, "[TQ]") > 0 Then
 			' The folder is created first so GetFiles always has a folder to list.
-			If Not Exists(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(array(UBound(array) - 2), "User", "Custom") & "\" & Replace(array(UBound(array) - 1), "_", "")) Then
-				MkDir(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(array(UBound(array) - 2), "User", "Custom") & "\" & Replace(array(UBound(array) - 1), "_", ""))
+			If Not Exists(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "")) Then
+				MkDir(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", ""))
 			End If
-			rocItem = GetFiles(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(array(UBound(array) - 2), "User", "Custom") & "\" & Replace(array(UBound(array) - 1), "_", ""))
+			rocItem = GetFiles(frmMain.TQChar.Path & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", ""))
 		ElseIf InStr(lstABCharacters.Text, "[IT]") > 0 Then
-			If Not Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(array(UBound(array) - 2), "User", "Custom") & "\" & Replace(array(UBound(array) - 1), "_", "")) Then
-				MkDir(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(array(UBound(array) - 2), "User", "Custom") & "\" & Replace(array(UBound(array) - 1), "_", ""))
+			If Not Exists(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", "")) Then
+				MkDir(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", ""))
 			End If
-			rocItem = GetFiles(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(array(UBound(array) - 2), "User", "Custom") & "\" & Replace(array(UBound(array) - 1), "_", ""))
+			rocItem = GetFiles(frmMain.TQChar.ITPath & "\Defiler Backups\" & Replace(arrSplits(UBound(arrSplits) - 2), "User", "Custom") & "\" & Replace(arrSplits(UBound(arrSplits) - 1), "_", ""))
 		Else
 			' A name tagged neither "[TQ]" nor "[IT]" has no base path, so nothing is scanned.
 			Call ErrorEvent(-1, "Unknown error has occurred!", "None", "(Character Backup Enumeration Error)")

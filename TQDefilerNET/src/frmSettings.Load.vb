@@ -10,7 +10,7 @@ Partial Public Class frmSettings
         On Error GoTo LocalError
         blnRefreshCharacters = False
         Dim intFile As Integer = FreeFile()
-        Dim strFile As String = ""
+        Dim strLine As String = ""
         Dim varSplitString As Object = ""
 
         'Initialize Stuff
@@ -21,15 +21,15 @@ Partial Public Class frmSettings
         If Exists(System.Windows.Forms.Application.StartupPath & "\Settings.dat") Then
             FileOpen(intFile, System.Windows.Forms.Application.StartupPath & "\Settings.dat", OpenMode.Input)
             Do Until EOF(intFile)
-                strFile = LineInput(intFile)
+                strLine = LineInput(intFile)
                 ' Each line must carry one wrapper character at each end, which these two steps
                 ' strip. An empty line gives Left a length of -1, which raises an error and jumps
                 ' to LocalError.
-                strFile = Microsoft.VisualBasic.Left(strFile, Len(strFile) - 1)
-                strFile = Microsoft.VisualBasic.Right(strFile, Len(strFile) - 1)
+                strLine = Microsoft.VisualBasic.Left(strLine, Len(strLine) - 1)
+                strLine = Microsoft.VisualBasic.Right(strLine, Len(strLine) - 1)
                 ' The limit of 2 keeps any later "=" inside the value, so "[gamepath]=C:\a=b"
                 ' splits into "[gamepath]" and "C:\a=b".
-                varSplitString = Split(strFile, "=", 2)
+                varSplitString = Split(strLine, "=", 2)
                 ' Lines without "=" are skipped.
                 If UBound((varSplitString)) = 1 Then
                     ' Keys keep their brackets and are lowercased, so "[GamePath]" and

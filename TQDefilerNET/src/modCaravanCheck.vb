@@ -11,7 +11,7 @@ Module modCaravanCheck
 
         Dim intChkSum As Integer
         Dim bytData() As Byte
-        Dim abytSquareNumbers(255) As Integer
+        Dim lngCRCTable(255) As Integer
         Dim lngCRC As Integer
         Dim intLoop As Integer = 0
         Dim intFileHandle As Integer
@@ -29,7 +29,7 @@ Module modCaravanCheck
                     lngCRC = ((lngCRC And &HFFFFFFFE) \ 2) And &H7FFFFFFF
                 End If
             Next
-            abytSquareNumbers(intLoop) = lngCRC
+            lngCRCTable(intLoop) = lngCRC
             intLoop = intLoop + 1
         Loop Until intLoop > 255
 
@@ -56,7 +56,7 @@ Module modCaravanCheck
 
         ' Starting at 5 skips file bytes 1 to 4. The register starts at zero.
         For intLoop = 5 To LOF(intFileHandle)
-            intChkSum = ((intChkSum And (-256)) \ 256) And 16777215 Xor abytSquareNumbers(intChkSum And 255 Xor bytData(intLoop))
+            intChkSum = ((intChkSum And (-256)) \ 256) And 16777215 Xor lngCRCTable(intChkSum And 255 Xor bytData(intLoop))
         Next
 
         CreateCaravanCheck = intChkSum Xor -1

@@ -14,18 +14,18 @@ Module modDateTimeFunctions
             Return vb24Hour() & vbMinute()
         Else
             strTime = Replace(strTime, " ", "")
-            Dim i As String = Split(strTime, ":")(0)
-            Dim ii As String = Left(Split(strTime, ":")(1), 2)
+            Dim strHour As String = Split(strTime, ":")(0)
+            Dim strMinute As String = Left(Split(strTime, ":")(1), 2)
             ' The suffix is read from the last colon-separated part, so the "hh:mm:ss tt" output
             ' of NormalTime also converts.
             If Right(UCase(Split(strTime, ":")(UBound(Split(strTime, ":")))), 2) = "PM" Then
-                If CInt(i) <> 12 Then i = CInt(i) + 12
-            ElseIf Right(UCase(Split(strTime, ":")(UBound(Split(strTime, ":")))), 2) = "AM" AndAlso Val(i) = 12 Then
-                i = "00"
+                If CInt(strHour) <> 12 Then strHour = CInt(strHour) + 12
+            ElseIf Right(UCase(Split(strTime, ":")(UBound(Split(strTime, ":")))), 2) = "AM" AndAlso Val(strHour) = 12 Then
+                strHour = "00"
             End If
-            If Len(i) = 1 Then i = "0"c & i
-            If Len(ii) = 1 Then ii = "0"c & ii
-            Return i & ii
+            If Len(strHour) = 1 Then strHour = "0"c & strHour
+            If Len(strMinute) = 1 Then strMinute = "0"c & strMinute
+            Return strHour & strMinute
         End If
 
         Exit Function

@@ -36,9 +36,9 @@ Module modOther
         Return strCurLine
     End Function
 
-    Public Sub DisplayIcon(ByVal strMessage As String, Optional ByVal strTitle As String = Nothing, Optional ByVal sysIcon As ToolTipIcon = ToolTipIcon.None, Optional ByVal intTimeOut As Integer = 2000)
+    Public Sub DisplayIcon(ByVal strMessage As String, Optional ByVal strTitle As String = Nothing, Optional ByVal tipIcon As ToolTipIcon = ToolTipIcon.None, Optional ByVal intTimeOut As Integer = 2000)
         If strTitle <> Nothing Then frmMain.sysIcon.BalloonTipTitle = strTitle
-        If sysIcon <> ToolTipIcon.None Then frmMain.sysIcon.BalloonTipIcon = sysIcon
+        If tipIcon <> ToolTipIcon.None Then frmMain.sysIcon.BalloonTipIcon = tipIcon
         frmMain.sysIcon.BalloonTipText = strMessage
         frmMain.sysIcon.ShowBalloonTip(intTimeOut)
     End Sub

@@ -135,27 +135,27 @@ Handler:
 
     Public Function IsEnabled(ByRef intFF As Integer, ByVal strAddress As String, ByVal strOriginal As String, ByVal strModified As String, Optional ByRef Stream As System.IO.MemoryStream = Nothing) As Integer
         On Error GoTo Handler
-        Dim curLong As Long
-        Dim curByte, byteOrig, byteMod As Byte
+        Dim lngAddress As Long
+        Dim bytCurrent, bytOriginal, bytModified As Byte
         ' Only the first differing byte pair is checked. For original "9074" and modified "9075"
         ' at address 4096, that is the byte at 4097.
         For i As Integer = 1 To Len(strOriginal) Step 2
             If Mid(strOriginal, i, 2) <> Mid(strModified, i, 2) Then
-                curLong = CLng(strAddress) + ((i - 1) / 2)
-                byteOrig = CByte("&H" & Mid(strOriginal, i, 2))
-                byteMod = CByte("&H" & Mid(strModified, i, 2))
+                lngAddress = CLng(strAddress) + ((i - 1) / 2)
+                bytOriginal = CByte("&H" & Mid(strOriginal, i, 2))
+                bytModified = CByte("&H" & Mid(strModified, i, 2))
                 Exit For
             End If
         Next
         If Stream Is Nothing Then
-            FileGet(intFF, curByte, curLong)
-        Else : curByte = frmMain.TQChar.GetByte(CInt(curLong), Stream)
+            FileGet(intFF, bytCurrent, lngAddress)
+        Else : bytCurrent = frmMain.TQChar.GetByte(CInt(lngAddress), Stream)
         End If
 
         ' 0 means original, 1 means modified, -1 means neither.
-        If curByte = byteOrig Then
+        If bytCurrent = bytOriginal Then
             IsEnabled = 0
-        ElseIf curByte = byteMod Then
+        ElseIf bytCurrent = bytModified Then
             IsEnabled = 1
         Else : IsEnabled = -1
         End If
