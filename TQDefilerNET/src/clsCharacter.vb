@@ -1314,7 +1314,7 @@ ErrHandler:
                 intValue += 1
             Loop
             bteLength = GetByte(locGreatestMonsterKilledNormal + 46 + intValue) 'This will now store the monster level
-            GreatestMonsterKilledNormal = Replace(strTempSkill, Chr(0), "")
+            GreatestMonsterKilledNormal = Replace(strTempSkill, vbNullChar, "")
             GreatestMonsterKilledNormalLevel = bteLength
             GreatestMonsterKilledNormalColor = clrMonster
             frmMain.lblMonsterNormal.Text = GreatestMonsterKilledNormal & " [" & CStr(GreatestMonsterKilledNormalLevel) & "]"
@@ -1341,7 +1341,7 @@ ErrHandler:
                 intValue += 1
             Loop
             bteLength = GetByte(locGreatestMonsterKilledEpic + 46 + intValue) 'This will now store the monster level
-            GreatestMonsterKilledEpic = Replace(strTempSkill, Chr(0), "")
+            GreatestMonsterKilledEpic = Replace(strTempSkill, vbNullChar, "")
             GreatestMonsterKilledEpicLevel = bteLength
             GreatestMonsterKilledEpicColor = clrMonster
             frmMain.lblMonsterEpic.Text = GreatestMonsterKilledEpic & " [" & CStr(GreatestMonsterKilledEpicLevel) & "]"
@@ -1366,7 +1366,7 @@ ErrHandler:
                 intValue += 1
             Loop
             bteLength = GetByte(locGreatestMonsterKilledLegendary + 46 + intValue) 'This will now store the monster level
-            GreatestMonsterKilledLegendary = Replace(strTempSkill, Chr(0), "")
+            GreatestMonsterKilledLegendary = Replace(strTempSkill, vbNullChar, "")
             GreatestMonsterKilledLegendaryLevel = bteLength
             GreatestMonsterKilledLegendaryColor = clrMonster
             frmMain.lblMonsterLegendary.Text = GreatestMonsterKilledLegendary & " [" & CStr(GreatestMonsterKilledLegendaryLevel) & "]"
