@@ -1,5 +1,5 @@
-Imports System.io
-Imports Microsoft.win32
+Imports System.IO
+Imports Microsoft.Win32
 
 Partial Public Class frmMods
     Inherits System.Windows.Forms.Form
