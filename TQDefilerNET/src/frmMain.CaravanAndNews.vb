@@ -239,7 +239,6 @@ Err:
     Private Sub cmdGetNews_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetNews.Click
         On Error GoTo Err
         Dim strLatestDate As String
-        Dim verNew As Version = Nothing
         Dim news As String = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestnews.txt")
         Dim newversion As String = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestversion.txt")
         strLatestDate = GetData("http://www.defiler-updates.example/apps/tqdefiler/netlatestdate.txt")
@@ -288,8 +287,7 @@ Err:
             Me.rtfLatestNews.WordWrap = True
             'check version
             newversion = Trim(newversion)
-            ' The two are compared as versions, part by part: "1.10" is newer than "1.9".
-            If Version.TryParse(newversion, verNew) AndAlso verNew > New Version(Application.ProductVersion) Then
+            If IsNewerVersion(newversion) Then
                 Me.btnUpdateNow.Visible = True
                 ' When this box is checked, the update runs straight away with no prompt.
                 If Not frmSettings.chkDisableOutdated.Checked Then

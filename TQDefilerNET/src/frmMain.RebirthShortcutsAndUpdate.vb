@@ -87,9 +87,7 @@ Err:
                 MsgBox("Could not retrieve version information!", MsgBoxStyle.Exclamation, "Retrieval Error!")
                 Exit Sub
             Else
-                Dim latestbuild As Version = Nothing
-                Dim currentbuild As New Version(Application.ProductVersion)
-                If Version.TryParse(latestversion, latestbuild) AndAlso latestbuild > currentbuild Then
+                If IsNewerVersion(latestversion) Then
                     'variables check out, there is a newer version, continue
                 Else
                     MsgBox("No newer version available!", MsgBoxStyle.Information, "No New Version!")

@@ -36,6 +36,15 @@ Module modOther
         Return strCurLine
     End Function
 
+    ''' <summary>
+    ''' True when strVersion reads as a version newer than this program's, compared part by part:
+    ''' "1.10" is newer than "1.9".
+    ''' </summary>
+    Public Function IsNewerVersion(ByVal strVersion As String) As Boolean
+        Dim verNew As Version = Nothing
+        Return Version.TryParse(strVersion, verNew) AndAlso verNew > New Version(Application.ProductVersion)
+    End Function
+
     Public Sub DisplayIcon(ByVal strMessage As String, Optional ByVal strTitle As String = Nothing, Optional ByVal tipIcon As ToolTipIcon = ToolTipIcon.None, Optional ByVal intTimeOut As Integer = 2000)
         If strTitle <> Nothing Then frmMain.sysIcon.BalloonTipTitle = strTitle
         If tipIcon <> ToolTipIcon.None Then frmMain.sysIcon.BalloonTipIcon = tipIcon
